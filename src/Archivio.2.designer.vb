@@ -1,0 +1,56 @@
+Partial Class Archivio
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents SplitContOpera As System.Windows.Forms.SplitContainer
+    Friend WithEvents TVArchivio As System.Windows.Forms.TreeView
+    Friend WithEvents TLPOpera As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents LabelOperaNome As System.Windows.Forms.Label
+    Friend WithEvents LabelOperaDes As System.Windows.Forms.Label
+    Friend WithEvents TBTitolo As System.Windows.Forms.TextBox
+    Friend WithEvents ToolStripOperaDown As System.Windows.Forms.ToolStrip
+    Friend WithEvents TSPOperaEsci As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TLPCompo As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents SplitContCompo As System.Windows.Forms.SplitContainer
+    Friend WithEvents ToolStripCompoDown As System.Windows.Forms.ToolStrip
+    Friend WithEvents LabelCompoNome As System.Windows.Forms.Label
+    Friend WithEvents TVCompoA As System.Windows.Forms.TreeView
+    Friend WithEvents TLPArchivio As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents LabelArchivio As System.Windows.Forms.Label
+    Friend WithEvents TSLCar As System.Windows.Forms.Label
+    Friend WithEvents TSCompoLabel As System.Windows.Forms.Label
+    Friend WithEvents TLPBot1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents RTBBot1Des As System.Windows.Forms.RichTextBox
+    Friend WithEvents LabelBot1Titolo As System.Windows.Forms.Label
+    Friend WithEvents LabelBot1Des As System.Windows.Forms.Label
+    Friend WithEvents TBBot1Nome As System.Windows.Forms.TextBox
+    Friend WithEvents BTNRight1 As System.Windows.Forms.Button
+    Friend WithEvents SplitContBottoni As System.Windows.Forms.SplitContainer
+    Friend WithEvents TLPBot2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents BTNLeft2 As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents RTBBot2Pro As System.Windows.Forms.RichTextBox
+    Friend WithEvents RTBBot2Luogo As System.Windows.Forms.RichTextBox
+    Friend WithEvents LabelBot1Nome As System.Windows.Forms.Label
+    Friend WithEvents LabelBot2Nome As System.Windows.Forms.Label
+    Friend WithEvents RTBOperaDes As System.Windows.Forms.RichTextBox
+    Friend WithEvents TLPBot3 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents LabelBot3Nome As System.Windows.Forms.Label
+    Friend WithEvents LabelBot3Titolo As System.Windows.Forms.Label
+    Friend WithEvents LabelBot3Des As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox3ClReq As System.Windows.Forms.ComboBox
+    Friend WithEvents BTNRight3 As System.Windows.Forms.Button
+    Friend WithEvents BTNReq As System.Windows.Forms.Button
+    Friend WithEvents CheckBBot3Man As System.Windows.Forms.CheckBox
+    Friend WithEvents RTBBot3Des As System.Windows.Forms.RichTextBox
+    Friend WithEvents TBBot3Nome As System.Windows.Forms.TextBox
+    Friend WithEvents TLPBot4 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents LabelBot4Nome As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents RTBBot4Prest As System.Windows.Forms.RichTextBox
+    Friend WithEvents RTBBot4Liv As System.Windows.Forms.RichTextBox
+    Friend WithEvents RTBBot4Norm As System.Windows.Forms.RichTextBox
+End Class

@@ -1,0 +1,50 @@
+Partial Class MDIMaint
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TSMFinestreCloseAll As ToolStripMenuItem
+    Friend WithEvents TSMenuWindows As ToolStripMenuItem
+    Friend WithEvents TSMFinestreCascade As ToolStripMenuItem
+    Friend WithEvents TSMFinestreTileVertical As ToolStripMenuItem
+    Friend WithEvents TSMFinestreTileHorizontal As ToolStripMenuItem
+    Friend WithEvents TSMHelpManuale As ToolStripMenuItem
+    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents TSLArchivio As ToolStripStatusLabel
+    Friend WithEvents StatusStrip As System.Windows.Forms.StatusStrip
+    Friend WithEvents TSPPrint As ToolStripButton
+    Friend WithEvents TSPNew As ToolStripButton
+    Friend WithEvents ToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents TSPOpen As ToolStripButton
+    Friend WithEvents TSPSave As ToolStripButton
+    Friend WithEvents TSMFilePrint As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents TSMFileExit As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As ToolStripSeparator
+    Friend WithEvents TSMFileSaveAs As ToolStripMenuItem
+    Friend WithEvents TSMFileNew As ToolStripMenuItem
+    Friend WithEvents TSMenuFile As ToolStripMenuItem
+    Friend WithEvents TSMFileOpen As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents TSMFileSave As ToolStripMenuItem
+    Friend WithEvents MenuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents TSMenuEdit As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As ToolStripSeparator
+    Friend WithEvents TSMModificaCut As ToolStripMenuItem
+    Friend WithEvents TSMModificaCopy As ToolStripMenuItem
+    Friend WithEvents TSMModificaPaste As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As ToolStripSeparator
+    Friend WithEvents TSMModificaSelectAll As ToolStripMenuItem
+    Friend WithEvents TSMenuView As ToolStripMenuItem
+    Friend WithEvents TSMViewToolBar As ToolStripMenuItem
+    Friend WithEvents TSMViewStatusBar As ToolStripMenuItem
+    Friend WithEvents TSMenuTools As ToolStripMenuItem
+    Friend WithEvents TSPIndice As ToolStripButton
+    Friend WithEvents TSProgressBar As ToolStripProgressBar
+    Friend WithEvents TSMenuArchivi As ToolStripMenuItem
+    Friend WithEvents TSMArchiviClasseRequisiti As ToolStripMenuItem
+    Friend WithEvents TSMArchiviElencoDitte As ToolStripMenuItem
+    Friend WithEvents TSMArchiviControlli As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As ToolStripSeparator
+    Friend WithEvents TSMArchiviSoggetti As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As ToolStripSeparator
+    Friend WithEvents TSMArchiviArchivio As ToolStripMenuItem
+End Class
