@@ -222,7 +222,7 @@ Partial Public Class Archivio
     ''' Both callers pass a query with a single "?" parameter; the rows it returns are deleted and
     ''' written to the database at once.
     ''' </summary>
-    Private Sub RemovedaTabCon_ANRP(ByVal mysql As String, ByVal myidtabbot As Object)
+    Private Sub RemovedaTabCon_ANRP(ByVal mysql As String, Optional ByVal myidtabbot As Object = Nothing)
         Dim mychild_da As OleDbDataAdapter
         Dim mychild_cb As OleDbCommandBuilder
         Dim mychild_dt As DataTable

@@ -39,7 +39,7 @@ Partial Public Class Archivio
     Private NodX_OP As TreeNode 'dichiarazione nodo principale
     Private NodeBotClick As TreeNode 'dichiarazione del nodo cliccato coi bottoni su form bottoni
 
-    Private myRTBcmenu As RenvevikContextMenu.RtbContextMenu
+    Private myRTBcmenu As New RenvevikContextMenu.RtbContextMenu
 
 
     'sub

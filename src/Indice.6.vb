@@ -284,7 +284,7 @@ Partial Public Class Indice
         Dim NodoComp As TreeNode = Nothing
 
         CopyConn = aconn
-        NomeOpera = MyRight(NomeDataBase, Len(NomeDataBase) - InStrRev(NomeDataBase, "\"))
+        NomeOpera = MyRight(NomeDataBase, Len(NomeDataBase) - InStrRev(Replace(NomeDataBase, "/", "\"), "\"))
         NomeOpera = MyLeft(NomeOpera, (InStr(NomeOpera, ".") - 1))
         ' If several rows match, the last one wins; if none match, idfab stays 0.
         For Each row As DataRow In OperaTable.Select("idopera = '" & Replace(NomeOpera, "'", "''") & "'")

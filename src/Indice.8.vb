@@ -404,7 +404,7 @@ Partial Public Class Indice
         End Try
     End Sub
 
-    Private Sub RemovedaTabCon_ANRP(ByVal mysql As String, ByVal idtabbot As Object)
+    Private Sub RemovedaTabCon_ANRP(ByVal mysql As String, Optional ByVal idtabbot As Object = Nothing)
         Dim da As New OleDbDataAdapter(mysql, MyConn)
         da.SelectCommand.Parameters.AddWithValue("?", idtabbot)
         Dim cb As New OleDbCommandBuilder(da)

@@ -5,59 +5,7 @@ Imports MaintPro.ModuleMaint
 Partial Public Class Indice
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents SplitContOpera As System.Windows.Forms.SplitContainer
-    Friend WithEvents TVIndice As System.Windows.Forms.TreeView
-    Friend WithEvents TBTitolo As System.Windows.Forms.TextBox
-    Friend WithEvents TVCompoI As System.Windows.Forms.TreeView
-    Friend WithEvents LabelIndice As System.Windows.Forms.Label
-    Friend WithEvents RTBBot1Des As System.Windows.Forms.RichTextBox
-    Friend WithEvents TBBot1Nome As System.Windows.Forms.TextBox
-    Friend WithEvents RTBBot2Pro As System.Windows.Forms.RichTextBox
-    Friend WithEvents RTBBot2Luogo As System.Windows.Forms.RichTextBox
-    Friend WithEvents CheckBBot3Man As System.Windows.Forms.CheckBox
-    Friend WithEvents RTBBot3Des As System.Windows.Forms.RichTextBox
-    Friend WithEvents TBBot3Nome As System.Windows.Forms.TextBox
-    Friend WithEvents RTBBot4Prest As System.Windows.Forms.RichTextBox
-    Friend WithEvents RTBBot4Liv As System.Windows.Forms.RichTextBox
-    Friend WithEvents RTBBot4Norm As System.Windows.Forms.RichTextBox
-    Friend WithEvents RTBSchedeDes As System.Windows.Forms.RichTextBox
-    Friend WithEvents RTBSchedeUso As System.Windows.Forms.RichTextBox
-    Friend WithEvents TBTitoloS As System.Windows.Forms.TextBox
-    Friend WithEvents TBBot5Nome As System.Windows.Forms.TextBox
-    Friend WithEvents TBBot5Euro As System.Windows.Forms.TextBox
-    Friend WithEvents RTBBot5Des As System.Windows.Forms.RichTextBox
-    Friend WithEvents CheckBBot5Utente As System.Windows.Forms.CheckBox
-    Friend WithEvents NumericUpDown5Per As System.Windows.Forms.NumericUpDown
-    Friend WithEvents NumericUpDown5Dur As System.Windows.Forms.NumericUpDown
-    Friend WithEvents ComboBox5Cad As System.Windows.Forms.ComboBox
-    Friend WithEvents TBBot5Sca As System.Windows.Forms.TextBox
-    Friend WithEvents TSPCompoDel As System.Windows.Forms.ToolStripButton
-    Friend WithEvents RTBOperaDes As System.Windows.Forms.RichTextBox
-    Friend WithEvents TSPStrutt_on As System.Windows.Forms.ToolStripButton
-    Friend WithEvents TSPStrutt_off As System.Windows.Forms.ToolStripButton
 
-    ''' <summary>
-    ''' The last node clicked in TVCompoI. Both the add and delete handlers act on it.
-    ''' </summary>
-    Dim NodeBotClick As TreeNode
-    Private OperaDA As OleDb.OleDbDataAdapter
-    Private OperaTable As DataTable
-    Private OperaBS As BindingSource
-    Private SubsisDA As OleDb.OleDbDataAdapter
-    Private SubsisTable As DataTable
-    Private SubsisBS As BindingSource
-    Private CompoDA As OleDb.OleDbDataAdapter
-    Private CompoTable As DataTable
-    Private CompoBS As BindingSource
-    Private SchedeDA As OleDb.OleDbDataAdapter
-    Private SchedeTable As DataTable
-    Private SchedeBS As BindingSource
-    Private CompoDesDA As OleDb.OleDbDataAdapter      'Tabella delle descrizioni dei compi opzionali
-    Private CompoDesTable As DataTable
-    Private CompoDesBS As BindingSource
-    Private TabBottoniDA As OleDb.OleDbDataAdapter    'Tabella delle descrizioni delle sole schede
-    Private TabBottoniTable As DataTable
-    Private TabBottoniBS As BindingSource
 
 
 #Region "Procedure di Inserimento e modifica dati - Scrittura"
@@ -155,10 +103,6 @@ Partial Public Class Indice
 #End Region
 
 #Region "Inizializzazione Variabili"
-    Private fl_addsub As Boolean                            'Variabile di controllo che memorizza se fra le varie istanze in esecuzione si è scelto di aggiungere un sub sistema
-    Private fl_addcompo As Boolean                          'Variabile di controllo che memorizza se si è scelto di aggiungere un Compo
-    Private fl_addscheda As Boolean                         'Variabile di controllo che memorizza se si è scelto di aggiungere una scheda
-    Private flStrutture As Boolean
 #End Region
 
 #Region "Gestione ToolStripStrutture"

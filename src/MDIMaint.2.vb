@@ -513,7 +513,7 @@ Partial Public Class MDIMaint
 
     Private Sub ApriArchivio()
         ' Path Archivio
-        MyPathArchivio = MyLeft(NomeArchivio, InStrRev(NomeArchivio, "\"))
+        MyPathArchivio = MyLeft(NomeArchivio, InStrRev(Replace(NomeArchivio, "/", "\"), "\"))
 
         ' The path is written to the ini before Open, so it stays stored even if opening fails.
         ScriveFileIni("PathArchivio", NomeArchivio)
@@ -576,11 +576,11 @@ Partial Public Class MDIMaint
         If NomeDataBase <> Nothing Then
             Dim name As String
             ' backup
-            My_File_BK = MyRight(NomeDataBase, Len(NomeDataBase) - InStrRev(NomeDataBase, "\"))
-            My_Path_BK = MyLeft(NomeDataBase, InStrRev(NomeDataBase, "\"))
+            My_File_BK = MyRight(NomeDataBase, Len(NomeDataBase) - InStrRev(Replace(NomeDataBase, "/", "\"), "\"))
+            My_Path_BK = MyLeft(NomeDataBase, InStrRev(Replace(NomeDataBase, "/", "\"), "\"))
             My_Nome_BK = MyLeft(My_File_BK, InStr(My_File_BK, ".") - 1)
             ' stampe
-            name = MyRight(NomeDataBase, Len(NomeDataBase) - InStrRev(NomeDataBase, "\"))
+            name = MyRight(NomeDataBase, Len(NomeDataBase) - InStrRev(Replace(NomeDataBase, "/", "\"), "\"))
             ' Opera_Stampa gets the same first-dot base name as My_Nome_BK.
             Opera_Stampa = MyLeft(name, InStr(name, ".") - 1)
             My_NameFile = My_Nome_BK
@@ -609,9 +609,7 @@ Partial Public Class MDIMaint
         Dim dbe As JRO.JetEngine
         Dim Name_bk As String
 
-        ' The instance is created by class id and cast to JRO.JetEngine for CompactDatabase.
-        MyA = System.Type.GetTypeFromCLSID(New System.Guid("DE88C160-FF2C-11D1-BB6F-00C04FAE22DA"))
-        dbe = CType(Activator.CreateInstance(MyA), JRO.JetEngine)
+        dbe = New JRO.JetEngine
 
         ' The archive connection must be closed before the file is copied, deleted and compacted.
         aconn.Close()

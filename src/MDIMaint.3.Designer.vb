@@ -44,6 +44,6 @@ Partial Class MDIMaint
     Friend WithEvents TSMFileCerca As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TSMFileDel As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TSLProgetto As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents TSDropSTS As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents TSDropRALRANOR As System.Windows.Forms.ToolStripDropDownButton
 
 End Class

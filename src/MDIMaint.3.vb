@@ -286,10 +286,10 @@ Partial Public Class MDIMaint
         End If
 
         ' The recent-file caption carries three characters before the path, and dropping them
-        ' leaves the path. MyPath then takes everything up to and including the last backslash:
+        ' leaves the path. MyPath then takes everything up to and including the last \ or /:
         ' InStrRev gives 8 for "C:\Dati\Casa.mnp", so MyPath is "C:\Dati\".
         NomeDataBase = MyRight(TSMFileMenu1.Text, Len(TSMFileMenu1.Text) - 3)
-        MyPath = MyLeft(NomeDataBase, InStrRev(NomeDataBase, "\"))
+        MyPath = MyLeft(NomeDataBase, InStrRev(Replace(NomeDataBase, "/", "\"), "\"))
 
         ApriDataBase()
 
@@ -306,7 +306,7 @@ Partial Public Class MDIMaint
         End If
 
         NomeDataBase = MyRight(TSMFileMenu2.Text, Len(TSMFileMenu2.Text) - 3)
-        MyPath = MyLeft(NomeDataBase, InStrRev(NomeDataBase, "\"))
+        MyPath = MyLeft(NomeDataBase, InStrRev(Replace(NomeDataBase, "/", "\"), "\"))
 
         ApriDataBase()
 
@@ -319,7 +319,7 @@ Partial Public Class MDIMaint
         End If
 
         NomeDataBase = MyRight(TSMFileMenu3.Text, Len(TSMFileMenu3.Text) - 3)
-        MyPath = MyLeft(NomeDataBase, InStrRev(NomeDataBase, "\"))
+        MyPath = MyLeft(NomeDataBase, InStrRev(Replace(NomeDataBase, "/", "\"), "\"))
 
         ApriDataBase()
 
@@ -332,7 +332,7 @@ Partial Public Class MDIMaint
         End If
 
         NomeDataBase = MyRight(TSMFileMenu4.Text, Len(TSMFileMenu4.Text) - 3)
-        MyPath = MyLeft(NomeDataBase, InStrRev(NomeDataBase, "\"))
+        MyPath = MyLeft(NomeDataBase, InStrRev(Replace(NomeDataBase, "/", "\"), "\"))
 
         ApriDataBase()
 

@@ -478,13 +478,13 @@ Module ModCerca
         ' marshalled size matches the structure passed to the call.
         argInfo.szDisplayName = New String(Chr(0), 260)
         argInfo.szTypeName = New String(Chr(0), 80)
-        SHGetFileInfo(argPath, 0, argInfo, System.Runtime.InteropServices.Marshal.SizeOf(argInfo), SHGFI_ICON Or SHGFI_SMALLICON)
         Try
+            SHGetFileInfo(argPath, 0, argInfo, System.Runtime.InteropServices.Marshal.SizeOf(argInfo), SHGFI_ICON Or SHGFI_SMALLICON)
             Return System.Drawing.Icon.FromHandle(argInfo.hIcon).ToBitmap
 
         Catch ex As Exception
-            ' If no icon can be made from the returned handle, a blank 16 by 16 bitmap is returned
-            ' instead.
+            ' If shell32 cannot be called or no icon can be made from the returned handle, a blank
+            ' 16 by 16 bitmap is returned instead.
             Return New Bitmap(16, 16)
         End Try
     End Function

@@ -158,12 +158,12 @@ Public Class frmACRLegge
     End Sub
 
     ''' <summary>
-    ''' Returns the text after the last backslash, e.g. "C:\Dati\prog.pdb" gives "prog.pdb"; text
-    ''' without a backslash comes back unchanged.
+    ''' Returns the text after the last backslash or slash, e.g. "C:\Dati\prog.pdb" gives "prog.pdb";
+    ''' text without either comes back unchanged.
     ''' </summary>
     Private Function StripProgetto(ByVal startstr As String) As String
         Dim pos As Integer
-        Dim MioStartStr As String = startstr
+        Dim MioStartStr As String = Replace(startstr, "/", "\")
         pos = InStr(MioStartStr, "\")
         If pos <> 0 Then
             Do

@@ -70,8 +70,8 @@ Public Class frmCerca
                 Dim value As String = .FullPath
                 ' A drive node's text is its name plus the volume label in brackets, and a folder
                 ' node's full path carries that text, so the real path is rebuilt from the drive
-                ' part and what follows the "]".
-                Dim dlLeft As String = MyLeft(value, 3)
+                ' part (the text before " [", "C:\" or "/") and what follows the "]".
+                Dim dlLeft As String = Split(value, " [")(0)
 
                 Select Case .Tag
                     Case "drive"

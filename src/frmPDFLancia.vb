@@ -5,7 +5,6 @@ Public Class frmPDFLancia
     Private Const ERROR_FILE_NOT_FOUND As Long = 2
     Private Const ERROR_PATH_NOT_FOUND As Long = 3
     Private Const ERROR_BAD_FORMAT As Long = 11
-    Private Declare Function FindExecutable Lib "shell32.dll" Alias "FindExecutableA" (ByVal lpFile As String, ByVal lpDirectory As String, ByVal lpResult As String) As Long
 
     Private Sub frmPDFLancia_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Unlike the keynote path, no "\" is inserted here, so AppPath must already end with one.

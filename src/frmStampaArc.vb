@@ -653,7 +653,7 @@ ET_Fine:
             Me.Lab_InStampaArc.Text = "Stampa completa!"
             ' Shows only the drive and the file name: "C:\App\Archivio\Stampa Archivio.RTF"
             ' becomes "C:\ ... \Stampa Archivio.RTF". Clicking the label opens the file.
-            Me.Lab_FileStampaArc.Text = MyLeft(Me.Nomefile, 3) & " ... \" & MyRight(Me.Nomefile, Len(Me.Nomefile) - InStrRev(Me.Nomefile, "\"))
+            Me.Lab_FileStampaArc.Text = MyLeft(Me.Nomefile, 3) & " ... \" & MyRight(Me.Nomefile, Len(Me.Nomefile) - InStrRev(Replace(Me.Nomefile, "/", "\"), "\"))
             .Visible = False
         End With
     End Sub

@@ -478,8 +478,8 @@ Partial Public Class frmStampe
                         ColNumber = ColNumber + 1
                         ANA(ColNumber, RowNumber) = Mid$(miaRiga, P + 1, iP - P - 1)
                         ' Chr(1) marks an embedded line break and is turned back into CRLF.
-                        If InStr(ANA(ColNumber, RowNumber), Chr$(1)) > 0 Then
-                            ANA(ColNumber, RowNumber) = Replace(ANA(ColNumber, RowNumber), Chr$(1), CaC)
+                        If InStr(ANA(ColNumber, RowNumber), Chr(1)) > 0 Then
+                            ANA(ColNumber, RowNumber) = Replace(ANA(ColNumber, RowNumber), Chr(1), CaC)
                         End If
                         P = iP
                     Else

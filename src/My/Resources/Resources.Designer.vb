@@ -459,9 +459,9 @@ Namespace My.Resources
             End Get
         End Property
         
-        Friend ReadOnly Property sts() As System.Drawing.Bitmap
+        Friend ReadOnly Property ralranor() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("sts", resourceCulture)
+                Dim obj As Object = ResourceManager.GetObject("ralranor", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property

@@ -1,0 +1,64 @@
+Imports Mono.Data.Sqlite
+
+''' <summary>
+''' The main window started as a user starts it, with a new archive and a new project in a folder of their
+''' own, opened through the File menu; and a reading of the files on disk that does not go through the program.
+''' </summary>
+Public Class Ambiente
+    Implements IDisposable
+
+    Public ReadOnly Cartella As String = Path.Combine(Path.GetTempPath(), "maintpro-" & Guid.NewGuid().ToString("N"))
+    Public ReadOnly Principale As MDIMaint
+
+    Public Sub New(Optional conArchivio As Boolean = True, Optional conProgetto As Boolean = True)
+        Directory.CreateDirectory(Cartella)
+        File.Delete(AppPath & "MaintPro.ini")
+        Using m As New Modali()
+            Principale = New MDIMaint
+            Principale.Show()
+        End Using
+        If conArchivio Then
+            File.Copy(AppPath & "Archivio/Archivio.mpd", FileArchivio)
+            Using m As New Modali(FileArchivio)
+                Principale.TSMFileArchivio.PerformClick()
+            End Using
+        End If
+        If conProgetto Then
+            Using m As New Modali(FileProgetto)
+                Principale.TSMFileNew.PerformClick()
+            End Using
+        End If
+    End Sub
+
+    Public ReadOnly Property FileArchivio As String
+        Get
+            Return Path.Combine(Cartella, "Archivio.mpd")
+        End Get
+    End Property
+
+    Public ReadOnly Property FileProgetto As String
+        Get
+            Return Path.Combine(Cartella, "Villa.mnp")
+        End Get
+    End Property
+
+    ''' <summary>The rows a query gives on a database file, read with SQLite directly.</summary>
+    Public Shared Function Righe(file As String, sql As String) As DataTable
+        Dim tabella As New DataTable
+        Using conn As New SqliteConnection("Data Source=" & file), da As New SqliteDataAdapter(sql, conn)
+            da.Fill(tabella)
+        End Using
+        Return tabella
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Using m As New Modali()
+            Principale.Close()
+            Principale.Dispose()
+        End Using
+        If aconn IsNot Nothing Then aconn.Close()
+        NomeArchivio = Nothing
+        NomeDataBase = Nothing
+        Directory.Delete(Cartella, True)
+    End Sub
+End Class

@@ -1,0 +1,85 @@
+Imports Mono.Data.Sqlite
+
+''' <summary>
+''' The prints (issue 8): frmStampe writes each section of the maintenance plan as an RTF filled from the
+''' project, and the merged file; frmStampaArc writes the archive listing. Without a key the Stampa menu
+''' stays disabled, so the window is opened as File > Stampa opens it and Avvia le stampe is clicked.
+''' </summary>
+Public Class StampeTest
+
+    ' A building, its client and drafter, one answered registry question, and a plan of one subsystem,
+    ' one component (a requirement, a location, a drawing) and one card with a control, an
+    ' intervention, an anomaly, a diagnosis and a note; the control is tied to the requirement.
+    Private Const Progetto As String =
+        "INSERT OR REPLACE INTO Fabbricati (IDFabbricato, IDOpera, descrizione, citta, prov, via, Topera, Dopera, Studio) VALUES (1, 'Villa', 'Villa Rossi su due piani', 'Roma', 'RM', 'Via Appia 12', 'Residenziale', 'Edificio in linea', 'Studio Verdi');" &
+        "INSERT INTO Persone (IDPersona, cognome, nome, citta) VALUES (1, 'Rossi', 'Mario', 'Roma'), (2, 'Bianchi', 'Anna', 'Tivoli');" &
+        "INSERT INTO Tab_Soggetti (IDSoggetti, IDPersona) VALUES ('comm', 1), ('reda', 2);" &
+        "INSERT INTO Anagrafica (IDFabbricato, IDUnita, IDFabbr, IDPagina, Domanda, Risposta) VALUES (1, 1, 1, 'P_dage', 'Numero di piani', 'Due piani fuori terra');" &
+        "INSERT INTO Subsistemi (IDSubsistema, IDFabbricato, NomeSubsistema, Descrizione, IDInserimento) VALUES (1, 1, 'Strutture portanti', 'Telaio in cemento armato', 1);" &
+        "INSERT INTO Componenti (IDComponente, IDFabbricato, IDSubsistema, NomeComponente, IDModello, Descrizione, usocorretto, IDInserimento) VALUES (1, 1, 1, 'Pilastri', 8, 'Pilastri in calcestruzzo armato', 'Non forare i pilastri', 1);" &
+        "INSERT INTO Des_componenti (PrimaryKey, IDComponente, IDFabbricato, bottone, titolo, Descrizione, prestazioni, livelli_minimi, normativa, pm, mm, mu, classe_req) VALUES " &
+        "(1, '1', 1, 'bot4', 'Resistenza meccanica', 'Portare i carichi di progetto', 'Nessun cedimento', 'Carichi di norma', 'NTC 2018', 1, 1, 1, 1), " &
+        "(2, '1', 1, 'bot2', 'Piano terra', 'Lato nord', NULL, NULL, NULL, 1, 1, 1, 0), (3, '1', 1, 'bot3', 'Tavola S1', 'Carpenteria', NULL, NULL, NULL, 1, 1, 1, 0);" &
+        "INSERT INTO Schede (IDSchede, IDFabbricato, IDComponente, NomeSchede, Descrizione, UsoCorretto, IDInserimento) VALUES (1, 1, 1, 'Pilastro angolare', 'Pilastro in angolo nord', 'Non appoggiare carichi', 1);" &
+        "INSERT INTO Tab_Bottoni (IDTabBot, IDSchede, IDBottoni, titolo, Descrizione, Durata, Periodicita, Utente, Costo, Cadenza) VALUES " &
+        "(1, 1, 'B_cont', 'Controllo fessurazioni', 'Verifica a vista delle fessure', 1, 12, 1, '100', 'Mesi'), " &
+        "(2, 1, 'B_inma', 'Ripristino copriferro', 'Rimozione del calcestruzzo ammalorato', 2, 5, 0, '500', 'Anni'), " &
+        "(3, 1, 'B_anom', 'Fessurazioni', 'Fessure diagonali', NULL, NULL, 0, NULL, NULL), " &
+        "(4, 1, 'B_diag', 'Esame visivo', 'Fessure oltre 2 mm', NULL, NULL, 0, NULL, NULL), " &
+        "(5, 1, 'B_note', 'Nota', 'Pilastro rinforzato nel 2010', NULL, NULL, 0, NULL, NULL);" &
+        "INSERT INTO Tab_Con_RP (IDTabBot, KeyID, fl_stampa) VALUES (1, 1, 1);"
+
+    Private Shared Sub Esegue(nome As String, sql As String)
+        Using conn As New SqliteConnection("Data Source=" & nome), cmd As New SqliteCommand(sql, conn)
+            conn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>Opens frmStampe as File > Stampa does, ticks only the given sections and clicks Avvia le stampe.</summary>
+    Private Shared Function Stampa(amb As Ambiente, ParamArray sezioni() As String) As frmStampe
+        Dim f As New frmStampe With {.MdiParent = amb.Principale}
+        f.Show()
+        f.TSBDisattiva.PerformClick()
+        For Each s In sezioni
+            CType(f.Controls.Find("Ck_" & s, True)(0), CheckBox).Checked = True
+        Next
+        If sezioni.Contains("Costi") Then
+            f.DTP_DI.Value = New Date(2024, 1, 1)
+            f.DTP_DF.Value = New Date(2024, 12, 31)
+        End If
+        f.TSBGo.PerformClick()
+        Return f
+    End Function
+
+    Private Shared Function Rtf(nome As String) As String
+        Dim testo = File.ReadAllText(nome, Text.Encoding.GetEncoding(1252))
+        Assert.StartsWith("{\rtf", testo)
+        Assert.DoesNotMatch("#[A-Z_]+/[^#\s]*#", testo)
+        Return testo
+    End Function
+
+    <Theory>
+    <InlineData("gen", "_gen", "Villa Rossi su due piani|Rossi Mario|Due piani fuori terra|Strutture portanti|Pilastri|Pilastro angolare")>
+    <InlineData("Costi", "_costi", "Pilastro angolare|Controllo fessurazioni|Ripristino copriferro")>
+    <InlineData("si", "_pi", "Strutture portanti|Pilastri|Pilastro angolare|Ripristino copriferro")>
+    <InlineData("sc", "_pc", "Strutture portanti|Pilastri|Pilastro angolare|Controllo fessurazioni")>
+    <InlineData("sp", "_pp", "Resistenza meccanica|Pilastri|Controllo fessurazioni")>
+    <InlineData("mm", "_mm", "Telaio in cemento armato|Pilastri in calcestruzzo armato|Resistenza meccanica|Pilastro in angolo nord|Fessurazioni|Ripristino copriferro")>
+    <InlineData("mu", "_mu", "Telaio in cemento armato|Pilastri in calcestruzzo armato|Pilastro in angolo nord|Controllo fessurazioni")>
+    Public Sub AvviaLeStampe_OgniSezione_ScriveIlSuoRtfConIDatiDelProgetto(sezione As String, suffisso As String, attesi As String)
+        Using amb As New Ambiente(conArchivio:=False)
+            Assert.False(amb.Principale.TSMFilePrint.Enabled)
+            Esegue(amb.FileProgetto, Progetto)
+            Using m As New Modali()
+                Stampa(amb, sezione)
+                Dim testo = Rtf(Path.Combine(amb.Cartella, "Villa" & suffisso & ".RTF"))
+                For Each atteso In attesi.Split("|"c)
+                    Assert.Contains(atteso, testo)
+                Next
+                Assert.Equal("", m.Tutto)
+            End Using
+        End Using
+    End Sub
+
+End Class
