@@ -209,12 +209,12 @@ Partial Public Class Archivio
             'Draw the background and node text for a selected node.
             e.Graphics.FillRectangle(Brushes.LightGreen, e.Bounds)
             'Use TextRenderer to draw text so that it is consistent with other controls.
-            TextRenderer.DrawText(e.Graphics, e.Node.Text, e.Node.NodeFont, e.Bounds, Color.Black, Color.Empty, TextFormatFlags.VerticalCenter)
+            TextRenderer.DrawText(e.Graphics, e.Node.Text, If(e.Node.NodeFont, TVArchivio.Font), e.Bounds, Color.Black, Color.Empty, TextFormatFlags.VerticalCenter)
         Else
             'Draw the background and node text for an unselected node.
             e.Graphics.FillRectangle(System.Drawing.SystemBrushes.Window, e.Bounds)
             'Use TextRenderer to draw text so that it is consistent with other controls.
-            TextRenderer.DrawText(e.Graphics, e.Node.Text, e.Node.NodeFont, e.Bounds, System.Drawing.SystemColors.WindowText, Color.Empty, TextFormatFlags.VerticalCenter)
+            TextRenderer.DrawText(e.Graphics, e.Node.Text, If(e.Node.NodeFont, TVArchivio.Font), e.Bounds, System.Drawing.SystemColors.WindowText, Color.Empty, TextFormatFlags.VerticalCenter)
         End If
 
     End Sub

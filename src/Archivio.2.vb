@@ -127,7 +127,7 @@ Partial Public Class Archivio
         Dim result As Boolean = False
         CompoBS.Filter = "idsubsistema = '" & idSS & "'"
         ' Sorting by insertion order keeps children in the same order as the SQL ORDER BY.
-        CompoBS.Sort = "idinserimento"
+        CompoBS.Sort = "IDInserimento"
         ' This keeps the table's default view filtered the same way as the binding source.
         CompoTable.DefaultView.RowFilter = CompoBS.Filter
         If CompoBS.Count <> 0 Then
@@ -152,7 +152,7 @@ uscita:
     Private Function GetSchedaProgetto(ByRef componode, ByVal idCMP) As Boolean
         Dim result As Boolean = False
         SchedeBS.Filter = "IDComponente = '" & idCMP & "'"
-        SchedeBS.Sort = "idinserimento"
+        SchedeBS.Sort = "IDInserimento"
         SchedeTable.DefaultView.RowFilter = SchedeBS.Filter
         If SchedeBS.Count <> 0 Then
             SchedeBS.MoveFirst()

@@ -182,7 +182,7 @@ Partial Public Class Archivio
 
                 With CompoDesBS
                     .Filter = "bottone = '" & Val_bot & "'"
-                    .Sort = "Titolo"
+                    .Sort = "titolo"
 
                     ' Set a RowFilter for the DataView
                     CompoDesTable.DefaultView.RowFilter = CompoDesBS.Filter

@@ -484,9 +484,9 @@ Partial Public Class Archivio
         End With
 
         With Me.ComboBox3ClReq
-            ' A BindingSource over a Dictionary lists KeyValuePair items, hence the Value and Key
-            ' member names.
-            .DataSource = New BindingSource(MyDictionary, Nothing)
+            ' A BindingSource over the Dictionary's KeyValuePair items, hence the Value and Key
+            ' member names; given as a list, which Mono's BindingSource takes also when empty.
+            .DataSource = New BindingSource(MyDictionary.ToList(), Nothing)
             .DisplayMember = "Value"
             .ValueMember = "Key"
         End With
@@ -522,7 +522,7 @@ Partial Public Class Archivio
         End With
 
         With MyCombo
-            .DataSource = New BindingSource(MyDictionary, Nothing)
+            .DataSource = New BindingSource(MyDictionary.ToList(), Nothing)
             .DisplayMember = "Value"
             .ValueMember = "Key"
         End With

@@ -46,7 +46,7 @@ Partial Public Class Archivio
         ' declined, the tree stays as it was.
         If fl_delpro = True Then
             With TVArchivio
-                .Nodes.Remove(GbNodeArc)
+                GbNodeArc.Remove()
                 .Refresh()
                 .SelectedNode = Nothing
             End With

@@ -109,14 +109,16 @@ Partial Public Class Archivio
     Private id_idmodello As Integer
     Private id_scheda As String
     ''' <summary>
-    ''' All these flags start as False when the form is created.
+    ''' All these flags start as False when the form is created, except flAnRp: the copies link their
+    ''' requirements and anomalies through KeyCtrl, and only the drop from the detail tree turns it
+    ''' off for its own copy (by title), as in Indice.
     ''' </summary>
     Private fl_addsub As Boolean
     Private fl_addcompo As Boolean
     Private fl_addscheda As Boolean
     Private fl_addop As Boolean
     Private fl_delpro As Boolean
-    Private flAnRp As Boolean
+    Private flAnRp As Boolean = True
     Private flCopiaSchedaSingola As Boolean
 
 

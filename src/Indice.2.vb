@@ -96,7 +96,7 @@ Partial Public Class Indice
                     ' The id is quoted into the filter text, so building 7 gives "idfabbricato =
                     ' '7'". The table view gets the same filter so both show the same subsystems.
                     SubsisBS.Filter = "idfabbricato = '" & idopera & "'"
-                    SubsisBS.Sort = "idinserimento"
+                    SubsisBS.Sort = "IDInserimento"
                     SubsisTable.DefaultView.RowFilter = SubsisBS.Filter
                     ' The returned root index tells VisualizzaIndiceProgetto where to hang the
                     ' subsystems. That method walks SubsisBS, so the filter above must be set
@@ -144,7 +144,7 @@ Partial Public Class Indice
                 ' Only subsystems with Vuoto set are shown, and a building with none of them gets
                 ' no node at all.
                 SubsisBS.Filter = "idfabbricato = '" & idopera & "' and Vuoto=true"
-                SubsisBS.Sort = "idinserimento"
+                SubsisBS.Sort = "IDInserimento"
                 SubsisTable.DefaultView.RowFilter = SubsisBS.Filter
                 If SubsisBS.Count <> 0 Then
                     indice = AddNodeI_Progetto(reader.item("IDFabbricato"), reader.item("IDOpera"))
@@ -229,7 +229,7 @@ Partial Public Class Indice
         'Espande l'elenco dei componenti
         Try
             CompoBS.Filter = "idsubsistema = '" & idSS & "'"
-            CompoBS.Sort = "idinserimento"
+            CompoBS.Sort = "IDInserimento"
             CompoTable.DefaultView.RowFilter = CompoBS.Filter
             ' When a subsystem has no components, the function returns False with the filter still
             ' set.
@@ -258,7 +258,7 @@ Partial Public Class Indice
         'Espande l'elenco delle schede
         Try
             SchedeBS.Filter = "IDComponente = '" & idCMP & "'"
-            SchedeBS.Sort = "idinserimento"
+            SchedeBS.Sort = "IDInserimento"
             SchedeTable.DefaultView.RowFilter = SchedeBS.Filter
             If SchedeBS.Count = 0 Then Exit Function
             SchedeBS.MoveFirst()

@@ -376,7 +376,7 @@ continua:
 
             With CompoDesBS
                 .Filter = "bottone = '" & Numbot & "'"
-                .Sort = "Titolo"
+                .Sort = "titolo"
                 ' The For Each below reads DefaultView, not the binding source, so the filter is
                 ' copied onto the view for each section.
                 CompoDesTable.DefaultView.RowFilter = CompoDesBS.Filter

@@ -107,9 +107,10 @@ Partial Public Class Indice
                     End If
                 End If
 
-                ' A copy from the archive of a subsystem or component recreates only the missing
-                ' ancestors; the new child element is added only from this form.
-                If sender <> "Archivio" Then
+                ' A single copy from the archive (Shift) of a subsystem or component recreates only
+                ' the missing ancestors; a multiple copy also brings its children; the new child
+                ' element is added only from this form.
+                If sender <> "Archivio" Or flcopyMul Then
                     If Not flcopyMul Then
                         'inserimento Componente
                         If AddCompo(IdFabb, id_idsubsistema, id_compo) Then
@@ -179,7 +180,7 @@ Partial Public Class Indice
                     MsgBox("Sono stati inseriti già 20 elementi!", MsgBoxStyle.Exclamation, "Attenzione")
                     Exit Sub
                 End If
-                If sender <> "Archivio" Then
+                If sender <> "Archivio" Or flcopyMul Then
                     If Not flcopyMul Then
                         ' Cleared so a new sheet does not inherit the description of an earlier
                         ' copy.

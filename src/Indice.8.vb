@@ -265,7 +265,9 @@ Partial Public Class Indice
         End Select
         If fl_delpro Then
             With TVIndice
-                .Nodes.Remove(GbNodePro)
+                ' Removed through the node itself: under Mono the tree's own collection removes
+                ' only its root nodes.
+                GbNodePro.Remove()
                 .Refresh()
                 .SelectedNode = Nothing
             End With

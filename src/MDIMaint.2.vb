@@ -216,7 +216,7 @@ Partial Public Class MDIMaint
         ' File1
         With TSMFileMenu1
             If MRU_List(1) <> Nothing Then
-                .Text = "1) " + UCase(MRU_List(1))
+                .Text = "1) " + MRU_List(1)
                 .Visible = True
             End If
         End With
@@ -224,7 +224,7 @@ Partial Public Class MDIMaint
         ' File2
         With TSMFileMenu2
             If MRU_List(2) <> Nothing Then
-                .Text = "2) " + UCase(MRU_List(2))
+                .Text = "2) " + MRU_List(2)
                 .Visible = True
             End If
         End With
@@ -232,7 +232,7 @@ Partial Public Class MDIMaint
         ' File3
         With TSMFileMenu3
             If MRU_List(3) <> Nothing Then
-                .Text = "3) " + UCase(MRU_List(3))
+                .Text = "3) " + MRU_List(3)
                 .Visible = True
             End If
         End With
@@ -240,7 +240,7 @@ Partial Public Class MDIMaint
         ' File4
         With TSMFileMenu4
             If MRU_List(4) <> Nothing Then
-                .Text = "4) " + UCase(MRU_List(4))
+                .Text = "4) " + MRU_List(4)
                 .Visible = True
             End If
         End With

@@ -66,7 +66,9 @@ Partial Public Class MDIMaint
 
     Private Sub TSPEmail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSPEmail.Click
         ' Opens the page with whatever program the system associates with .htm files.
-        Process.Start(AppPath + "Resources\maintpro.htm")
+        Dim Pagina As String = AppPath + "Resources" + IO.Path.DirectorySeparatorChar + "maintpro.htm"
+        Dim Apritore As String = Space(600)
+        If FindExecutable(Pagina, "", Apritore) > 32 Then Process.Start(Trim(Replace(Apritore, vbNullChar, " ")), """" & Pagina & """")
     End Sub
 
 #End Region

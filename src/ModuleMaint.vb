@@ -236,6 +236,11 @@ Public Module ModuleMaint
     ''' Taglia, copia, incolla o seleziona tutto nella casella di testo attiva.
     ''' </summary>
     Public Sub GetSelectedText(ByVal ctl As Control, ByVal azione As String)
+        ' Dalla finestra principale si scende alla finestra figlia attiva e al suo controllo attivo.
+        If TypeOf ctl Is MdiClient Then ctl = CType(ctl.Parent, Form).ActiveMdiChild
+        Do While TypeOf ctl Is ContainerControl AndAlso CType(ctl, ContainerControl).ActiveControl IsNot Nothing
+            ctl = CType(ctl, ContainerControl).ActiveControl
+        Loop
         Dim box As TextBoxBase = TryCast(ctl, TextBoxBase)
         If box Is Nothing Then Exit Sub
         Select Case azione
@@ -282,18 +287,16 @@ Public Module ModuleMaint
             cmd.Parameters.AddWithValue("@IDOpera", NomeFile)
             cmd.ExecuteNonQuery()
         End If
+        ' Il progetto aperto lavora sul fabbricato 1 (Anagrafica, Gestione Soggetti, stampe, Gantt).
+        Opera = 1
     End Sub
 
     ''' <summary>
-    ''' Prepara la maschera dei dati generali: se il fabbricato 1 non ha righe nella pagina P_dage
-    ''' dell'unità 1, ne crea una da compilare.
+    ''' Prepara la maschera dei dati generali: l'unità 1 riceve le domande della pagina P_dage, se
+    ''' non le ha già.
     ''' </summary>
     Public Sub RiempiAnagrafica()
-        Dim conta As New OleDb.OleDbCommand("SELECT COUNT(*) FROM Anagrafica WHERE IDFabbricato = 1 AND IDUnita = 1 AND IDPagina = 'P_dage'", pconn)
-        If CInt(conta.ExecuteScalar()) = 0 Then
-            Dim cmd As New OleDb.OleDbCommand("INSERT INTO Anagrafica (IDFabbricato, IDUnita, IDPagina) VALUES (1, 1, 'P_dage')", pconn)
-            cmd.ExecuteNonQuery()
-        End If
+        AggiornaCampi(1, "P_dage")
     End Sub
 
     ''' <summary>
@@ -323,16 +326,80 @@ Public Module ModuleMaint
         Next
     End Sub
 
+    ''' <summary>
+    ''' Se l'unità (fabbricato, terreno, pertinenza, ...) non ha ancora righe nella pagina, le crea
+    ''' copiando le domande modello della pagina (righe con IDFabbricato = 0) sul fabbricato 1 del progetto.
+    ''' Vero se la pagina dell'unità ha righe da mostrare: la finestra rilegge allora l'Anagrafica.
+    ''' </summary>
     Public Function AggiornaCampi(ByVal Unita As Integer, ByVal Pagina As String) As Boolean
-        Throw New NotImplementedException()
+        Return CreaDomande(Unita, Pagina, DBNull.Value)
     End Function
 
+    ''' <summary>
+    ''' Come AggiornaCampi, per l'unità Unita del fabbricato Fabbricato (colonna IDFabbr).
+    ''' </summary>
     Public Function AggiornaCampiUnita(ByVal Unita As Integer, ByVal Pagina As String, ByVal Fabbricato As Integer) As Boolean
-        Throw New NotImplementedException()
+        Return CreaDomande(Unita, Pagina, Fabbricato)
     End Function
 
+    Private Function CreaDomande(ByVal Unita As Integer, ByVal Pagina As String, ByVal Fabbr As Object) As Boolean
+        Dim sql As String = "SELECT COUNT(*) FROM Anagrafica WHERE IDFabbricato <> 0 AND IDUnita = ? AND IDPagina = ?"
+        If Fabbr IsNot DBNull.Value Then sql &= " AND IDFabbr = ?"
+        Dim conta As New OleDb.OleDbCommand(sql, pconn)
+        conta.Parameters.AddWithValue("@IDUnita", Unita)
+        conta.Parameters.AddWithValue("@IDPagina", Pagina)
+        If Fabbr IsNot DBNull.Value Then conta.Parameters.AddWithValue("@IDFabbr", Fabbr)
+        If CInt(conta.ExecuteScalar()) <> 0 Then Return True
+
+        Dim cmd As New OleDb.OleDbCommand("INSERT INTO Anagrafica (IDFabbricato, IDUnita, IDFabbr, IDPagina, Domanda) " &
+                                          "SELECT 1, ?, ?, IDPagina, Domanda FROM Anagrafica WHERE IDFabbricato = 0 AND IDPagina = ? ORDER BY IDTabPagina", pconn)
+        cmd.Parameters.AddWithValue("@IDUnita", Unita)
+        cmd.Parameters.AddWithValue("@IDFabbr", Fabbr)
+        cmd.Parameters.AddWithValue("@IDPagina", Pagina)
+        Return cmd.ExecuteNonQuery() > 0
+    End Function
+
+    ''' <summary>
+    ''' Riempie da capo la tabella Scadenze con i controlli (B_cont) e gli interventi (B_inma) delle schede
+    ''' del progetto: data di inizio (la scadenza, oggi se manca), data di fine (inizio più la durata in
+    ''' giorni), durata e periodo in giorni (periodicità per cadenza; 0 a guasto o quando occorre).
+    ''' </summary>
     Public Sub RiempiScadenze()
-        Throw New NotImplementedException()
+        Dim svuota As New OleDb.OleDbCommand("DELETE FROM Scadenze", pconn)
+        svuota.ExecuteNonQuery()
+
+        Dim da As New OleDb.OleDbDataAdapter("SELECT Schede.NomeSchede, Tab_Bottoni.IDBottoni, Tab_Bottoni.titolo, Tab_Bottoni.Scadenza, " &
+                                             "Tab_Bottoni.Durata, Tab_Bottoni.Periodicita, Tab_Bottoni.Cadenza " &
+                                             "FROM Schede INNER JOIN Tab_Bottoni ON Schede.IDSchede = Tab_Bottoni.IDSchede " &
+                                             "WHERE Tab_Bottoni.IDBottoni = ? OR Tab_Bottoni.IDBottoni = ? " &
+                                             "ORDER BY Schede.NomeSchede, Tab_Bottoni.titolo", pconn)
+        da.SelectCommand.Parameters.AddWithValue("@Controllo", "B_cont")
+        da.SelectCommand.Parameters.AddWithValue("@Intervento", "B_inma")
+        Dim Bottoni As New DataTable
+        da.Fill(Bottoni)
+
+        For Each riga As DataRow In Bottoni.Rows
+            Dim Inizio As Date = Today
+            If "" & riga("Scadenza") <> "" Then Inizio = CDate(riga("Scadenza"))
+            Dim Durata As Integer = Val("" & riga("Durata"))
+            Dim Giorni As Integer = 0
+            Select Case "" & riga("Cadenza")
+                Case "Giorni" : Giorni = 1
+                Case "Settimane" : Giorni = 7
+                Case "Mesi" : Giorni = 30
+                Case "Anni" : Giorni = 365
+            End Select
+
+            Dim cmd As New OleDb.OleDbCommand("INSERT INTO Scadenze (NomeSchede, Controllo, Titolo, DataInizio, DataFine, Durata, Periodo) VALUES (?,?,?,?,?,?,?)", pconn)
+            cmd.Parameters.AddWithValue("@NomeSchede", riga("NomeSchede"))
+            cmd.Parameters.AddWithValue("@Controllo", If(riga("IDBottoni") = "B_cont", "Controllo", "Intervento"))
+            cmd.Parameters.AddWithValue("@Titolo", riga("titolo"))
+            cmd.Parameters.AddWithValue("@DataInizio", Inizio.ToShortDateString)
+            cmd.Parameters.AddWithValue("@DataFine", Inizio.AddDays(Durata).ToShortDateString)
+            cmd.Parameters.AddWithValue("@Durata", Durata)
+            cmd.Parameters.AddWithValue("@Periodo", Val("" & riga("Periodicita")) * Giorni)
+            cmd.ExecuteNonQuery()
+        Next
     End Sub
 
     ''' <summary>

@@ -68,7 +68,9 @@ Public Class frmACRLegge
 
     End Sub
     Private Sub Importa_Elenco()
-        ' Show runs the form's Load event; Hide keeps it off screen right after.
+        ' Show runs the form's Load event; Hide keeps it off screen right after. A Revit import
+        ' that stopped early leaves fl_Keynote set, so it is cleared for the ACR import.
+        fl_Keynote = False
         frmACRLegge_ELE.Show()
         frmACRLegge_ELE.Hide()
         Me.Close()

@@ -239,7 +239,7 @@ Public Class frmCDSLegge
         ' Restricts the shared component table to one subsystem; the next call replaces the
         ' filter. Returns True only if at least one component kept a sheet.
         CompoBS.Filter = "idsubsistema = '" & idSS & "'"
-        CompoBS.Sort = "idinserimento"
+        CompoBS.Sort = "IDInserimento"
         CompoTable.DefaultView.RowFilter = CompoBS.Filter                       'Applico il Filtro
         If CompoBS.Count = 0 Then Exit Function
 
@@ -476,8 +476,9 @@ errdb:
 
 
     ''' <summary>
-    ''' Returns the value from the first line of NomeInputCDS that contains "[PathFile]", trimmed
-    ''' and upper-cased. Returns "" for an empty key or when no line matches.
+    ''' Returns the value from the first line of NomeInputCDS that contains "[PathFile]", trimmed,
+    ''' with its case kept because the file and folder names are used as paths. Returns "" for an
+    ''' empty key or when no line matches.
     ''' </summary>
     Public Function LeggeFile(ByVal PathFile As String) As String
         LeggeFile = ""
@@ -491,7 +492,7 @@ errdb:
                 linea = LineInput(appoggio)
                 Dim a As String = "[" & PathFile & "]"
                 If InStr(linea, a) > 0 Then
-                    linea = UCase(Trim(Estrae_Stringa(linea, "[" & PathFile & "]", vbCrLf)))
+                    linea = Trim(Estrae_Stringa(linea, "[" & PathFile & "]", vbCrLf))
                     LeggeFile = linea
                     Exit Do
                 End If

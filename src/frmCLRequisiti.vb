@@ -106,9 +106,9 @@ Public Class frmCLRequisiti
     Private Sub TSButtonDel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TSButtonDel.Click
         With DGViewCLReq
             If .CurrentRow IsNot Nothing Then
-                ' Removing a bound grid row marks its DataRow deleted, and the delete reaches the
-                ' database only on the next save.
-                .Rows.Remove(.CurrentRow)
+                ' Removing the current row of the binding source marks its DataRow deleted, and the
+                ' delete reaches the database only on the next save.
+                CLRequisitiBS.RemoveCurrent()
             End If
         End With
     End Sub

@@ -89,8 +89,8 @@ Public Class frmControlli
 
     Private Sub TSButtonDel_Click(sender As Object, e As EventArgs) Handles TSButtonDel.Click
         With Me.DGViewControlli
-            ' Removing a bound row marks it deleted, so the delete is sent on save.
-            If .CurrentRow IsNot Nothing Then .Rows.Remove(.CurrentRow)
+            ' Removing the binding source's current row marks it deleted, so the delete is sent on save.
+            If .CurrentRow IsNot Nothing Then Me.ControlliBS.RemoveCurrent()
         End With
     End Sub
     Private Sub TSButtonEsci_Click(sender As Object, e As EventArgs) Handles TSButtonEsci.Click

@@ -91,7 +91,7 @@ Public Class frmDitte
         With DGViewDitte
             ' The removed row stays in DitteTable as deleted and reaches the database only on the
             ' next update.
-            If .CurrentRow IsNot Nothing Then .Rows.Remove(.CurrentRow)
+            If .CurrentRow IsNot Nothing Then DitteBS.RemoveCurrent()
         End With
     End Sub
 

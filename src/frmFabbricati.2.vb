@@ -75,6 +75,13 @@ Partial Public Class frmFabbricati
     End Sub
 
     Private Sub ApriBindingSource()
+        ' Le modifiche non ancora salvate andrebbero perse nella nuova lettura.
+        If FabbriBS IsNot Nothing Then
+            FabbriBS.EndEdit()
+            FabbriDA.Update(FabbriTable)
+            AnagraficaBS.EndEdit()
+            AnagraficaDA.Update(AnagraficaTable)
+        End If
         Dim sql As String = "select * FROM Fabbricati"
         ' Registry rows with IDFabbricato 0 are never loaded, so no filter can show them.
         Dim sqlA As String = "select * FROM Anagrafica WHERE IDFabbricato <> 0"
@@ -85,13 +92,14 @@ Partial Public Class frmFabbricati
         FabbriTable = New DataTable
         ' Fill opens MyConn if it is closed and leaves it in the state it found it.
         FabbriDA.Fill(FabbriTable)
-        FabbriBS = New BindingSource
+        ' The controls stay bound to the same binding sources, which show the new tables.
+        If FabbriBS Is Nothing Then FabbriBS = New BindingSource
         FabbriBS.DataSource = FabbriTable
         AnagraficaDA = New OleDb.OleDbDataAdapter(sqlA, MyConn)
         AnagraficaCB = New OleDb.OleDbCommandBuilder(AnagraficaDA)
         AnagraficaTable = New DataTable
         AnagraficaDA.Fill(AnagraficaTable)
-        AnagraficaBS = New BindingSource
+        If AnagraficaBS Is Nothing Then AnagraficaBS = New BindingSource
         AnagraficaBS.DataSource = AnagraficaTable
     End Sub
 

@@ -55,7 +55,7 @@ Partial Public Class frmFabbricati
                 ' 'P_dage' ".
                 AggiornaAnagrafica("IDUnita = '" & unita & "' and IDPagina = '" & my_pagina & "' ")
                 ' disegna datagriedview
-                DGViewFab.DataSource = ""
+                DGViewFab.DataSource = Nothing
                 DisegnaDataGrid(DGViewFab)
 
             Case "TabPage2"  '"Dati Immobile"
@@ -130,7 +130,7 @@ Partial Public Class frmFabbricati
                     .SelectedItem = 1
                 End With
                 ' disegna datagriedview
-                DGVFab.DataSource = ""
+                DGVFab.DataSource = Nothing
                 DisegnaDataGrid(DGVFab)
 
             Case "TabPage4"  'Terreni 
@@ -143,9 +143,9 @@ Partial Public Class frmFabbricati
                 TBParTer.DataBindings.Add("Text", FabbriBS, "t_partita", True, DataSourceUpdateMode.OnPropertyChanged)
                 TBSezTer.DataBindings.Add("Text", FabbriBS, "t_censuaria", True, DataSourceUpdateMode.OnPropertyChanged)
                 NumericUpDownTer.DataBindings.Add("Text", FabbriBS, "numterreni", True, DataSourceUpdateMode.OnPropertyChanged)
-                ' The handler is called directly so the plot grid is drawn on tab entry. If
-                ' CBTerreno is still empty, Val of its text gives unita 0.
-                CBTerreno_SelectedIndexChanged(CBTerreno, New System.EventArgs())
+                ' The count handler is called directly so the plots get their question rows and
+                ' the grid of the first plot is drawn on tab entry.
+                NumericUpDownTer_ValueChanged(NumericUpDownTer, New System.EventArgs())
 
             Case "TabPage5"  'unita immobiliari
                 my_pagina = "P_uimm"
@@ -160,28 +160,28 @@ Partial Public Class frmFabbricati
                 my_pagina = "P_cons"
                 unita = 1
                 ' applico i campi in modalita "Filtro"
-                Call ModuleMaint.AggiornaCampi(unita, my_pagina)
+                If ModuleMaint.AggiornaCampi(unita, my_pagina) Then ApriBindingSource()
                 AggiornaAnagrafica("IDUnita = '" & unita & "' and IDPagina = '" & my_pagina & "' ")
                 ' disegna datagriedview
-                DGVConsistenza.DataSource = ""
+                DGVConsistenza.DataSource = Nothing
                 DisegnaDataGrid(DGVConsistenza)
 
             Case "TabPage7"  'Pertinenza 
                 my_pagina = "P_pert"
                 unita = 1
                 NumericUpDownPer.DataBindings.Add("Text", FabbriBS, "numpertin", True, DataSourceUpdateMode.OnPropertyChanged)
-                ' The handler is called directly to draw the appurtenance grid on entry, as for
-                ' plots.
-                CBPer_SelectedIndexChanged(CBPer, New System.EventArgs())
+                ' The count handler is called directly to create the rows and draw the
+                ' appurtenance grid on entry, as for plots.
+                NumericUpDownPer_ValueChanged(NumericUpDownPer, New System.EventArgs())
 
             Case "TabPage8"  'Localizzazione 
                 my_pagina = "P_loca"
                 unita = 1
                 ' applico i campi in modalita "Filtro"
-                Call ModuleMaint.AggiornaCampi(unita, my_pagina)
+                If ModuleMaint.AggiornaCampi(unita, my_pagina) Then ApriBindingSource()
                 AggiornaAnagrafica("IDUnita = '" & unita & "' and IDPagina = '" & my_pagina & "' ")
                 ' disegna datagriedview
-                DGVLocalizzazione.DataSource = ""
+                DGVLocalizzazione.DataSource = Nothing
                 DisegnaDataGrid(DGVLocalizzazione)
 
         End Select
@@ -319,7 +319,7 @@ Partial Public Class frmFabbricati
         unita = Val(ComboBoxFab.Text)
         AggiornaAnagrafica("IDUnita = '" & unita & "' and IDPagina = '" & my_pagina & "' ")
         ' disegna datagriedview
-        DGViewFab.DataSource = ""
+        DGViewFab.DataSource = Nothing
         DisegnaDataGrid(DGViewFab)
     End Sub
     Private Sub Apri_UnitaMax(ByVal mysqlunita As String)
@@ -364,7 +364,7 @@ Partial Public Class frmFabbricati
         unita = Val(CBUni.Text)
         AggiornaAnagrafica("IDUnita = '" & unita & "' and IDPagina = '" & my_pagina & "' and IDFabbr = '" & Num_Fabbr & "' ")
         ' risolve il problema sulla visualizzazione di quesiti che non devono essere visibili sulla CBIUnita
-        DGVFab.DataSource = ""
+        DGVFab.DataSource = Nothing
         DisegnaDataGrid(DGVFab)
     End Sub
     Private Sub NumericUpDownUni_ValueChanged(sender As Object, e As EventArgs) Handles NumericUpDownUni.ValueChanged
@@ -388,7 +388,7 @@ Partial Public Class frmFabbricati
         unita = Val(CBUni.Text)
         AggiornaAnagrafica("IDUnita = '" & unita & "' and IDPagina = '" & my_pagina & "' and IDFabbr = '" & Num_Fabbr & "' ")
         ' disegna datagriedview
-        DGVFab.DataSource = ""
+        DGVFab.DataSource = Nothing
         DisegnaDataGrid(DGVFab)
     End Sub
     Private Sub TabControlFab_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControlFab.SelectedIndexChanged
@@ -420,7 +420,7 @@ Partial Public Class frmFabbricati
         unita = Val(CBTerreno.Text)
         AggiornaAnagrafica("IDUnita = '" & unita & "' and IDPagina = '" & my_pagina & "'")
         ' disegna datagriedview
-        DGVTerreno.DataSource = ""
+        DGVTerreno.DataSource = Nothing
         DisegnaDataGrid(DGVTerreno)
     End Sub
     Private Sub NumericUpDownTer_ValueChanged(sender As Object, e As EventArgs) Handles NumericUpDownTer.ValueChanged
@@ -450,7 +450,7 @@ Partial Public Class frmFabbricati
         unita = Val(CBPer.Text)
         AggiornaAnagrafica("IDUnita = '" & unita & "' and IDPagina = '" & my_pagina & "'")
         ' disegna datagriedview
-        DGVPertinenza.DataSource = ""
+        DGVPertinenza.DataSource = Nothing
         DisegnaDataGrid(DGVPertinenza)
     End Sub
     Private Sub NumericUpDownPer_ValueChanged(sender As Object, e As EventArgs) Handles NumericUpDownPer.ValueChanged
@@ -549,7 +549,7 @@ Partial Public Class frmFabbricati
         unita = Val(CBUnita.Text)
         AggiornaAnagrafica("IDUnita = '" & unita & "' and IDPagina = '" & my_pagina & "' and IDFabbr = '" & Num_Fabbr & "'")
         ' disegna datagriedview
-        DGVUnita.DataSource = ""
+        DGVUnita.DataSource = Nothing
         DisegnaDataGrid(DGVUnita)
     End Sub
     Private Sub AggiornaDataBase()

@@ -11,7 +11,7 @@ Partial Public Class frmFabbricati
         ' The new row is written straight to the database, bypassing AnagraficaTable, so the
         ' binding source is reopened to bring it into the grid.
         ApriBindingSource()
-        DGViewFab.DataSource = ""
+        DGViewFab.DataSource = Nothing
 
         Dim mytab As String = TabControlFab.SelectedTab.Name
         Select Case mytab
@@ -101,7 +101,7 @@ Partial Public Class frmFabbricati
                 DelAnagrafica(id)
                 ApriBindingSource()
                 AggiornaAnagrafica("IDUnita = '" & unita & "' and IDPagina = '" & my_pagina & "' ")
-                DGViewFab.DataSource = ""
+                DGViewFab.DataSource = Nothing
                 DisegnaDataGrid(DGViewFab)
             Case "TabPage2"
             Case "TabPage3"
@@ -114,7 +114,7 @@ Partial Public Class frmFabbricati
                 DelAnagrafica(id)
                 ApriBindingSource()
                 AggiornaAnagrafica("IDUnita = '" & unita & "' and IDPagina = '" & my_pagina & "' and IDFabbr = '" & Val(CBFab.Text) & "' ")
-                DGViewFab.DataSource = ""
+                DGViewFab.DataSource = Nothing
                 DisegnaDataGrid(DGVFab)
             Case "TabPage4"
                 With DGVTerreno
@@ -126,7 +126,7 @@ Partial Public Class frmFabbricati
                 DelAnagrafica(id)
                 ApriBindingSource()
                 AggiornaAnagrafica("IDUnita = '" & unita & "' and IDPagina = '" & my_pagina & "' ")
-                DGViewFab.DataSource = ""
+                DGViewFab.DataSource = Nothing
                 DisegnaDataGrid(DGVTerreno)
             Case "TabPage5"
                 With DGVUnita
@@ -138,7 +138,7 @@ Partial Public Class frmFabbricati
                 DelAnagrafica(id)
                 ApriBindingSource()
                 AggiornaAnagrafica("IDUnita = '" & unita & "' and IDPagina = '" & my_pagina & "' and IDFabbr = '" & Val(CBFabUnita.Text) & "' ")
-                DGViewFab.DataSource = ""
+                DGViewFab.DataSource = Nothing
                 DisegnaDataGrid(DGVUnita)
             Case "TabPage6"
                 With DGVConsistenza
@@ -150,7 +150,7 @@ Partial Public Class frmFabbricati
                 DelAnagrafica(id)
                 ApriBindingSource()
                 AggiornaAnagrafica("IDUnita = '" & unita & "' and IDPagina = '" & my_pagina & "' ")
-                DGViewFab.DataSource = ""
+                DGViewFab.DataSource = Nothing
                 DisegnaDataGrid(DGVConsistenza)
             Case "TabPage7"
                 With DGVPertinenza
@@ -162,7 +162,7 @@ Partial Public Class frmFabbricati
                 DelAnagrafica(id)
                 ApriBindingSource()
                 AggiornaAnagrafica("IDUnita = '" & unita & "' and IDPagina = '" & my_pagina & "' ")
-                DGViewFab.DataSource = ""
+                DGViewFab.DataSource = Nothing
                 DisegnaDataGrid(DGVPertinenza)
             Case "TabPage8"
                 With DGVLocalizzazione
@@ -174,7 +174,7 @@ Partial Public Class frmFabbricati
                 DelAnagrafica(id)
                 ApriBindingSource()
                 AggiornaAnagrafica("IDUnita = '" & unita & "' and IDPagina = '" & my_pagina & "' ")
-                DGViewFab.DataSource = ""
+                DGViewFab.DataSource = Nothing
                 DisegnaDataGrid(DGVLocalizzazione)
         End Select
     End Sub

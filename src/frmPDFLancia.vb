@@ -8,7 +8,7 @@ Public Class frmPDFLancia
 
     Private Sub frmPDFLancia_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Unlike the keynote path, no "\" is inserted here, so AppPath must already end with one.
-        Dim filepdf As String = AppPath & "template\" & "maintpro.pdf"
+        Dim filepdf As String = AppPath & "template" & IO.Path.DirectorySeparatorChar & "maintpro.pdf"
         Call LanciaEseguibileAssociato(filepdf)
     End Sub
     Private Function LanciaEseguibileAssociato(ByVal Nomefile) As Boolean

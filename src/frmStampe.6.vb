@@ -302,7 +302,7 @@ Partial Public Class frmStampe
         End While
         rLoc.Close()
         'Scrivo il costo totale annuo manutenzione
-        Dim costoPulito As String = MyLeft(CostoMan.ToString, InStr(CostoMan.ToString, ",", CompareMethod.Binary) + 2)
+        Dim costoPulito As String = CostoMan.ToString("N2")
 
         Cerca2 = "INSERT INTO Stampa_Costi ([DataIn],[DataFin],[CostoTotale]) VALUES (?,?,?)"
 

@@ -158,10 +158,32 @@ Namespace Global.System.Data.OleDb
                 If v Is Nothing Then v = DBNull.Value
                 ' Jet writes a date into a Text column as the short date text of the locale.
                 If TypeOf v Is Date Then v = CStr(v)
-                cmd.Parameters.AddWithValue("@p" & i, v)
+                cmd.Parameters.AddWithValue("@p" & i, SenzaNul(v))
             Next
             Return esterno
         End Function
+
+        ''' <summary>
+        ''' Jet's Memo holds any character (the program keeps pictures in it as text), but SQLite gives a
+        ''' text back only up to its first NUL: a NUL is stored as U+FFFF, a code no text uses, and the
+        ''' reader and the adapter's Fill turn it back (ConNul).
+        ''' </summary>
+        Friend Shared Function SenzaNul(ByVal v As Object) As Object
+            If TypeOf v Is String Then Return CStr(v).Replace(ChrW(0), ChrW(&HFFFF))
+            Return v
+        End Function
+
+        Friend Shared Function ConNul(ByVal v As Object) As Object
+            If TypeOf v Is String Then Return CStr(v).Replace(ChrW(&HFFFF), ChrW(0))
+            Return v
+        End Function
+
+        Friend Shared Sub SenzaNulNeiParametri(ByVal sender As Object, ByVal e As Common.RowUpdatingEventArgs)
+            If e.Command Is Nothing Then Exit Sub
+            For Each p As IDataParameter In e.Command.Parameters
+                p.Value = SenzaNul(p.Value)
+            Next
+        End Sub
 
         Private Function Crea() As SqliteCommand
             Dim cmd As New SqliteCommand(Connection.Interno)
@@ -336,13 +358,13 @@ Namespace Global.System.Data.OleDb
 
         Default Public Overrides ReadOnly Property Item(ByVal name As String) As Object
             Get
-                Return Interno(name)
+                Return OleDbCommand.ConNul(Interno(name))
             End Get
         End Property
 
         Default Public Overrides ReadOnly Property Item(ByVal ordinal As Integer) As Object
             Get
-                Return Interno(ordinal)
+                Return OleDbCommand.ConNul(Interno(ordinal))
             End Get
         End Property
 
@@ -389,7 +411,7 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Public Overrides Function GetValue(ByVal ordinal As Integer) As Object
-            Return Interno.GetValue(ordinal)
+            Return OleDbCommand.ConNul(Interno.GetValue(ordinal))
         End Function
 
         Public Overrides Function GetValues(ByVal values() As Object) As Integer
@@ -461,7 +483,7 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Public Overrides Function GetString(ByVal ordinal As Integer) As String
-            Return Interno.GetString(ordinal)
+            Return CStr(OleDbCommand.ConNul(Interno.GetString(ordinal)))
         End Function
 
         Public Overrides Function GetEnumerator() As IEnumerator
@@ -493,7 +515,18 @@ Namespace Global.System.Data.OleDb
 
         Public Function Fill(ByVal dataTable As DataTable) As Integer
             PreparaSelect()
-            Return Interno.Fill(dataTable)
+            Dim n As Integer = Interno.Fill(dataTable)
+            For Each riga As DataRow In dataTable.Rows
+                If riga.RowState = DataRowState.Deleted Then Continue For
+                For Each colonna As DataColumn In dataTable.Columns
+                    If TypeOf riga(colonna) Is String AndAlso CStr(riga(colonna)).Contains(ChrW(&HFFFF)) Then
+                        Dim invariata As Boolean = riga.RowState = DataRowState.Unchanged
+                        riga(colonna) = OleDbCommand.ConNul(riga(colonna))
+                        If invariata Then riga.AcceptChanges()
+                    End If
+                Next
+            Next
+            Return n
         End Function
 
         Public Function Update(ByVal dataTable As DataTable) As Integer
@@ -519,7 +552,9 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         Public Sub New(ByVal adapter As OleDbDataAdapter)
-            Interno = New SqliteCommandBuilder(adapter.Interno)
+            If adapter IsNot Nothing Then Interno = New SqliteCommandBuilder(adapter.Interno)
+            ' After the builder's own handler, which gives the command its values.
+            If adapter IsNot Nothing Then AddHandler adapter.Interno.RowUpdating, AddressOf OleDbCommand.SenzaNulNeiParametri
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose

@@ -49,6 +49,10 @@ CREATE TABLE Modelli (
 
 CREATE TABLE Bottoni (IDBottoni TEXT PRIMARY KEY, NomeBottoni TEXT, TipoModello TEXT);
 
+-- Print work table of Stampa Archivio (frmStampaArc empties it before it creates it when missing)
+
+CREATE TABLE Stampa_Archivio (NSub TEXT, DSub MEMO, NComp TEXT, DComp MEMO, NSche TEXT, DSche MEMO);
+
 -- Seed rows
 
 INSERT INTO Bottoni (IDBottoni, NomeBottoni) VALUES

@@ -138,3 +138,35 @@ INSERT INTO Tab_CL_Requisiti (ID_Req, Descrizione, ClEsigenza) VALUES (1, 'Requi
 -- One unit for each building number the form's counter allows (1 to 100).
 WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 100)
 INSERT INTO Tab_Unita (IDNumfabbr, Numunita) SELECT i, 1 FROM n;
+
+-- The model questions of the building registry, one set a page (IDFabbricato 0: the form never shows
+-- them); AggiornaCampi copies them for each building, unit, plot or appurtenance.
+INSERT INTO Anagrafica (IDFabbricato, IDUnita, IDPagina, Domanda) VALUES
+  (0, 0, 'P_dage', 'Denominazione del fabbricato'),
+  (0, 0, 'P_dage', 'Destinazione d''uso'),
+  (0, 0, 'P_dage', 'Numero di piani fuori terra'),
+  (0, 0, 'P_dage', 'Numero di piani interrati'),
+  (0, 0, 'P_dage', 'Tipologia strutturale'),
+  (0, 0, 'P_immo', 'Foglio'),
+  (0, 0, 'P_immo', 'Particella'),
+  (0, 0, 'P_immo', 'Subalterno'),
+  (0, 0, 'P_immo', 'Categoria catastale'),
+  (0, 0, 'P_immo', 'Rendita catastale'),
+  (0, 0, 'P_terr', 'Foglio'),
+  (0, 0, 'P_terr', 'Particella'),
+  (0, 0, 'P_terr', 'Qualità'),
+  (0, 0, 'P_terr', 'Superficie (mq)'),
+  (0, 0, 'P_uimm', 'Destinazione d''uso'),
+  (0, 0, 'P_uimm', 'Piano'),
+  (0, 0, 'P_uimm', 'Superficie utile (mq)'),
+  (0, 0, 'P_uimm', 'Numero di vani'),
+  (0, 0, 'P_cons', 'Superficie coperta (mq)'),
+  (0, 0, 'P_cons', 'Superficie lorda complessiva (mq)'),
+  (0, 0, 'P_cons', 'Volume (mc)'),
+  (0, 0, 'P_cons', 'Altezza massima (m)'),
+  (0, 0, 'P_pert', 'Tipologia della pertinenza'),
+  (0, 0, 'P_pert', 'Superficie (mq)'),
+  (0, 0, 'P_pert', 'Ubicazione'),
+  (0, 0, 'P_loca', 'Zona urbanistica'),
+  (0, 0, 'P_loca', 'Vincoli'),
+  (0, 0, 'P_loca', 'Accessibilità');

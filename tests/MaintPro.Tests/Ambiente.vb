@@ -14,9 +14,13 @@ Public Class Ambiente
         Directory.CreateDirectory(Cartella)
         File.Delete(AppPath & "MaintPro.ini")
         Using m As New Modali()
-            Principale = New MDIMaint
+            ' The default instance, as the program's start form is: the windows reach it by the name MDIMaint.
+            Principale = Global.MaintPro.My.MyProject.Forms.MDIMaint
             Principale.Show()
         End Using
+        ' Under the test host Command() holds the host's own arguments, which the start takes for a CDS file:
+        ' the print flag that run leaves is put back as a start with no file leaves it.
+        flstampa_CDS = False
         If conArchivio Then
             File.Copy(AppPath & "Archivio/Archivio.mpd", FileArchivio)
             Using m As New Modali(FileArchivio)

@@ -10,7 +10,10 @@ Public Class Modali
     Implements IDisposable
 
     Public ReadOnly Testi As New List(Of String)
-    ''' <summary>What to answer, in order: a DialogResult, or a String typed into the box. OK when empty.</summary>
+    ''' <summary>
+    ''' What to answer, in order: a DialogResult, a String typed into the box, or an Action(Of Form) that does
+    ''' what the user does in the window (it runs inside the timer tick). OK when empty.
+    ''' </summary>
     Public ReadOnly Risposte As New Queue(Of Object)
     Private WithEvents Orologio As New Timer With {.Interval = 30}
 
@@ -39,6 +42,10 @@ Public Class Modali
             Next
             Testi.Add(testo)
             Dim risposta As Object = If(Risposte.Count > 0, Risposte.Dequeue(), DialogResult.OK)
+            If TypeOf risposta Is Action(Of Form) Then
+                CType(risposta, Action(Of Form))(f)
+                Continue For
+            End If
             If TypeOf risposta Is String Then
                 ' The first box one can type into (a file dialog's file-type list comes before its name box).
                 Caselle(f).First(Function(c) Not (TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDownList)).Text = risposta
