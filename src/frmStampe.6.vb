@@ -119,9 +119,8 @@ Partial Public Class frmStampe
 
                                 If rLoc4.Item("Scadenza").ToString = Nothing Then
                                     ' With no due date on the row, the end of the cost period is
-                                    ' used. The formatted text is converted back to a Date on
-                                    ' assignment.
-                                    ScadenzaValore = CostiDataFin.ToString("dd-MM-yyyy")
+                                    ' used.
+                                    ScadenzaValore = CostiDataFin.Date
                                 Else
                                     ScadenzaValore = rLoc4.Item("Scadenza")
                                 End If
@@ -237,7 +236,7 @@ Partial Public Class frmStampe
                                 End Select
 
                                 If rLoc5.Item("Scadenza").ToString = Nothing Then
-                                    ScadenzaValore = CostiDataFin.ToString("dd-MM-yyyy")
+                                    ScadenzaValore = CostiDataFin.Date
                                 Else
                                     ScadenzaValore = rLoc5.Item("Scadenza")
                                 End If

@@ -96,7 +96,7 @@ Public Class ProgettoTest
     End Sub
 
     Private Shared Sub Solleva(c As Control, metodo As String, e As EventArgs)
-        GetType(Control).GetMethod(metodo, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
+        c.GetType().GetMethod(metodo, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
     End Sub
 
     <Fact>
@@ -192,7 +192,6 @@ Public Class ProgettoTest
             For Each r As DataRow In Ambiente.Righe(amb.FileProgetto, "SELECT * FROM Scadenze").Rows
                 Console.WriteLine(String.Join("|", r.ItemArray))
             Next
-            amb.Principale.TSMProGantt.PerformClick()
         End Using
     End Sub
 
@@ -216,6 +215,27 @@ Public Class ProgettoTest
             End Using
             Modali.Attende(Function() Not Application.OpenForms.OfType(Of frmGantt)().Any())
             Console.WriteLine("aperte " & Application.OpenForms.OfType(Of frmGantt)().Count())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Soggetti_Esplora2()
+        Using amb As New Ambiente()
+            Esegue(amb.FileProgetto, "INSERT INTO Persone (IDPersona, cognome, nome) VALUES (1, 'Rossi', 'Mario'), (2, 'Bianchi', 'Anna')")
+            amb.Principale.TSMArchiviSoggetti.PerformClick()
+            Dim f = Figlia(Of frmTABSoggetti)(amb)
+            Dim bs = CType(GetType(frmTABSoggetti).GetField("SoggettiBS", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), BindingSource)
+            Console.WriteLine("pos " & bs.Position & " count " & bs.Count & " " & f.TBCognome.Text)
+            f.TSBAdd.PerformClick()
+            Console.WriteLine("pos " & bs.Position & " count " & bs.Count & " " & f.TBCognome.Text)
+            f.TBCognome.Text = "Verdi"
+            Console.WriteLine("pos " & bs.Position & " count " & bs.Count & " " & f.TBCognome.Text)
+            f.TBNome.Text = "Luca"
+            Console.WriteLine("pos " & bs.Position & " count " & bs.Count & " " & f.TBCognome.Text)
+            f.TSBEsci.PerformClick()
+            For Each r As DataRow In Ambiente.Righe(amb.FileProgetto, "SELECT IDPersona, cognome, nome FROM Persone").Rows
+                Console.WriteLine(String.Join("|", r.ItemArray))
+            Next
         End Using
     End Sub
 

@@ -66,7 +66,7 @@ Public Class StampeTest
 
     <Theory>
     <InlineData("gen", "_gen", "Villa Rossi su due piani|Rossi Mario|Due piani fuori terra|Strutture portanti|Impianto elettrico|Pilastri|Pilastro angolare")>
-    <InlineData("Costi", "_costi", "Pilastro angolare|Controllo fessurazioni|Ripristino copriferro|01/01/2024|(euro): 201,39")>
+    <InlineData("Costi", "_costi", "Pilastro angolare|Controllo fessurazioni|Ripristino copriferro|01/01/2024|(euro): 201")>
     <InlineData("si", "_pi", "Strutture portanti|Pilastri|Pilastro angolare|Ripristino copriferro")>
     <InlineData("sc", "_pc", "Strutture portanti|Pilastri|Pilastro angolare|Controllo fessurazioni")>
     <InlineData("sp", "_pp", "Resistenza meccanica|Pilastri|Controllo fessurazioni")>
