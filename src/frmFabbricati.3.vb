@@ -557,6 +557,8 @@ Partial Public Class frmFabbricati
         ' registro query database
         ' perform current changes using current data method
         Me.Validate() ' notifico le bind source dei cambiamenti
+        ' Under Mono Validate does not commit the grid cell being edited, so the grid commits it.
+        If TypeOf ActiveControl Is IDataGridViewEditingControl Then CType(ActiveControl, IDataGridViewEditingControl).EditingControlDataGridView.EndEdit()
         ' NB Nella editabilità dei file aggiunriga, primo id lo faccio aggiornare progressivamente nella cardinalità della tabella: da cancellare
         ' infatti un record che è stato creato e poi cancellato lascerebbe un buco.
         ' questa opzione, qualora necessario, va sfruttata nella creazione della reportistica

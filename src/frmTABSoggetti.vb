@@ -259,8 +259,10 @@ Public Class frmTABSoggetti
 
 
         Try
-            ' The new row is appended at the end and becomes the current position.
+            ' The new row is appended at the end and becomes the current position (Mono's
+            ' AddNew leaves the position where it was, so MoveLast goes to the new row).
             SoggettiBS.AddNew()
+            SoggettiBS.MoveLast()
             LabelSoggetto.Text = "Soggetto n° " & SoggettiBS.Position.ToString + 1
         Catch
         End Try

@@ -150,6 +150,7 @@ Public Class ProgettoTest
             Esegue(altro, "INSERT INTO Persone (cognome, nome, citta) VALUES ('Neri', 'Paolo', 'Trento'), ('Gialli', 'Sara', 'Rovereto')")
             amb.Principale.TSMArchiviSoggetti.PerformClick()
             Dim f = Figlia(Of frmTABSoggetti)(amb)
+            Console.WriteLine("form " & f.Size.ToString & " tlp " & f.TLPSoggetti.Size.ToString & " cognome " & f.TBCognome.Bounds.ToString & " cols " & String.Join(",", f.TLPSoggetti.GetColumnWidths()))
             f.TBCognome.Text = "Rossi"
             f.TBNome.Text = "Mario"
             f.TBCitta.Text = "Trento"
@@ -215,6 +216,8 @@ Public Class ProgettoTest
             End Using
             Modali.Attende(Function() Not Application.OpenForms.OfType(Of frmGantt)().Any())
             Console.WriteLine("aperte " & Application.OpenForms.OfType(Of frmGantt)().Count())
+            Dim g = Application.OpenForms.OfType(Of frmGantt)().FirstOrDefault()
+            If g IsNot Nothing Then Console.WriteLine("visibile " & g.Visible & " disposed " & g.IsDisposed & " " & g.Bounds.ToString)
         End Using
     End Sub
 
@@ -235,6 +238,83 @@ Public Class ProgettoTest
             f.TSBEsci.PerformClick()
             For Each r As DataRow In Ambiente.Righe(amb.FileProgetto, "SELECT IDPersona, cognome, nome FROM Persone").Rows
                 Console.WriteLine(String.Join("|", r.ItemArray))
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Fabbricati_Esplora3()
+        Using amb As New Ambiente()
+            amb.Principale.TSMAnagraficaFabbricati.PerformClick()
+            Dim f = Figlia(Of frmFabbricati)(amb)
+            Using m As New Modali()
+                f.DGViewFab.Rows(0).Cells("Risposta").Value = "A"
+                f.NumTotale.Value = 2
+                f.NumTotale.Value = 1
+                f.NumTotale.Value = 2
+                f.NumTotale.Value = 3
+                f.ComboBoxFab.SelectedIndex = 2
+                f.DGViewFab.Rows(0).Cells("Risposta").Value = "C"
+                f.NumTotale.Value = 2
+                Console.WriteLine("msg: " & m.Tutto)
+                f.ComboBoxFab.SelectedIndex = 1
+                Console.WriteLine("griglia: " & f.DGViewFab.Rows.Count)
+                f.DGViewFab.Rows(2).Selected = True
+                f.TSButtonDel.PerformClick()
+                Console.WriteLine("griglia dopo del: " & f.DGViewFab.Rows.Count)
+                f.Close()
+                Console.WriteLine("msg: " & m.Tutto)
+            End Using
+            For Each r As DataRow In Ambiente.Righe(amb.FileProgetto, "SELECT IDUnita, COUNT(*), group_concat(Risposta) FROM Anagrafica WHERE IDPagina = 'P_dage' GROUP BY IDUnita").Rows
+                Console.WriteLine(String.Join("|", r.ItemArray))
+            Next
+            For Each r As DataRow In Ambiente.Righe(amb.FileProgetto, "SELECT IDFabbricato, numfabbr FROM Fabbricati").Rows
+                Console.WriteLine(String.Join("|", r.ItemArray))
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Fabbricati_Esplora4()
+        Using amb As New Ambiente()
+            amb.Principale.TSMAnagraficaFabbricati.PerformClick()
+            Dim f = Figlia(Of frmFabbricati)(amb)
+            f.DGViewFab.Focus()
+            f.DGViewFab.CurrentCell = f.DGViewFab.Rows(1).Cells("Risposta")
+            f.DGViewFab.BeginEdit(True)
+            f.DGViewFab.EditingControl.Text = "Uffici"
+            Console.WriteLine("attivo: " & If(f.ActiveControl Is Nothing, "-", f.ActiveControl.GetType().FullName) & " mdi " & If(amb.Principale.ActiveControl Is Nothing, "-", amb.Principale.ActiveControl.GetType().FullName))
+            f.TSButtonEsci.PerformClick()
+            For Each r As DataRow In Ambiente.Righe(amb.FileProgetto, "SELECT IDUnita, Domanda, Risposta FROM Anagrafica WHERE Risposta IS NOT NULL").Rows
+                Console.WriteLine(String.Join("|", r.ItemArray))
+            Next
+        End Using
+    End Sub
+
+    Private Shared Sub Sonda(c As Control)
+        For Each figlio As Control In c.Controls
+            Dim t = TryCast(figlio, TableLayoutPanel)
+            If t IsNot Nothing Then
+                Dim w = t.GetColumnWidths()
+                For Each x As Control In t.Controls
+                    Dim col = t.GetColumn(x)
+                    If col >= 0 AndAlso col < w.Length AndAlso w(col) = 0 AndAlso (TypeOf x Is TextBoxBase OrElse TypeOf x Is ComboBox OrElse TypeOf x Is NumericUpDown OrElse TypeOf x Is DataGridView) Then Console.WriteLine("  zero: " & t.Name & "." & x.Name)
+                Next
+            End If
+            Sonda(figlio)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Sonde()
+        Using amb As New Ambiente()
+            For Each voce In {amb.Principale.TSMAnagraficaDatiGenerali, amb.Principale.TSMAnagraficaFabbricati, amb.Principale.TSMProGestioneSoggetti, amb.Principale.TSMArchiviSoggetti, amb.Principale.TSMProScadenze}
+                voce.PerformClick()
+                For Each f In amb.Principale.MdiChildren
+                    Console.WriteLine(f.Name & " " & f.Size.ToString & " asd " & f.AutoScaleDimensions.ToString & " cur " & f.CurrentAutoScaleDimensions.ToString)
+                    Sonda(f)
+                    f.Close()
+                Next
             Next
         End Using
     End Sub
