@@ -93,6 +93,27 @@ Public Module ModuleMaint
         End Using
     End Function
 
+    ''' <summary>
+    ''' Mono rimpicciolisce i form disegnati per caratteri 16x31 ma, a differenza di .NET, non le colonne
+    ''' e le righe a misura fissa dei loro TableLayoutPanel, che lasciano così a zero le caselle nelle
+    ''' colonne e righe in percentuale: le scala qui nella stessa proporzione del form.
+    ''' </summary>
+    Public Sub ScalaTabelle(ByVal ctl As Control, ByVal frm As Form)
+        If Type.GetType("Mono.Runtime") Is Nothing Then Exit Sub
+        For Each figlio As Control In ctl.Controls
+            Dim tabella As TableLayoutPanel = TryCast(figlio, TableLayoutPanel)
+            If tabella IsNot Nothing Then
+                For Each colonna As ColumnStyle In tabella.ColumnStyles
+                    If colonna.SizeType = SizeType.Absolute Then colonna.Width = colonna.Width * frm.CurrentAutoScaleDimensions.Width / 16
+                Next
+                For Each riga As RowStyle In tabella.RowStyles
+                    If riga.SizeType = SizeType.Absolute Then riga.Height = riga.Height * frm.CurrentAutoScaleDimensions.Height / 31
+                Next
+            End If
+            ScalaTabelle(figlio, frm)
+        Next
+    End Sub
+
     Public Function MyLeft(ByVal s As String, ByVal n As Integer) As String
         Return Left(s, Math.Max(n, 0))
     End Function

@@ -34,6 +34,7 @@ Partial Public Class frmFabbricati
         TLP6.Dock = DockStyle.Fill
         TLP7.Dock = DockStyle.Fill
         TLP8.Dock = DockStyle.Fill
+        ScalaTabelle(Me, Me)
         ' The binding sources are created here, before SettaFabbricati runs.
         ApriBindingSource()
         TabControlFab.TabPages(0).Select()

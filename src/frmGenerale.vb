@@ -24,6 +24,7 @@ Public Class frmGenerale
 
         TLPGenerale.Dock = DockStyle.Fill
         TLPOpera.Dock = DockStyle.Fill
+        ScalaTabelle(Me, Me)
 
         FabbriDA = New OleDbDataAdapter("select *  FROM Fabbricati", MyConn)
         FabbriCB = New OleDbCommandBuilder(FabbriDA)

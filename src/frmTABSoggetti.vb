@@ -68,6 +68,7 @@ Public Class frmTABSoggetti
         End With
 
         TLPSoggetti.Dock = DockStyle.Fill
+        ScalaTabelle(Me, Me)
 
         SettaFiltro()
 

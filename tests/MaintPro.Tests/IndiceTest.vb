@@ -116,6 +116,9 @@ Public Class IndiceTest
             f.RTBOperaDes.Text = "Quadri e linee"
             f.TSPEsci.PerformClick()
             Assert.Equal("Quadri e linee", Valore(amb.FileProgetto, "SELECT Descrizione FROM Subsistemi WHERE NomeSubsistema = 'Impianti elettrici'"))
+            Using m As New Modali(amb.FileProgetto)
+                amb.Principale.TSMFileOpen.PerformClick()
+            End Using
             Assert.Equal("Impianti elettrici", Nodo(Apre(amb, "").TVIndice, "2 IDSub").Text)
         End Using
     End Sub
