@@ -12,6 +12,8 @@ Public Class Ambiente
 
     Public Sub New(Optional conArchivio As Boolean = True, Optional conProgetto As Boolean = True)
         Directory.CreateDirectory(Cartella)
+        ' Documents opened by the program go to the desktop's opener, which hands them to $BROWSER: here one that only returns.
+        Environment.SetEnvironmentVariable("BROWSER", "true")
         File.Delete(AppPath & "MaintPro.ini")
         Using m As New Modali()
             ' The default instance, as the program's start form is: the windows reach it by the name MDIMaint.
