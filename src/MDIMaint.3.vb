@@ -34,8 +34,8 @@ Partial Public Class MDIMaint
 
         NomeDataBase = Nothing
         TSLProgetto.Text = Nothing
-        ' Opera goes back to 0 so the Gestione Soggetti mode (Opera = 1) does not outlive the
-        ' project.
+        ' Opera goes back to 0 with no project open; ControllaIDFabbricato sets it to the
+        ' project's building 1 when one is opened.
         Opera = 0
         My_Trial_idpc = ""
 

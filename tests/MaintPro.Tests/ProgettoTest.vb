@@ -64,8 +64,7 @@ Public Class ProgettoTest
             amb.Principale.TSMAnagraficaFabbricati.PerformClick()
             Dim f = Figlia(Of frmFabbricati)(amb)
             Assert.Equal("Denominazione del fabbricato", f.DGViewFab.Rows(0).Cells("Domanda").Value)
-            Scrive(f.DGViewFab, 0, "Villa")
-            f.DGViewFab.EndEdit()   ' the user leaves the cell for the counter
+            f.DGViewFab.Rows(0).Cells("Risposta").Value = "Villa"
             f.NumTotale.Value = 2
             f.TabControlFab.SelectedIndex = 2
             f.TBIstatFab.Text = "022205"
