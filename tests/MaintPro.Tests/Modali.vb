@@ -16,6 +16,8 @@ Public Class Modali
     ''' </summary>
     Public ReadOnly Risposte As New Queue(Of Object)
     Private WithEvents Orologio As New Timer With {.Interval = 30}
+    ''' <summary>The windows answered and still open, with their answer and the ticks since.</summary>
+    Private ReadOnly Risposti As New Dictionary(Of Form, Tuple(Of Object, Integer))
 
     Public Sub New(ParamArray risposte() As Object)
         For Each r In risposte
@@ -31,8 +33,21 @@ Public Class Modali
     End Property
 
     Private Sub Orologio_Tick(sender As Object, e As EventArgs) Handles Orologio.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.Modal OrElse Not f.Visible Then Continue For
+        Dim aperte = Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible).ToList()
+        For Each f In Risposti.Keys.Except(aperte).ToList()
+            Risposti.Remove(f)
+        Next
+        For Each f As Form In aperte
+            If Risposti.ContainsKey(f) Then
+                ' An answer given while the window was still opening can be lost: it is given again, once a while.
+                Dim data = Risposti(f)
+                Risposti(f) = Tuple.Create(data.Item1, data.Item2 + 1)
+                If TypeOf data.Item1 Is DialogResult AndAlso data.Item2 Mod 20 = 19 Then
+                    f.DialogResult = DialogResult.None
+                    f.DialogResult = data.Item1
+                End If
+                Continue For
+            End If
             Dim testo As String = f.Text
             For Each campo In f.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
                 If campo.FieldType Is GetType(String) Then testo &= vbLf & CStr(campo.GetValue(f))
@@ -42,6 +57,7 @@ Public Class Modali
             Next
             Testi.Add(testo)
             Dim risposta As Object = If(Risposte.Count > 0, Risposte.Dequeue(), DialogResult.OK)
+            Risposti(f) = Tuple.Create(If(TypeOf risposta Is String AndAlso f.AcceptButton Is Nothing, DialogResult.OK, risposta), 0)
             If TypeOf risposta Is Action(Of Form) Then
                 CType(risposta, Action(Of Form))(f)
                 Continue For
