@@ -41,18 +41,6 @@ Public Class ArchivioTest
         Return tutti(tv.Nodes).First(Function(n) n.Text = testo)
     End Function
 
-    Private Shared Sub Evento(c As Control, nome As String, e As EventArgs)
-        c.GetType().GetMethod(nome, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {e})
-    End Sub
-
-    ''' <summary>A click on the node (a double click too when doppio: its panel opens).</summary>
-    Private Shared Function Clicca(n As TreeNode, Optional doppio As Boolean = False) As TreeNode
-        n.TreeView.SelectedNode = n
-        Evento(n.TreeView, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(n, MouseButtons.Left, 1, 0, 0))
-        If doppio Then Evento(n.TreeView, "OnNodeMouseDoubleClick", New TreeNodeMouseClickEventArgs(n, MouseButtons.Left, 2, 0, 0))
-        Return n
-    End Function
-
     ''' <summary>Adds an element under padre with the toolbar button and names it in its panel.</summary>
     Private Shared Function Nuovo(f As Archivio, padre As TreeNode, bottone As ToolStripButton, nome As String) As TreeNode
         Clicca(padre)

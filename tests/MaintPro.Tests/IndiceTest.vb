@@ -63,18 +63,6 @@ Public Class IndiceTest
         Return tv.Nodes.Find(chiave, True).First()
     End Function
 
-    Private Shared Sub Evento(c As Control, nome As String, e As EventArgs)
-        c.GetType().GetMethod(nome, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {e})
-    End Sub
-
-    ''' <summary>A click (a double click when doppio) on the node.</summary>
-    Private Shared Function Clicca(n As TreeNode, Optional doppio As Boolean = False) As TreeNode
-        n.TreeView.SelectedNode = n
-        Evento(n.TreeView, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(n, MouseButtons.Left, 1, 0, 0))
-        If doppio Then Evento(n.TreeView, "OnNodeMouseDoubleClick", New TreeNodeMouseClickEventArgs(n, MouseButtons.Left, 2, 0, 0))
-        Return n
-    End Function
-
     ''' <summary>Drags the node and drops it on su (or on the empty part of the tree tv).</summary>
     Private Shared Sub Trascina(n As TreeNode, su As TreeNode, Optional tv As TreeView = Nothing)
         mDragg = n
