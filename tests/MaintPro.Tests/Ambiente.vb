@@ -57,6 +57,14 @@ Public Class Ambiente
         Return tabella
     End Function
 
+    ''' <summary>Runs SQL on a database file with SQLite directly (test data the program then reads).</summary>
+    Public Shared Sub Esegue(file As String, sql As String)
+        Using conn As New SqliteConnection("Data Source=" & file), cmd As New SqliteCommand(sql, conn)
+            conn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Using m As New Modali()
             Principale.Close()

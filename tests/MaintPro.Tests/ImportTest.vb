@@ -12,13 +12,6 @@ Public Class ImportTest
         "INSERT INTO Componenti (IDComponente, IDFabbricato, IDSubsistema, NomeComponente, IDModello, IDInserimento) VALUES (1, 0, 1, 'Fondazioni', 8, 1), (40, 0, 1, 'Pilastri', 8, 2);" &
         "INSERT INTO Schede (IDSchede, IDFabbricato, IDComponente, NomeSchede, IDInserimento) VALUES (1, 0, 1, 'Plinti', 1), (2, 0, 1, 'Travi rovesce', 2), (3, 0, 1, 'Platea', 3);"
 
-    Private Shared Sub Esegue(nome As String, sql As String)
-        Using conn As New SqliteConnection("Data Source=" & nome), cmd As New SqliteCommand(sql, conn)
-            conn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
     Private Shared Function Nomi(file As String, sql As String) As String
         Return String.Join(",", Ambiente.Righe(file, sql).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
     End Function
@@ -26,9 +19,9 @@ Public Class ImportTest
     <Fact>
     Public Sub ImportaDaACR_ScriveElencoEDatiGeneraliNelProgetto()
         Using amb As New Ambiente()
-            Esegue(amb.FileArchivio, Archivio)
+            Ambiente.Esegue(amb.FileArchivio, Archivio)
             Dim pdb = Path.Combine(amb.Cartella, "Casa.pdb")
-            Esegue(pdb, "CREATE TABLE Elenco (maintpro MEMO); INSERT INTO Elenco VALUES ('40' || char(13, 10) || '|2'), (''), (NULL);" &
+            Ambiente.Esegue(pdb, "CREATE TABLE Elenco (maintpro MEMO); INSERT INTO Elenco VALUES ('40' || char(13, 10) || '|2'), (''), (NULL);" &
                    "CREATE TABLE DatiGenerali (Topera MEMO, Dopera MEMO, citta TEXT, via TEXT, prov TEXT, datacostru TEXT, dataristru TEXT, Studio MEMO);" &
                    "INSERT INTO DatiGenerali VALUES ('Residenziale', 'Casa su due piani', 'Roma', 'Via Appia 12', 'RM', '01/01/1990', '01/01/2010', 'Studio Verdi');")
             amb.Principale.TSMUtilityImportaDaACR.PerformClick()
@@ -54,7 +47,7 @@ Public Class ImportTest
     <Fact>
     Public Sub ImportaDaCDS_GeneraIlProgettoConLeSchedeSpuntate()
         Using amb As New Ambiente()
-            Esegue(amb.FileArchivio, Archivio)
+            Ambiente.Esegue(amb.FileArchivio, Archivio)
             Dim cds = Path.Combine(amb.Cartella, "Scuola.cds")
             Dim cartella = Directory.CreateDirectory(Path.Combine(amb.Cartella, "Cds")).FullName
             File.WriteAllLines(cds, {"[nomefile] Scuola", "[dir] " & cartella, "[flag] 1"})
@@ -79,7 +72,7 @@ Public Class ImportTest
     <Fact>
     Public Sub ImportaDaRevit_RiempieIlProgettoConLeSchedeDeiKeynote()
         Using amb As New Ambiente()
-            Esegue(amb.FileArchivio, Archivio)
+            Ambiente.Esegue(amb.FileArchivio, Archivio)
             Dim txt = Path.Combine(amb.Cartella, "Casa.txt")
             File.WriteAllLines(txt, {"Progetto Casa", "Keynote", "Codice" & vbTab & "Testo",
                                      "1.1.1" & vbTab & "Plinti", "1.1.2" & vbTab & "Travi", "9.9" & vbTab & "Sconosciuto"})
@@ -96,8 +89,8 @@ Public Class ImportTest
     <Fact>
     Public Sub Importazioni_RifiutateOSenzaDati_NonScrivonoSchede()
         Using amb As New Ambiente()
-            Esegue(amb.FileArchivio, Archivio)
-            Esegue(amb.FileProgetto, "INSERT INTO Subsistemi (NomeSubsistema) VALUES ('Esistente');")
+            Ambiente.Esegue(amb.FileArchivio, Archivio)
+            Ambiente.Esegue(amb.FileProgetto, "INSERT INTO Subsistemi (NomeSubsistema) VALUES ('Esistente');")
             ' Revit: the keynote file is chosen but the project is not to be cleared.
             Dim txt = Path.Combine(amb.Cartella, "Casa.txt")
             File.WriteAllLines(txt, {"", "", "", "1.1.1" & vbTab & "Plinti"})
@@ -107,7 +100,7 @@ Public Class ImportTest
             Assert.Equal("Esistente", Nomi(amb.FileProgetto, "SELECT NomeSubsistema FROM Subsistemi"))
             ' ACR: a project whose Elenco names nothing for MaintPro.
             Dim pdb = Path.Combine(amb.Cartella, "Vuoto.pdb")
-            Esegue(pdb, "CREATE TABLE Elenco (maintpro MEMO); INSERT INTO Elenco VALUES ('');" &
+            Ambiente.Esegue(pdb, "CREATE TABLE Elenco (maintpro MEMO); INSERT INTO Elenco VALUES ('');" &
                    "CREATE TABLE DatiGenerali (Topera MEMO, Dopera MEMO, citta TEXT, via TEXT, prov TEXT, datacostru TEXT, dataristru TEXT, Studio MEMO);")
             amb.Principale.TSMUtilityImportaDaACR.PerformClick()
             Dim acr = amb.Principale.MdiChildren.OfType(Of frmACRLegge).Single()

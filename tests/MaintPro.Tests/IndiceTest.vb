@@ -33,13 +33,6 @@ Public Class IndiceTest
         "INSERT INTO Tab_Bottoni (IDTabBot, IDSchede, IDBottoni, titolo, Procedura, Ditta) VALUES (1, 1, 'B_cont', 'Controllo fessure', 1, 1), (2, 1, 'B_anom', 'Fessure', NULL, NULL);" &
         "INSERT INTO Tab_Con_RP (IDTabBot, KeyID, fl_stampa) VALUES (1, 1, 1); INSERT INTO Tab_Con_AN (IDTabBot, KeyID) VALUES (1, 2);"
 
-    Private Shared Sub Esegue(file As String, sql As String)
-        Using conn As New SqliteConnection("Data Source=" & file), cmd As New SqliteCommand(sql, conn)
-            conn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
     Private Shared Function Valore(file As String, sql As String) As String
         Dim t = Ambiente.Righe(file, sql)
         Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0).ToString())
@@ -47,14 +40,14 @@ Public Class IndiceTest
 
     ''' <summary>Progetto > Indice dell'Opera, on a project holding the given rows.</summary>
     Private Shared Function Apre(amb As Ambiente, Optional sql As String = Progetto) As Indice
-        If sql <> "" Then Esegue(amb.FileProgetto, sql)
+        If sql <> "" Then Ambiente.Esegue(amb.FileProgetto, sql)
         amb.Principale.TSMProIndice.PerformClick()
         Return amb.Principale.MdiChildren.OfType(Of Indice)().First()
     End Function
 
     ''' <summary>Archivi > Archivio, on an archive holding the given rows.</summary>
     Private Shared Function ApreArchivio(amb As Ambiente, sql As String) As Archivio
-        If sql <> "" Then Esegue(amb.FileArchivio, sql)
+        If sql <> "" Then Ambiente.Esegue(amb.FileArchivio, sql)
         amb.Principale.TSMArchiviArchivio.PerformClick()
         Return amb.Principale.MdiChildren.OfType(Of Archivio)().First()
     End Function

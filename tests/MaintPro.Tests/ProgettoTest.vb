@@ -16,13 +16,6 @@ Public Class ProgettoTest
         "(1, 'B_cont', 'Controllo fessure', 2, 6, 'Mesi', '" & New Date(2025, 3, 1).ToShortDateString() & "'), (1, 'B_anom', 'Fessure', 0, 0, NULL, NULL), " &
         "(2, 'B_inma', 'Pulizia', 1, 1, 'Anni', NULL), (2, 'B_cont', 'Perdite', NULL, NULL, 'A guasto', NULL)"
 
-    Private Shared Sub Esegue(file As String, sql As String)
-        Using conn As New SqliteConnection("Data Source=" & file), cmd As New SqliteCommand(sql, conn)
-            conn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
     Private Shared Function Valore(file As String, sql As String) As String
         Return Ambiente.Righe(file, sql).Rows(0)(0).ToString()
     End Function
@@ -110,7 +103,7 @@ Public Class ProgettoTest
     <Fact>
     Public Sub GestioneSoggetti_AggiungeUnaPersonaLAssegnaELaRimuove()
         Using amb As New Ambiente()
-            Esegue(amb.FileProgetto, "INSERT INTO Persone (IDPersona, cognome, nome) VALUES (1, 'Rossi', 'Mario')")
+            Ambiente.Esegue(amb.FileProgetto, "INSERT INTO Persone (IDPersona, cognome, nome) VALUES (1, 'Rossi', 'Mario')")
             amb.Principale.TSMProGestioneSoggetti.PerformClick()
             Dim f = Figlia(Of frmGesSoggetti)(amb)
             Using m As New Modali(New Action(Of Form)(Sub(d)
@@ -141,8 +134,8 @@ Public Class ProgettoTest
         Using amb As New Ambiente()
             Dim altro = Path.Combine(amb.Cartella, "Altro.mnp")
             File.Copy(AppPath & "template/default.set", altro)
-            Esegue(altro, "INSERT INTO Persone (cognome, nome, citta) VALUES ('Neri', 'Paolo', 'Rovereto')")
-            Esegue(amb.FileProgetto, "INSERT INTO Persone (IDPersona, cognome) VALUES (1, 'Bianchi');" &
+            Ambiente.Esegue(altro, "INSERT INTO Persone (cognome, nome, citta) VALUES ('Neri', 'Paolo', 'Rovereto')")
+            Ambiente.Esegue(amb.FileProgetto, "INSERT INTO Persone (IDPersona, cognome) VALUES (1, 'Bianchi');" &
                    "INSERT INTO Tab_Soggetti (IDSoggetti, IDPersona) VALUES ('comm', 1), ('dire', 1), ('prog', 2)")
             amb.Principale.TSMArchiviSoggetti.PerformClick()
             Dim f = Figlia(Of frmTABSoggetti)(amb)
@@ -168,7 +161,7 @@ Public Class ProgettoTest
     <Fact>
     Public Sub Scadenze_DaiControlliEDagliInterventiDelleSchede()
         Using amb As New Ambiente()
-            Esegue(amb.FileProgetto, Schede)
+            Ambiente.Esegue(amb.FileProgetto, Schede)
             For volta = 1 To 2
                 amb.Principale.TSMProScadenze.PerformClick()
                 Dim f = Figlia(Of frmScadenze)(amb)
@@ -186,7 +179,7 @@ Public Class ProgettoTest
     <Fact>
     Public Sub Gantt_SenzaAnnoChiudeEConLAnnoScriveIlFileDelleScadenze()
         Using amb As New Ambiente()
-            Esegue(amb.FileProgetto, Schede)
+            Ambiente.Esegue(amb.FileProgetto, Schede)
             Dim gantt = Path.Combine(amb.Cartella, "1.GNT")
             Dim aperto = Function() Application.OpenForms.OfType(Of frmGantt)().Any(Function(g) Not g.IsDisposed)
             Using m As New Modali(DialogResult.Cancel)

@@ -30,13 +30,6 @@ Public Class StampeTest
         "(5, 1, 'B_note', 'Nota', 'Pilastro rinforzato nel 2010', NULL, NULL, 0, NULL, NULL);" &
         "INSERT INTO Tab_Con_RP (IDTabBot, KeyID, fl_stampa) VALUES (1, 1, 1);"
 
-    Private Shared Sub Esegue(nome As String, sql As String)
-        Using conn As New SqliteConnection("Data Source=" & nome), cmd As New SqliteCommand(sql, conn)
-            conn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
     ''' <summary>
     ''' Opens frmStampe as File > Stampa does, chooses the plan (D.P.R. 207/2010 or structural part), ticks
     ''' only the given sections (Ck_ names) and Unico file, and clicks Avvia le stampe.
@@ -74,7 +67,7 @@ Public Class StampeTest
     <InlineData("mu", "_mu", "Telaio in cemento armato|Pilastri in calcestruzzo armato|Pilastro in angolo nord|Controllo fessurazioni")>
     Public Sub AvviaLeStampe_OgniSezione_ScriveIlSuoRtfConIDatiDelProgetto(sezione As String, suffisso As String, attesi As String)
         Using amb As New Ambiente(conArchivio:=False)
-            Esegue(amb.FileProgetto, Progetto)
+            Ambiente.Esegue(amb.FileProgetto, Progetto)
             Using m As New Modali()
                 Stampa(amb, sezione)
                 Dim testo = Rtf(Path.Combine(amb.Cartella, "Villa" & suffisso & ".RTF"))
@@ -89,7 +82,7 @@ Public Class StampeTest
     <Fact>
     Public Sub AvviaLeStampe_UnicoFile_UnisceLeSezioniERigenerandoleNonRaddoppiaIDati()
         Using amb As New Ambiente(conArchivio:=False)
-            Esegue(amb.FileProgetto, Progetto)
+            Ambiente.Esegue(amb.FileProgetto, Progetto)
             Dim tot = Path.Combine(amb.Cartella, "Villa_tot.RTF")
             Using m As New Modali(DialogResult.No)
                 Dim f = Stampa(amb, "gen Costi si sc sp mm mu", unico:=True)
@@ -112,7 +105,7 @@ Public Class StampeTest
     <Fact>
     Public Sub AvviaLeStampe_PianoStrutturale_StampaISoliSubsistemiStrutturali()
         Using amb As New Ambiente(conArchivio:=False)
-            Esegue(amb.FileProgetto, Progetto)
+            Ambiente.Esegue(amb.FileProgetto, Progetto)
             Using m As New Modali()
                 Stampa(amb, "gen", strutturale:=True)
                 Dim testo = Rtf(Path.Combine(amb.Cartella, "Villa_gen.RTF"))
@@ -129,7 +122,7 @@ Public Class StampeTest
             Assert.False(amb.Principale.TSMFilePrint.Enabled)
             Assert.False(amb.Principale.TSPPrint.Enabled)
             ' Cards 2 to 25 after the first: with the subsystem and the component, card 18 is the 20th item.
-            Esegue(amb.FileProgetto, Progetto &
+            Ambiente.Esegue(amb.FileProgetto, Progetto &
                 "WITH RECURSIVE n(i) AS (SELECT 2 UNION ALL SELECT i + 1 FROM n WHERE i < 25) " &
                 "INSERT INTO Schede (IDFabbricato, IDComponente, NomeSchede, IDInserimento) SELECT 1, 1, printf('Scheda %02d', i), i FROM n;")
             Using m As New Modali()
@@ -146,7 +139,7 @@ Public Class StampeTest
     Public Sub StampaArchivio_Avvia_ScriveLElencoDelleSchedeDellArchivio()
         Dim uscita = AppPath & "Archivio/Stampa Archivio.RTF"
         Using amb As New Ambiente(conProgetto:=False)
-            Esegue(amb.FileArchivio,
+            Ambiente.Esegue(amb.FileArchivio,
                 "INSERT INTO Subsistemi (IDSubsistema, NomeSubsistema, Descrizione) VALUES (1, 'Strutture portanti', 'Telaio in cemento armato');" &
                 "INSERT INTO Componenti (IDComponente, IDSubsistema, NomeComponente, Descrizione) VALUES (1, 1, 'Pilastri', 'Pilastri in calcestruzzo armato');" &
                 "INSERT INTO Schede (IDSchede, IDComponente, NomeSchede, Descrizione) VALUES (1, 1, 'Pilastro angolare', 'Pilastro in angolo nord'), (2, 1, 'Pilastro di bordo', 'Pilastro sul lato lungo');")
