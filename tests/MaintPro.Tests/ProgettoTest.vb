@@ -8,12 +8,12 @@ Imports Mono.Data.Sqlite
 ''' </summary>
 Public Class ProgettoTest
 
-    ' A card with a control every 6 months from 1 March 2025 lasting 2 days, an anomaly, and a card with a
-    ' yearly intervention without a date and a control on failure.
+    ' A card with a control every 6 months from 15 March 2025 (gg/mm/aaaa, as the date boxes take it) lasting
+    ' 2 days, an anomaly, and a card with a yearly intervention without a date and a control on failure.
     Private Shared ReadOnly Schede As String =
         "INSERT INTO Schede (IDSchede, IDFabbricato, IDComponente, NomeSchede) VALUES (1, 1, 1, 'Pilastro'), (2, 1, 1, 'Caldaia');" &
         "INSERT INTO Tab_Bottoni (IDSchede, IDBottoni, titolo, Durata, Periodicita, Cadenza, Scadenza) VALUES " &
-        "(1, 'B_cont', 'Controllo fessure', 2, 6, 'Mesi', '" & New Date(2025, 3, 1).ToShortDateString() & "'), (1, 'B_anom', 'Fessure', 0, 0, NULL, NULL), " &
+        "(1, 'B_cont', 'Controllo fessure', 2, 6, 'Mesi', '15/03/2025'), (1, 'B_anom', 'Fessure', 0, 0, NULL, NULL), " &
         "(2, 'B_inma', 'Pulizia', 1, 1, 'Anni', NULL), (2, 'B_cont', 'Perdite', NULL, NULL, 'A guasto', NULL)"
 
     Private Shared Function Valore(file As String, sql As String) As String
@@ -171,7 +171,7 @@ Public Class ProgettoTest
             Dim oggi = Today.ToShortDateString()
             Assert.Equal({"Caldaia|Controllo|Perdite|" & oggi & "|" & oggi & "|0|0",
                           "Caldaia|Intervento|Pulizia|" & oggi & "|" & Today.AddDays(1).ToShortDateString() & "|1|365",
-                          "Pilastro|Controllo|Controllo fessure|" & New Date(2025, 3, 1).ToShortDateString() & "|" & New Date(2025, 3, 3).ToShortDateString() & "|2|180"},
+                          "Pilastro|Controllo|Controllo fessure|15/03/2025|17/03/2025|2|180"},
                          Ambiente.Righe(amb.FileProgetto, "SELECT * FROM Scadenze").Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray)))
         End Using
     End Sub
@@ -196,7 +196,7 @@ Public Class ProgettoTest
             Dim righe = File.ReadAllLines(gantt)
             Assert.Equal("AnnoFinale" & vbTab & "2030", righe(0))
             Assert.Equal(4, righe.Length)
-            Assert.Contains("Pilastro" & vbTab & "0" & vbTab & "0" & vbTab & New Date(2025, 3, 1).ToShortDateString() & vbTab & New Date(2025, 3, 3).ToShortDateString() & vbTab & "2" & vbTab & "180" & vbTab & "Controllo" & vbTab & "Controllo fessure", righe)
+            Assert.Contains("Pilastro" & vbTab & "0" & vbTab & "0" & vbTab & "15/03/2025" & vbTab & "17/03/2025" & vbTab & "2" & vbTab & "180" & vbTab & "Controllo" & vbTab & "Controllo fessure", righe)
         End Using
     End Sub
 
