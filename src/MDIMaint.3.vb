@@ -60,8 +60,8 @@ Partial Public Class MDIMaint
             ' joined directly to file names elsewhere, so the backslash must stay.
             MyPath = MyLeft(openFileDialog1.FileName, Len(openFileDialog1.FileName) - Len(openFileDialog1.SafeFileName))
 
+            ApriNuovoProgetto()
         End If
-        ApriNuovoProgetto()
         openFileDialog1 = Nothing
 
     End Sub
@@ -93,8 +93,8 @@ Partial Public Class MDIMaint
         Cerca.DefaultCaption = "Ricerca Progetti MaintPro"
         Cerca.DefaultExt = "*.mnp"
         Cerca.Main()
-        NomeDataBase = Cerca.MioFile
-        If NomeDataBase <> Nothing Then
+        If Cerca.MioFile <> Nothing Then
+            NomeDataBase = Cerca.MioFile
             ApriDataBase()
         End If
 
@@ -347,26 +347,27 @@ Partial Public Class MDIMaint
     'Menu Modifica--------------------------------------------------------------------------------------------------
 
     Private Sub TSMModificaCut_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TSMModificaCut.Click
-        GetSelectedText(ActiveForm.ActiveControl, "cut")
+        GetSelectedText(If(ActiveForm, Me).ActiveControl, "cut")
     End Sub
     Private Sub TSMModificaCopy_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TSMModificaCopy.Click
-        GetSelectedText(ActiveForm.ActiveControl, "copy")
+        GetSelectedText(If(ActiveForm, Me).ActiveControl, "copy")
     End Sub
     Private Sub TSMModificaPaste_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TSMModificaPaste.Click
-        GetSelectedText(ActiveForm.ActiveControl, "paste")
+        GetSelectedText(If(ActiveForm, Me).ActiveControl, "paste")
     End Sub
     Private Sub TSMModificaSelectAll_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TSMModificaSelectAll.Click
-        GetSelectedText(ActiveForm.ActiveControl, "all")
+        GetSelectedText(If(ActiveForm, Me).ActiveControl, "all")
     End Sub
 
     'Menu Archivi--------------------------------------------------------------------------------------------------
 
     'Procedura Classi Requisiti
     Private Sub TSMArchiviClasseRequisiti_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TSMArchiviClasseRequisiti.Click
-        ' Archive screens get aconn and project screens get pconn. MyConn is shared, so it is
-        ' reassigned every time a form opens.
+        ' Archive screens get aconn and project screens get pconn. MyConn is shared, so it goes
+        ' back to the project when the list closes, as the index reads the project through it.
         MyConn = aconn
         Dim Childform2 As frmCLRequisiti = My.Forms.frmCLRequisiti
+        AddHandler Childform2.FormClosed, Sub() MyConn = pconn
         Childform2.MdiParent = Me
         m_ChildFormNumber = m_ChildFormNumber + 1
         Childform2.Show()
@@ -377,6 +378,7 @@ Partial Public Class MDIMaint
     Private Sub TSMArchiviControlli_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TSMArchiviControlli.Click
         MyConn = aconn
         Dim Childform2 As frmControlli = My.Forms.frmControlli
+        AddHandler Childform2.FormClosed, Sub() MyConn = pconn
         Childform2.MdiParent = Me
         m_ChildFormNumber = m_ChildFormNumber + 1
         Childform2.Show()
@@ -387,6 +389,7 @@ Partial Public Class MDIMaint
     Private Sub TSMArchiviElencoDitte_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TSMArchiviElencoDitte.Click
         MyConn = aconn
         Dim Childform2 As frmDitte = My.Forms.frmDitte
+        AddHandler Childform2.FormClosed, Sub() MyConn = pconn
         Childform2.MdiParent = Me
         m_ChildFormNumber = m_ChildFormNumber + 1
         Childform2.Show()
@@ -557,7 +560,7 @@ Partial Public Class MDIMaint
         openFileDialog1.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
 
         openFileDialog1.Title = "Apri Progetto Da decompattare"
-        openFileDialog1.Filter = "File Dati (*.zip)|*.zip"
+        openFileDialog1.Filter = "File Dati (*.zip)|*.zip;*.ZIP"
 
         If (openFileDialog1.ShowDialog(Me) = DialogResult.OK) Then
 
@@ -572,12 +575,9 @@ Partial Public Class MDIMaint
             My_Path_BK = MyPathZip
             My_Nome_BK = MyZipFile
 
+            UtilityBackup(My_Path_BK, "mnp", My_Nome_BK)
         End If
         openFileDialog1 = Nothing
-
-        ' This runs even when the dialog is cancelled, using the My_Path_BK and My_Nome_BK left by
-        ' the previous backup or restore.
-        UtilityBackup(My_Path_BK, "mnp", My_Nome_BK)
 
     End Sub
 
@@ -640,8 +640,8 @@ Partial Public Class MDIMaint
 
             'Connessione al database
             pconn = New OleDbConnection(ConnIndice & NomeDataBase)
-            ' pconn is now a new object. MyConn keeps whatever object it was last given, and the
-            ' menu handlers reassign it from pconn each time they open a form.
+            ' pconn is now a new object. MyConn keeps the one it was last given until a menu
+            ' handler opens a form or a list window closes, and both reassign it from pconn.
             pconn.Open()
 
             MyFileG = ""

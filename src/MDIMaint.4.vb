@@ -283,17 +283,17 @@ Partial Public Class MDIMaint
             Exit Sub
         End If
 
-        ' flgenera_CDS comes from the import dialog. A new project is created and listed only when
-        ' it is set, but the database is reopened either way.
+        ' flgenera_CDS comes from the import dialog. A new project is created, listed and opened
+        ' only when it is set; after Annulla nothing is opened.
         If flgenera_CDS = True Then
             Call ApriNuovoProgetto()
             moMRU.AddFile(NomeDataBase)
             InserisciProgettiRecenti()
 
-        End If
-        Call ApriDataBase()
+            Call ApriDataBase()
 
-        Call TSPIndice_Click(TSPIndice, New System.EventArgs)
+            Call TSPIndice_Click(TSPIndice, New System.EventArgs)
+        End If
         ' Cleared only on this path. Cancelling the file dialog leaves the flag as it was.
         flInputdaCDS = False
     End Sub

@@ -33,7 +33,7 @@ Public Class frmStampaArc
         On Error GoTo ET_Errore
         Me.OggettoRTFTag = CreateObject("DLLRTF1.RtfTagProducer")
         Dim Q As String = AppPath & "Template\stampaArc.RTF"
-        Me.Nomefile = AppPath & "Archivio\Stampa Archivio.RTF"
+        Me.Nomefile = AppPath & "Archivio" & IO.Path.DirectorySeparatorChar & "Stampa Archivio.RTF"
         ' Lets the "Stampa in corso" label paint before the long work starts.
         Application.DoEvents()
         ' Overwrites any earlier report with the template. It fails while the report is still open

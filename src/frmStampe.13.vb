@@ -8,7 +8,7 @@ Partial Public Class frmStampe
         Dim Totale As String = Nothing
         For Each Sezione As String In {nome_gen, nome_cost, nome_sint, nome_scon, nome_spre, nome_man, nome_uso}
             If Sezione = Nothing OrElse Not EsisteFile(Sezione) Then Continue For
-            Dim Testo As String = IO.File.ReadAllText(Sezione, System.Text.Encoding.Default)
+            Dim Testo As String = IO.File.ReadAllText(Sezione, System.Text.Encoding.GetEncoding("iso-8859-1"))
             Testo = Testo.Substring(0, Testo.LastIndexOf("}"))
             If Totale = Nothing Then
                 Totale = Testo
@@ -18,7 +18,7 @@ Partial Public Class frmStampe
             End If
         Next
         If Totale = Nothing Then Exit Sub
-        IO.File.WriteAllText(MyPath & Opera_Stampa & "_tot.RTF", Totale & "}", System.Text.Encoding.Default)
+        IO.File.WriteAllText(MyPath & Opera_Stampa & "_tot.RTF", Totale & "}", System.Text.Encoding.GetEncoding("iso-8859-1"))
         If Check_preview.Checked Then Apri_WordProcessor(MyPath & Opera_Stampa & "_tot.RTF")
     End Sub
 

@@ -300,6 +300,19 @@ Public Class ArchivioTest
     End Sub
 
     <Fact>
+    Public Sub ElenchiDalMenuArchivi_ChiusiLIndiceLeggeAncoraIlProgetto()
+        Using amb As New Ambiente(), m As New Modali()
+            amb.Principale.TSMProIndice.PerformClick()
+            Dim indice = amb.Principale.MdiChildren.OfType(Of Indice)().Single()
+            For Each voce In {amb.Principale.TSMArchiviClasseRequisiti, amb.Principale.TSMArchiviElencoDitte, amb.Principale.TSMArchiviControlli}
+                voce.PerformClick()
+                amb.Principale.MdiChildren.Single(Function(c) c IsNot indice).Close()
+                Clicca(indice.TVIndice.Nodes(0), True)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ElenchiDaiPulsantiDelPannello_ScrivonoNellArchivio()
         Using amb As New Ambiente(conProgetto:=False)
             Dim f = Apre(amb, Esempio)

@@ -36,6 +36,18 @@ Public Class FileTest
     End Sub
 
     <Fact>
+    Public Sub NuovoProgetto_Annullato_LasciaIlProgettoAperto()
+        Using amb As New Ambiente(conArchivio:=False)
+            Scrive(amb.FileProgetto, "UPDATE Fabbricati SET descrizione = 'Villa Rossi'")
+            Using m As New Modali(DialogResult.Cancel)
+                amb.Principale.TSMFileNew.PerformClick()
+            End Using
+            Assert.Equal("Villa Rossi", Valore(amb.FileProgetto, "SELECT descrizione FROM Fabbricati"))
+            Assert.Equal(amb.FileProgetto, NomeDataBase)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ApriProgetto_DalDialogo_RiapreSenzaDoppioniEPrendeVuotoDallArchivio()
         Using amb As New Ambiente()
             amb.Principale.TSMFileChiudiProgetto.PerformClick()
@@ -100,6 +112,16 @@ Public Class FileTest
             Assert.Equal(amb.FileProgetto, Replace(NomeDataBase, "\", "/"))
             Assert.True(amb.Principale.TSMenuProgetto.Available)
             Assert.Equal(ConnectionState.Open, pconn.State)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CercaProgetto_Annullato_LasciaIlProgettoAperto()
+        Using amb As New Ambiente(conArchivio:=False)
+            Using m As New Modali(New Action(Of Form)(Sub(f) CType(f, frmCerca).TSAnnulla.PerformClick()))
+                amb.Principale.TSMFileCerca.PerformClick()
+            End Using
+            Assert.Equal(amb.FileProgetto, NomeDataBase)
         End Using
     End Sub
 

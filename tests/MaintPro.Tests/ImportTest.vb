@@ -113,6 +113,14 @@ Public Class ImportTest
             End Using
             Assert.Equal("", Nomi(amb.FileProgetto, "SELECT NomeSubsistema FROM Subsistemi"))
             Assert.Equal("- Progetto ACR -", Nomi(amb.FileProgetto, "SELECT IDOpera FROM Fabbricati"))
+            ' CDS: the file is chosen, then Annulla in the CDS window: nothing is opened.
+            Dim cds = Path.Combine(amb.Cartella, "Scuola.cds")
+            File.WriteAllLines(cds, {"[nomefile] Scuola", "[dir] " & amb.Cartella, "[flag] 1"})
+            Using m As New Modali(DialogResult.OK, cds, New Action(Of Form)(Sub(f) CType(f, frmCDSLegge).Cmd_CDS_NO.PerformClick()))
+                amb.Principale.TSMUtilityImportaDaCDS.PerformClick()
+            End Using
+            Assert.Equal(ConnectionState.Closed, pconn.State)
+            Assert.Empty(amb.Principale.MdiChildren)
         End Using
     End Sub
 

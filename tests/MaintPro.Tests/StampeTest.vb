@@ -49,9 +49,9 @@ Public Class StampeTest
         Return f
     End Function
 
-    ''' <summary>The text of a written RTF file, every # tag of its template replaced.</summary>
+    ''' <summary>The text of a written RTF file (plain RTF from its first byte), every # tag of its template replaced.</summary>
     Private Shared Function Rtf(nome As String) As String
-        Dim testo = File.ReadAllText(nome, Text.Encoding.GetEncoding(1252))
+        Dim testo = Text.Encoding.GetEncoding(1252).GetString(File.ReadAllBytes(nome))
         Assert.StartsWith("{\rtf", testo)
         Assert.DoesNotMatch("#[A-Z_]+/[^#\s]*#", testo)
         Return testo
@@ -136,9 +136,14 @@ Public Class StampeTest
     End Sub
 
     <Fact>
-    Public Sub StampaArchivio_Avvia_ScriveLElencoDelleSchedeDellArchivio()
+    Public Sub StampaArchivio_Avvia_ScriveLElencoDelleSchedeDellArchivio_ELEtichettaLoApre()
         Dim uscita = AppPath & "Archivio/Stampa Archivio.RTF"
         Using amb As New Ambiente(conProgetto:=False)
+            ' The opener hands the file to $BROWSER: here one that notes what it was given.
+            Dim aperti = Path.Combine(amb.Cartella, "aperti"), browser = Path.Combine(amb.Cartella, "browser")
+            File.WriteAllText(browser, "#!/bin/sh" & vbLf & "echo ""$1"" >> " & aperti & vbLf)
+            Process.Start("chmod", "+x " & browser).WaitForExit()
+            Environment.SetEnvironmentVariable("BROWSER", browser)
             Ambiente.Esegue(amb.FileArchivio,
                 "INSERT INTO Subsistemi (IDSubsistema, NomeSubsistema, Descrizione) VALUES (1, 'Strutture portanti', 'Telaio in cemento armato');" &
                 "INSERT INTO Componenti (IDComponente, IDSubsistema, NomeComponente, Descrizione) VALUES (1, 1, 'Pilastri', 'Pilastri in calcestruzzo armato');" &
@@ -153,6 +158,9 @@ Public Class StampeTest
                     Assert.Contains(atteso, testo)
                 Next
                 Assert.Equal("", m.Tutto)
+                Evento(f.Lab_FileStampaArc, "OnClick", EventArgs.Empty)
+                Modali.Attende(Function() File.Exists(aperti))
+                Assert.Equal(Path.GetFullPath(uscita), Path.GetFullPath(File.ReadAllText(aperti).Trim()))
                 f.Close()
             End Using
         End Using

@@ -16,12 +16,37 @@ Public Class UtilitaTest
 
             amb.Principale.TSMFileChiudiProgetto.PerformClick()
             File.Delete(amb.FileProgetto)
-            Using m As New Modali(zip)
+            ' In the dialog the user goes to the project's folder and picks the backup listed there.
+            Dim elencati As String() = Nothing
+            Using m As New Modali(New Action(Of Form)(
+                Sub(d)
+                    Dim nome = d.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList)
+                    nome.Text = amb.Cartella
+                    d.AcceptButton.PerformClick()
+                    Dim lista = d.Controls.OfType(Of ListView)().Single()
+                    Modali.Attende(Function() lista.Items.Count > 0, 2000)
+                    elencati = lista.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
+                    nome.Text = "Villa.ZIP"
+                    d.AcceptButton.PerformClick()
+                End Sub))
                 amb.Principale.TSMUtilityRestore.PerformClick()
             End Using
+            Assert.Equal({"Villa.ZIP"}, elencati)
             Assert.True(File.Exists(amb.FileProgetto))
             Assert.Equal(amb.FileProgetto, NomeDataBase)
             Assert.Equal(1, Ambiente.Righe(amb.FileProgetto, "select * from Versione").Rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Restore_AnnullatoDopoLAvvio_NonApreNulla()
+        Using amb As New Ambiente(conArchivio:=False, conProgetto:=False)
+            Using m As New Modali(DialogResult.Cancel)
+                amb.Principale.TSMUtilityRestore.PerformClick()
+                Assert.Single(m.Testi)
+            End Using
+            Assert.Null(NomeDataBase)
+            Assert.True(amb.Principale.Visible)
         End Using
     End Sub
 
@@ -30,9 +55,8 @@ Public Class UtilitaTest
         Using amb As New Ambiente(conArchivio:=False)
             amb.Principale.TSMAnagraficaDatiGenerali.PerformClick()
             Dim casella = CType(amb.Principale.ActiveMdiChild, frmGenerale).TBCitta
-            amb.Principale.Activate()
+            ' Under Mono no window is the active form while the menu is clicked, as after this Focus.
             casella.Focus()
-            Modali.Attende(Function() Form.ActiveForm IsNot Nothing)
             casella.Text = "Villa Rossi"
             amb.Principale.TSMModificaSelectAll.PerformClick()
             Assert.Equal("Villa Rossi", casella.SelectedText)
