@@ -138,7 +138,7 @@ Partial Public Class frmStampe
             For Estrazione = 1 To 1
                 Dim nf As Short = CShort(FreeFile())
                 FileOpen(nf, TempFile, OpenMode.Binary, OpenAccess.Default, OpenShare.Default)
-                Dim sa = "" & ValueCampo
+                Dim sa As String = "" & ValueCampo
                 FilePut(nf, sa)
                 sa = ""
                 FileClose(nf)

@@ -178,12 +178,13 @@ Namespace DLLRTF1
             SostituisciNelDocumento(Tag, ImmagineAppunti(Larghezza, Altezza))
         End Sub
 
-        ' The clipboard's image as an RTF \pict; "" when the clipboard holds none (so under Mono, whose
-        ' clipboard gives no image back, the tag is just removed).
+        ' The clipboard's image as an RTF \pict; "" when the clipboard holds none. Mono's X11 clipboard gives
+        ' no image back (GetImage is Nothing): the image the program put there is taken from Mono's own store.
         Private Function ImmagineAppunti(ByVal Larghezza As Integer, ByVal Altezza As Integer) As String
             Try
                 If Not Clipboard.ContainsImage() Then Return ""
-                Using img As Image = Clipboard.GetImage()
+                Using img As Image = If(Clipboard.GetImage(), GetType(Clipboard).Assembly.GetType("System.Windows.Forms.XplatUIX11").
+                        GetField("Clipboard", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing).GetImage().Clone())
                     Return Pict(img, Larghezza, Altezza)
                 End Using
             Catch ex As Exception

@@ -103,6 +103,43 @@ Public Class StampeTest
     End Sub
 
     <Fact>
+    Public Sub AvviaLeStampe_SchedaConImmagine_IlManualeLaMostraAllaScheda()
+        Using amb As New Ambiente(conArchivio:=False)
+            Ambiente.Esegue(amb.FileProgetto, Progetto)
+            Dim foto = Path.Combine(amb.Cartella, "foto.png")
+            Using b As New Drawing.Bitmap(4, 3)
+                b.SetPixel(1, 1, Drawing.Color.Red)
+                b.Save(foto, Drawing.Imaging.ImageFormat.Png)
+            End Using
+            ' Added as a user adds it: Progetto > Indice dell'Opera, the card, Immagine, Aggiungi.
+            amb.Principale.TSMProIndice.PerformClick()
+            Dim indice = amb.Principale.MdiChildren.OfType(Of Indice)().First()
+            Clicca(indice.TVIndice.Nodes.Find("1 IDSche", True).First(), True)
+            Dim nessuna As Action(Of Form) = Sub(x) Return
+            Using m As New Modali(New Action(Of Form)(Sub(x)
+                                                          Using New Modali(nessuna, foto)
+                                                              CType(x, frmImmagine).TSPImmAdd.PerformClick()
+                                                          End Using
+                                                          x.Close()
+                                                      End Sub))
+                indice.TSPCompoImm.PerformClick()
+            End Using
+            Using m As New Modali()
+                Stampa(amb, "mm mm_imm")
+                Dim testo = Rtf(Path.Combine(amb.Cartella, "Villa_mm.RTF"))
+                ' The picture in the row after the card's description, 15 twips a pixel.
+                Dim pict = Text.RegularExpressions.Regex.Match(testo, "\{\\pict\\pngblip\\picw4\\pich3\\picwgoal60\\pichgoal45 ([0-9a-f]+)\}")
+                Assert.True(pict.Success)
+                Assert.True(pict.Index > testo.IndexOf("Pilastro in angolo nord"))
+                Dim dati = Enumerable.Range(0, pict.Groups(1).Length \ 2).Select(Function(i) Convert.ToByte(pict.Groups(1).Value.Substring(i * 2, 2), 16)).ToArray()
+                Using b As New Drawing.Bitmap(New MemoryStream(dati))
+                    Assert.Equal(Drawing.Color.Red.ToArgb(), b.GetPixel(1, 1).ToArgb())
+                End Using
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AvviaLeStampe_PianoStrutturale_StampaISoliSubsistemiStrutturali()
         Using amb As New Ambiente(conArchivio:=False)
             Ambiente.Esegue(amb.FileProgetto, Progetto)
