@@ -48,6 +48,9 @@ Partial Public Class frmFabbricati
                 unita = 1
                 Num_Fabbr = Nothing
                 NumTotale.DataBindings.Add("Text", FabbriBS, "numfabbr", True, DataSourceUpdateMode.OnPropertyChanged)
+                ' Under Mono setting Text leaves Value as it was (.NET parses the text into Value): the
+                ' bound count is given to Value.
+                NumTotale.Value = Val(NumTotale.Text)
                 ' The handler is called by hand so ComboBoxFab and the grid are rebuilt from the
                 ' bound count as soon as the tab opens.
                 NumTotale_ValueChanged(NumTotale, New System.EventArgs())

@@ -83,6 +83,17 @@ Public Class ProgettoTest
     End Sub
 
     <Fact>
+    Public Sub Fabbricati_UnProgettoConDueFabbricatiLiOffreEntrambi()
+        Using amb As New Ambiente()
+            Ambiente.Esegue(amb.FileProgetto, "UPDATE Fabbricati SET numfabbr = 2 WHERE IDFabbricato = 1")
+            amb.Principale.TSMAnagraficaFabbricati.PerformClick()
+            Dim f = Figlia(Of frmFabbricati)(amb)
+            Assert.Equal("1|2", String.Join("|", f.ComboBoxFab.Items.Cast(Of String)))
+            f.TSButtonEsci.PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Fabbricati_AggiungiECancellaUnaRiga()
         Using amb As New Ambiente()
             amb.Principale.TSMAnagraficaFabbricati.PerformClick()
