@@ -104,7 +104,7 @@ Public Class frmGesSoggetti
     End Sub
 
     ''' <summary>
-    ''' Rows with a null surname are skipped. A null first name becomes an empty subitem, so
+    ''' Rows with a null or empty surname are skipped. A null first name becomes an empty subitem, so
     ''' SubItems(3) always holds IDPersona.
     ''' </summary>
     Private Sub DisegnaLista()
@@ -118,7 +118,7 @@ Public Class frmGesSoggetti
                 Dim nitem As Integer = 0
                 With Soggettireader
                     While .Read
-                        If .Item("cognome") IsNot DBNull.Value Then
+                        If .Item("cognome").ToString <> "" Then
                             nitem = LVSog.Items.Count + 1
                             ' Keys are a running count 1, 2, 3 and so on. The display order comes
                             ' from Sorting on the item text.

@@ -418,10 +418,10 @@ Public Class frmTABSoggetti
     Private Sub VerificaSoggettoNullo()
 
         ' Rows just filled are Unchanged, so Delete only marks them and the collection can still
-        ' be enumerated. A row counts as empty only when both fields are DBNull; empty strings are
-        ' kept.
+        ' be enumerated. A row counts as empty when both fields are DBNull or empty strings (under
+        ' Mono the bindings write a cleared box back as an empty string).
         For Each row In SoggettiTable.Rows
-            If row("Cognome") Is System.DBNull.Value And row("Nome") Is System.DBNull.Value Then
+            If row("Cognome").ToString = "" And row("Nome").ToString = "" Then
                 row.Delete()
             End If
         Next

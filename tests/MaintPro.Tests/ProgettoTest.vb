@@ -141,6 +141,25 @@ Public Class ProgettoTest
     End Sub
 
     <Fact>
+    Public Sub GestioneSoggetti_UnaPersonaAggiuntaVuotaNonResta()
+        Using amb As New Ambiente()
+            Ambiente.Esegue(amb.FileProgetto, "INSERT INTO Persone (IDPersona, cognome, nome) VALUES (1, 'Rossi', 'Mario')")
+            amb.Principale.TSMProGestioneSoggetti.PerformClick()
+            Dim f = Figlia(Of frmGesSoggetti)(amb)
+            Using m As New Modali(New Action(Of Form)(Sub(d) CType(d, frmTABSoggetti).TSBEsci.PerformClick()))
+                f.TSBAddSogg.PerformClick()
+            End Using
+            Assert.Equal("Rossi Mario", String.Join("|", f.LVSog.Items.Cast(Of ListViewItem).Select(Function(i) i.Text)))
+            f.TSBEsci.PerformClick()
+            amb.Principale.TSMArchiviSoggetti.PerformClick()
+            Dim s = Figlia(Of frmTABSoggetti)(amb)
+            Assert.Equal("Rossi|1", s.TBCognome.Text & "|" & s.LabelSoggettiTot.Text)
+            s.TSBEsci.PerformClick()
+            Assert.Equal("1", Valore(amb.FileProgetto, "SELECT COUNT(*) FROM Persone"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Soggetti_NuovoImportaECancellaConISuoiRuoli()
         Using amb As New Ambiente()
             Dim altro = Path.Combine(amb.Cartella, "Altro.mnp")
