@@ -35,6 +35,8 @@ Partial Public Class frmFabbricati
         TLP7.Dock = DockStyle.Fill
         TLP8.Dock = DockStyle.Fill
         ScalaTabelle(Me, Me)
+        ' The tab widths again, now that the tab control has its docked width.
+        frmFabbricati_Resize(Me, EventArgs.Empty)
         ' The binding sources are created here, before SettaFabbricati runs.
         ApriBindingSource()
         TabControlFab.TabPages(0).Select()

@@ -238,6 +238,9 @@ Partial Public Class frmFabbricati
             ' Each tab header gets a quarter of the form width less 50 pixels, e.g. a width of 850
             ' gives headers 200 pixels wide.
             .ItemSize = New Size(CInt((Me.Width - 50) / 4), .ItemSize.Height)
+            ' Mono keeps at the end of a row the tab that overflows it, where Windows begins the next
+            ' row with it: there the four tabs of a row are made just wider than the row.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then .ItemSize = New Size(.Width \ 4 + 1, .ItemSize.Height)
         End With
     End Sub
 

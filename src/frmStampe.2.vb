@@ -30,6 +30,9 @@ Partial Public Class frmStampe
         ProgressBarStampe.Visible = False
         Lab_InStampa.Text = Nothing
 
+        ' This width is then held to the fixed size set below (set after it, Mono would keep it
+        ' instead of the fixed size).
+        Me.Width = MDIMaint.Width * 0.4
         ' Minimum and maximum are the same, so the size is fixed. For example, MyWidth 1920 gives
         ' a width of 768.
         Me.MaximumSize = New System.Drawing.Size(MyWidth * 0.4, MyHeight * 0.6)
@@ -38,8 +41,6 @@ Partial Public Class frmStampe
         Me.MinimizeBox = False
 
         TLPStampe.Dock = DockStyle.Fill
-        ' This width is still held to the fixed size set above.
-        Me.Width = MDIMaint.Width * 0.4
 
         lbl_stampe.Text = "SCELTA DEL TIPO DI STAMPE"
         Option1.Text = "PIANO DI MANUTENZIONE" & vbCrLf & "(D.P.R. n°207 del 05/10/2010 - art.38)"
@@ -60,6 +61,7 @@ Partial Public Class frmStampe
         TLPProg.Dock = DockStyle.Fill
         TLPManMan.Dock = DockStyle.Fill
         TLPManUso.Dock = DockStyle.Fill
+        ScalaTabelle(Me, Me)
 
         AttivaCheck()
 

@@ -94,6 +94,16 @@ Public Class ProgettoTest
     End Sub
 
     <Fact>
+    Public Sub Fabbricati_OgniLinguettaEInteraNellaSuaRiga()
+        Using amb As New Ambiente()
+            amb.Principale.TSMAnagraficaFabbricati.PerformClick()
+            Dim t = Figlia(Of frmFabbricati)(amb).TabControlFab
+            Dim corte = Enumerable.Range(0, t.TabCount).Where(Function(i) Math.Min(t.GetTabRect(i).Right, t.Width) - t.GetTabRect(i).X < TextRenderer.MeasureText(t.TabPages(i).Text, t.Font).Width)
+            Assert.Empty(corte.Select(Function(i) t.TabPages(i).Text))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Fabbricati_AggiungiECancellaUnaRiga()
         Using amb As New Ambiente()
             amb.Principale.TSMAnagraficaFabbricati.PerformClick()

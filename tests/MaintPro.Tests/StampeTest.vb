@@ -117,6 +117,19 @@ Public Class StampeTest
     End Sub
 
     <Fact>
+    Public Sub Finestra_LeScelteEIDettagliDelManualeMostranoTuttoIlTesto()
+        Using amb As New Ambiente(conArchivio:=False), m As New Modali()
+            Dim f As New frmStampe With {.MdiParent = amb.Principale}
+            f.Show()
+            Dim caselle As New List(Of Control) From {f.Option1, f.Option2}
+            f.TabControl.SelectedTab = f.TabPage3
+            caselle.AddRange(f.TLPManMan.Controls.OfType(Of CheckBox)())
+            Assert.Empty(caselle.Where(Function(c) c.Width < c.PreferredSize.Width OrElse c.Height < c.PreferredSize.Height).Select(Function(c) c.Text))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SenzaChiave_StampaDisabilitataEPianoLimitatoA20Elementi()
         Using amb As New Ambiente(conArchivio:=False)
             Assert.False(amb.Principale.TSMFilePrint.Enabled)
