@@ -83,6 +83,27 @@ Public Class ProgettoTest
     End Sub
 
     <Fact>
+    Public Sub Fabbricati_UnProgettoConDueFabbricatiLiOffreEntrambi()
+        Using amb As New Ambiente()
+            Ambiente.Esegue(amb.FileProgetto, "UPDATE Fabbricati SET numfabbr = 2 WHERE IDFabbricato = 1")
+            amb.Principale.TSMAnagraficaFabbricati.PerformClick()
+            Dim f = Figlia(Of frmFabbricati)(amb)
+            Assert.Equal("1|2", String.Join("|", f.ComboBoxFab.Items.Cast(Of String)))
+            f.TSButtonEsci.PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Fabbricati_OgniLinguettaEInteraNellaSuaRiga()
+        Using amb As New Ambiente()
+            amb.Principale.TSMAnagraficaFabbricati.PerformClick()
+            Dim t = Figlia(Of frmFabbricati)(amb).TabControlFab
+            Dim corte = Enumerable.Range(0, t.TabCount).Where(Function(i) Math.Min(t.GetTabRect(i).Right, t.Width) - t.GetTabRect(i).X < TextRenderer.MeasureText(t.TabPages(i).Text, t.Font).Width)
+            Assert.Empty(corte.Select(Function(i) t.TabPages(i).Text))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Fabbricati_AggiungiECancellaUnaRiga()
         Using amb As New Ambiente()
             amb.Principale.TSMAnagraficaFabbricati.PerformClick()
@@ -126,6 +147,25 @@ Public Class ProgettoTest
             f.TSBDel.PerformClick()
             f.TSBEsci.PerformClick()
             Assert.Equal("0", Valore(amb.FileProgetto, "SELECT COUNT(*) FROM Tab_Soggetti"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GestioneSoggetti_UnaPersonaAggiuntaVuotaNonResta()
+        Using amb As New Ambiente()
+            Ambiente.Esegue(amb.FileProgetto, "INSERT INTO Persone (IDPersona, cognome, nome) VALUES (1, 'Rossi', 'Mario')")
+            amb.Principale.TSMProGestioneSoggetti.PerformClick()
+            Dim f = Figlia(Of frmGesSoggetti)(amb)
+            Using m As New Modali(New Action(Of Form)(Sub(d) CType(d, frmTABSoggetti).TSBEsci.PerformClick()))
+                f.TSBAddSogg.PerformClick()
+            End Using
+            Assert.Equal("Rossi Mario", String.Join("|", f.LVSog.Items.Cast(Of ListViewItem).Select(Function(i) i.Text)))
+            f.TSBEsci.PerformClick()
+            amb.Principale.TSMArchiviSoggetti.PerformClick()
+            Dim s = Figlia(Of frmTABSoggetti)(amb)
+            Assert.Equal("Rossi|1", s.TBCognome.Text & "|" & s.LabelSoggettiTot.Text)
+            s.TSBEsci.PerformClick()
+            Assert.Equal("1", Valore(amb.FileProgetto, "SELECT COUNT(*) FROM Persone"))
         End Using
     End Sub
 
