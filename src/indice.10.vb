@@ -414,16 +414,17 @@ exitsub:
     End Sub
 
     ''' <summary>
-    ''' The selected node is painted light blue whether or not the tree has focus.
+    ''' The selected node is painted light blue whether or not the tree has focus; the others in
+    ''' their own back colour (the search's yellow) where they have one.
     ''' </summary>
     Private Sub TVIndice_DrawNode(sender As Object, e As DrawTreeNodeEventArgs) Handles TVIndice.DrawNode
 
         If (e.State And TreeNodeStates.Selected) <> 0 Then
             e.Graphics.FillRectangle(Brushes.LightBlue, e.Bounds)
-            TextRenderer.DrawText(e.Graphics, e.Node.Text, e.Node.NodeFont, e.Bounds, Color.Black, Color.Empty, TextFormatFlags.VerticalCenter)
+            TextRenderer.DrawText(e.Graphics, e.Node.Text, If(e.Node.NodeFont, TVIndice.Font), e.Bounds, Color.Black, Color.Empty, TextFormatFlags.VerticalCenter)
         Else
-            e.Graphics.FillRectangle(SystemBrushes.Window, e.Bounds)
-            TextRenderer.DrawText(e.Graphics, e.Node.Text, e.Node.NodeFont, e.Bounds, SystemColors.WindowText, Color.Empty, TextFormatFlags.VerticalCenter)
+            e.Graphics.FillRectangle(New SolidBrush(If(e.Node.BackColor.IsEmpty, SystemColors.Window, e.Node.BackColor)), e.Bounds)
+            TextRenderer.DrawText(e.Graphics, e.Node.Text, If(e.Node.NodeFont, TVIndice.Font), e.Bounds, SystemColors.WindowText, Color.Empty, TextFormatFlags.VerticalCenter)
         End If
 
     End Sub

@@ -1,3 +1,4 @@
+Imports System.Drawing
 Imports System.Reflection
 
 ''' <summary>What a user's mouse does on a tree, through the tree's own event methods.</summary>
@@ -13,6 +14,16 @@ Module Alberi
         Evento(n.TreeView, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(n, MouseButtons.Left, 1, 0, 0))
         If doppio Then Evento(n.TreeView, "OnNodeMouseDoubleClick", New TreeNodeMouseClickEventArgs(n, MouseButtons.Left, 2, 0, 0))
         Return n
+    End Function
+
+    ''' <summary>The colour the tree paints under most of the node (its background; DrawNode included).</summary>
+    Function Dipinto(n As TreeNode) As Color
+        Using b As New Bitmap(n.TreeView.Width, n.TreeView.Height)
+            n.TreeView.DrawToBitmap(b, New Rectangle(Point.Empty, b.Size))
+            Dim r = n.Bounds
+            Dim punti = From x In Enumerable.Range(r.X, r.Width) From y In Enumerable.Range(r.Y, r.Height) Select b.GetPixel(x, y)
+            Return punti.GroupBy(Function(c) c.ToArgb()).OrderByDescending(Function(g) g.Count()).First().First()
+        End Using
     End Function
 
 End Module

@@ -259,12 +259,12 @@ Public Class ArchivioTest
             c.TBCerca.Text = "PILASTR"
             c.RBSchede.Checked = True
             c.TSBAvvia.PerformClick()
-            f.TVArchivio.Refresh()
-            Assert.Equal(Color.Yellow, Nodo(f.TVArchivio, "Pilastro angolare").BackColor)
-            Assert.NotEqual(Color.Yellow, Nodo(f.TVArchivio, "Pilastri").BackColor)
+            ' What the tree paints, not only the colour the search gave the node.
+            Assert.Equal(Color.Yellow.ToArgb(), Dipinto(Nodo(f.TVArchivio, "Pilastro angolare")).ToArgb())
+            Assert.NotEqual(Color.Yellow.ToArgb(), Dipinto(Nodo(f.TVArchivio, "Pilastri")).ToArgb())
             c.RBTutti.Checked = True
             c.TSBAvvia.PerformClick()
-            Assert.Equal(Color.Yellow, Nodo(f.TVArchivio, "Pilastri").BackColor)
+            Assert.Equal(Color.Yellow.ToArgb(), Dipinto(Nodo(f.TVArchivio, "Pilastri")).ToArgb())
             c.TSBEsci.PerformClick()
             Assert.NotEqual(Color.Yellow, Nodo(f.TVArchivio, "Pilastro angolare").BackColor)
         End Using

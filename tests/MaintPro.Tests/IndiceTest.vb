@@ -364,7 +364,8 @@ Public Class IndiceTest
             c.TBCerca.Text = "pila"
             c.RBCompo.Checked = True
             c.TSBAvvia.PerformClick()
-            Assert.Equal(Color.Yellow, Nodo(f.TVIndice, "1 IDComp").BackColor)
+            ' What the tree paints, not only the colour the search gave the node.
+            Assert.Equal(Color.Yellow.ToArgb(), Dipinto(Nodo(f.TVIndice, "1 IDComp")).ToArgb())
             Assert.NotEqual(Color.Yellow, Nodo(f.TVIndice, "1 IDSche").BackColor)
             c.TSBEsci.PerformClick()
         End Using
