@@ -279,11 +279,10 @@ Partial Public Class Archivio
                     With Reader
                         Do While .Read()
                             If table = "Tab_Con_RP" Then
-                                ' RP keys are remapped only when source and target share aconn and
-                                ' flAnRp is set: by title for a single-sheet copy, otherwise
-                                ' through KeyCtrl. On any other connection except pconn the source
-                                ' key is kept as is.
-                                If CopyConn Is aconn And flAnRp = True Then
+                                ' RP keys are remapped when the source is the archive or the project
+                                ' and flAnRp is set: by title for a single-sheet copy, otherwise
+                                ' through KeyCtrl. Otherwise the source key is kept as is.
+                                If (CopyConn Is aconn Or CopyConn Is pconn) And flAnRp = True Then
                                     If flCopiaSchedaSingola Then
                                         KeyId = Reader("KeyID")
                                         NewKeyId = AssegnaIDByTitolo_RP(KeyId)

@@ -221,6 +221,7 @@ Public Class IndiceTest
             Trascina(Nodo(f.TVIndice, "1 IDSub"), a.TVArchivio.Nodes(0))
             Assert.Equal("Pilastro angolare,Trave di bordo", Valore(amb.FileArchivio, "SELECT group_concat(NomeSchede) FROM Schede"))
             Assert.Equal("Controllo fessure", Valore(amb.FileArchivio, "SELECT titolo FROM Tab_Bottoni WHERE IDBottoni = 'B_cont'"))
+            Assert.Equal("Resistenza", Valore(amb.FileArchivio, "SELECT d.titolo FROM Tab_Con_RP r JOIN Des_componenti d ON d.PrimaryKey = r.KeyID JOIN Tab_Bottoni b ON b.IDTabBot = r.IDTabBot AND b.IDBottoni = 'B_cont'"))
         End Using
     End Sub
 
