@@ -387,7 +387,7 @@ Partial Public Class Indice
         With ComboBox3ClReq
             ' Binding the Dictionary exposes KeyValuePair items, so Value is displayed and the
             ' string Key becomes SelectedValue.
-            .DataSource = New BindingSource(dictionary, Nothing)
+            .DataSource = New BindingSource(dictionary.ToList(), Nothing)
             .DisplayMember = "Value"
             .ValueMember = "Key"
         End With
@@ -412,7 +412,7 @@ Partial Public Class Indice
             End While
         End With
 
-        MyCombo.DataSource = New BindingSource(myDict, Nothing)
+        MyCombo.DataSource = New BindingSource(myDict.ToList(), Nothing)
         MyCombo.DisplayMember = "Value"
         MyCombo.ValueMember = "Key"
 

@@ -331,6 +331,18 @@ Public Class IndiceTest
     End Sub
 
     <Fact>
+    Public Sub Controllo_NuovoSenzaDitteNeTipiDiControllo()
+        Using amb As New Ambiente(False)
+            Dim f = Apre(amb, Progetto & "DELETE FROM Tab_Ditte; DELETE FROM Tab_Controllo;")
+            Clicca(Nodo(f.TVIndice, "1 IDSche"), True)
+            Clicca(Nodo(f.TVCompoI, "B_cont"))
+            f.TSPCompoAdd.PerformClick()
+            Clicca(Nodo(f.TVCompoI, "B_cont").Nodes(1))
+            Assert.Equal("Titolo", f.TBBot5Nome.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Immagine_DellaSchedaNelProgetto()
         Using amb As New Ambiente(False)
             Dim f = Apre(amb)
