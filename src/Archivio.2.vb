@@ -54,6 +54,7 @@ Partial Public Class Archivio
 
         End With
         TLPArchivio.Dock = DockStyle.Fill
+        ScalaTabelle(Me, Me)
         ToolTipArchivio.SetToolTip(Me.BTN5Ditte, "Apri Ditte")
         ToolTipArchivio.SetToolTip(Me.BTNReq, "Apri Classe Requisiti")
         ToolTipArchivio.SetToolTip(Me.BTN5An, "Apri Controlli")

@@ -54,6 +54,7 @@ Partial Public Class Indice
             .Panel2Collapsed = True
         End With
         TLPIndice.Dock = DockStyle.Fill
+        ScalaTabelle(Me, Me)
         ToolTipIndice.SetToolTip(BTN5Ditte, "Apri Ditte")
         ToolTipIndice.SetToolTip(BTNReq, "Apri Classe Requisiti")
         ToolTipIndice.SetToolTip(BTN5An, "Apri Controlli")

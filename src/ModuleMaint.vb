@@ -94,20 +94,21 @@ Public Module ModuleMaint
     End Function
 
     ''' <summary>
-    ''' Mono rimpicciolisce i form disegnati per caratteri 16x31 ma, a differenza di .NET, non le colonne
+    ''' Mono rimpicciolisce i form disegnati per caratteri 16x31 (Archivio per 240 dpi) ma, a differenza di .NET, non le colonne
     ''' e le righe a misura fissa dei loro TableLayoutPanel, che lasciano così a zero le caselle nelle
     ''' colonne e righe in percentuale: le scala qui nella stessa proporzione del form.
     ''' </summary>
     Public Sub ScalaTabelle(ByVal ctl As Control, ByVal frm As Form)
         If Type.GetType("Mono.Runtime") Is Nothing Then Exit Sub
+        Dim disegno As SizeF = If(frm.AutoScaleMode = AutoScaleMode.Dpi, New SizeF(240, 240), New SizeF(16, 31))
         For Each figlio As Control In ctl.Controls
             Dim tabella As TableLayoutPanel = TryCast(figlio, TableLayoutPanel)
             If tabella IsNot Nothing Then
                 For Each colonna As ColumnStyle In tabella.ColumnStyles
-                    If colonna.SizeType = SizeType.Absolute Then colonna.Width = colonna.Width * frm.CurrentAutoScaleDimensions.Width / 16
+                    If colonna.SizeType = SizeType.Absolute Then colonna.Width = colonna.Width * frm.CurrentAutoScaleDimensions.Width / disegno.Width
                 Next
                 For Each riga As RowStyle In tabella.RowStyles
-                    If riga.SizeType = SizeType.Absolute Then riga.Height = riga.Height * frm.CurrentAutoScaleDimensions.Height / 31
+                    If riga.SizeType = SizeType.Absolute Then riga.Height = riga.Height * frm.CurrentAutoScaleDimensions.Height / disegno.Height
                 Next
             End If
             ScalaTabelle(figlio, frm)

@@ -335,6 +335,18 @@ Public Class ArchivioTest
     End Sub
 
     <Fact>
+    Public Sub Controllo_IlPannelloMostraCadenzaScadenzaEPaginaDue()
+        Using amb As New Ambiente(conProgetto:=False), m As New Modali()
+            Dim f = Apre(amb, Esempio)
+            f.WindowState = FormWindowState.Maximized
+            Clicca(Nodo(f.TVArchivio, "Pilastro angolare"), True)
+            Clicca(f.TVCompoA.Nodes(0).Nodes("B_cont").Nodes(0))
+            Assert.True(f.ComboBox5Cad.Width > 0 AndAlso f.TBBot5Sca.Width > 0, "Cadenza e Scadenza senza larghezza")
+            Assert.True(f.NumericUpDown5Per.Bottom <= f.TLPBot5.Height AndAlso f.BTNRight5.Right <= f.TLPBot5.Width, "fuori dal pannello")
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SenzaChiave_LArchivioSiFermaA20Elementi()
         Dim sql = String.Join(";", Enumerable.Range(1, 25).Select(Function(i) "INSERT INTO Subsistemi (IDFabbricato, NomeSubsistema, IDInserimento) VALUES (0, 'Sub " & i & "', " & i & ")"))
         Using amb As New Ambiente(conProgetto:=False), m As New Modali()

@@ -343,6 +343,18 @@ Public Class IndiceTest
     End Sub
 
     <Fact>
+    Public Sub Controllo_IlPannelloMostraCadenzaScadenzaEPaginaDue()
+        Using amb As New Ambiente(False)
+            Dim f = Apre(amb)
+            f.WindowState = FormWindowState.Maximized
+            Clicca(Nodo(f.TVIndice, "1 IDSche"), True)
+            Clicca(Nodo(f.TVCompoI, "B_cont").Nodes(0))
+            Assert.True(f.ComboBox5Cad.Width > 0 AndAlso f.TBBot5Sca.Width > 0, "Cadenza e Scadenza senza larghezza")
+            Assert.True(f.NumericUpDown5Per.Bottom <= f.TLPBot5.Height AndAlso f.BTNRight5.Right <= f.TLPBot5.Width, "fuori dal pannello")
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Immagine_DellaSchedaNelProgetto()
         Using amb As New Ambiente(False)
             Dim f = Apre(amb)
