@@ -208,8 +208,8 @@ Partial Public Class Archivio
                     .Filter = "IDTabBot = " & "'" & MyPk & "'"
                     TabBottoniTable.DefaultView.RowFilter = .Filter
                     ' TabRow is a class field. ComboBox5Pro and ComboBox5Ditta write Procedura and
-                    ' Ditta into this row when they lose focus, so it must be the row of the node
-                    ' last clicked.
+                    ' Ditta into this row when a value is picked or they lose focus, so it must be
+                    ' the row of the node last clicked.
                     TabRow = TabBottoniTable.DefaultView.Item(0)
                     '--------------------------------------------------------
 
@@ -696,7 +696,7 @@ Partial Public Class Archivio
 
     End Sub
 
-    Private Sub ComboBox5Pro_LostFocus(sender As Object, e As EventArgs) Handles ComboBox5Pro.LostFocus
+    Private Sub ComboBox5Pro_LostFocus(sender As Object, e As EventArgs) Handles ComboBox5Pro.LostFocus, ComboBox5Pro.SelectionChangeCommitted
 
         Dim MyValue As Integer
         ' SelectedValue is a String key converted to Integer outside the Try. Only the row write
@@ -711,7 +711,7 @@ Partial Public Class Archivio
 
     End Sub
 
-    Private Sub ComboBox5Dittao_LostFocus(sender As Object, e As EventArgs) Handles ComboBox5Ditta.LostFocus
+    Private Sub ComboBox5Dittao_LostFocus(sender As Object, e As EventArgs) Handles ComboBox5Ditta.LostFocus, ComboBox5Ditta.SelectionChangeCommitted
 
         Dim MyValue As Integer
         MyValue = ComboBox5Ditta.SelectedValue

@@ -335,6 +335,21 @@ Public Class ArchivioTest
     End Sub
 
     <Fact>
+    Public Sub Controllo_ProceduraEDittaSceltaDallaFreccia_SonoSalvate()
+        Using amb As New Ambiente(conProgetto:=False), m As New Modali()
+            Dim f = Apre(amb, Esempio & "INSERT INTO Tab_Ditte (ID, Descrizione) VALUES (1, 'Edil Rossi'); INSERT INTO Tab_Controllo (ID, Descrizione) VALUES (1, 'Visivo');")
+            Clicca(Nodo(f.TVArchivio, "Pilastro angolare"), True)
+            Clicca(f.TVCompoA.Nodes(0).Nodes("B_cont").Nodes(0))
+            ' The pick made in the open list, with no focus moved (as a click on the arrow under Mono).
+            f.ComboBox5Pro.SelectedIndex = 0
+            Evento(f.ComboBox5Pro, "OnSelectionChangeCommitted", EventArgs.Empty)
+            f.ComboBox5Ditta.SelectedIndex = 0
+            Evento(f.ComboBox5Ditta, "OnSelectionChangeCommitted", EventArgs.Empty)
+            Assert.Equal("1 1", Valore(amb, "SELECT Procedura || ' ' || Ditta FROM Tab_Bottoni WHERE IDTabBot = 2"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Controllo_IlPannelloMostraCadenzaScadenzaEPaginaDue()
         Using amb As New Ambiente(conProgetto:=False), m As New Modali()
             Dim f = Apre(amb, Esempio)
