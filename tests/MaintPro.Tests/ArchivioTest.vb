@@ -259,12 +259,12 @@ Public Class ArchivioTest
             c.TBCerca.Text = "PILASTR"
             c.RBSchede.Checked = True
             c.TSBAvvia.PerformClick()
-            f.TVArchivio.Refresh()
-            Assert.Equal(Color.Yellow, Nodo(f.TVArchivio, "Pilastro angolare").BackColor)
-            Assert.NotEqual(Color.Yellow, Nodo(f.TVArchivio, "Pilastri").BackColor)
+            ' What the tree paints, not only the colour the search gave the node.
+            Assert.Equal(Color.Yellow.ToArgb(), Dipinto(Nodo(f.TVArchivio, "Pilastro angolare")).ToArgb())
+            Assert.NotEqual(Color.Yellow.ToArgb(), Dipinto(Nodo(f.TVArchivio, "Pilastri")).ToArgb())
             c.RBTutti.Checked = True
             c.TSBAvvia.PerformClick()
-            Assert.Equal(Color.Yellow, Nodo(f.TVArchivio, "Pilastri").BackColor)
+            Assert.Equal(Color.Yellow.ToArgb(), Dipinto(Nodo(f.TVArchivio, "Pilastri")).ToArgb())
             c.TSBEsci.PerformClick()
             Assert.NotEqual(Color.Yellow, Nodo(f.TVArchivio, "Pilastro angolare").BackColor)
         End Using
@@ -344,6 +344,33 @@ Public Class ArchivioTest
                 f.BTN5An.PerformClick()
             End Using
             Assert.Equal("Sicurezza Edil Rossi Visivo", Valore(amb, "SELECT (SELECT Descrizione FROM Tab_CL_Requisiti WHERE ID_Req = 2) || ' ' || (SELECT Descrizione FROM Tab_Ditte) || ' ' || (SELECT Descrizione FROM Tab_Controllo)"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Controllo_ProceduraEDittaSceltaDallaFreccia_SonoSalvate()
+        Using amb As New Ambiente(conProgetto:=False), m As New Modali()
+            Dim f = Apre(amb, Esempio & "INSERT INTO Tab_Ditte (ID, Descrizione) VALUES (1, 'Edil Rossi'); INSERT INTO Tab_Controllo (ID, Descrizione) VALUES (1, 'Visivo');")
+            Clicca(Nodo(f.TVArchivio, "Pilastro angolare"), True)
+            Clicca(f.TVCompoA.Nodes(0).Nodes("B_cont").Nodes(0))
+            ' The pick made in the open list, with no focus moved (as a click on the arrow under Mono).
+            f.ComboBox5Pro.SelectedIndex = 0
+            Evento(f.ComboBox5Pro, "OnSelectionChangeCommitted", EventArgs.Empty)
+            f.ComboBox5Ditta.SelectedIndex = 0
+            Evento(f.ComboBox5Ditta, "OnSelectionChangeCommitted", EventArgs.Empty)
+            Assert.Equal("1 1", Valore(amb, "SELECT Procedura || ' ' || Ditta FROM Tab_Bottoni WHERE IDTabBot = 2"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Controllo_IlPannelloMostraCadenzaScadenzaEPaginaDue()
+        Using amb As New Ambiente(conProgetto:=False), m As New Modali()
+            Dim f = Apre(amb, Esempio)
+            f.WindowState = FormWindowState.Maximized
+            Clicca(Nodo(f.TVArchivio, "Pilastro angolare"), True)
+            Clicca(f.TVCompoA.Nodes(0).Nodes("B_cont").Nodes(0))
+            Assert.True(f.ComboBox5Cad.Width > 0 AndAlso f.TBBot5Sca.Width > 0, "Cadenza e Scadenza senza larghezza")
+            Assert.True(f.NumericUpDown5Per.Bottom <= f.TLPBot5.Height AndAlso f.BTNRight5.Right <= f.TLPBot5.Width, "fuori dal pannello")
         End Using
     End Sub
 

@@ -221,6 +221,7 @@ Public Class IndiceTest
             Trascina(Nodo(f.TVIndice, "1 IDSub"), a.TVArchivio.Nodes(0))
             Assert.Equal("Pilastro angolare,Trave di bordo", Valore(amb.FileArchivio, "SELECT group_concat(NomeSchede) FROM Schede"))
             Assert.Equal("Controllo fessure", Valore(amb.FileArchivio, "SELECT titolo FROM Tab_Bottoni WHERE IDBottoni = 'B_cont'"))
+            Assert.Equal("Resistenza", Valore(amb.FileArchivio, "SELECT d.titolo FROM Tab_Con_RP r JOIN Des_componenti d ON d.PrimaryKey = r.KeyID JOIN Tab_Bottoni b ON b.IDTabBot = r.IDTabBot AND b.IDBottoni = 'B_cont'"))
         End Using
     End Sub
 
@@ -330,6 +331,30 @@ Public Class IndiceTest
     End Sub
 
     <Fact>
+    Public Sub Controllo_NuovoSenzaDitteNeTipiDiControllo()
+        Using amb As New Ambiente(False)
+            Dim f = Apre(amb, Progetto & "DELETE FROM Tab_Ditte; DELETE FROM Tab_Controllo;")
+            Clicca(Nodo(f.TVIndice, "1 IDSche"), True)
+            Clicca(Nodo(f.TVCompoI, "B_cont"))
+            f.TSPCompoAdd.PerformClick()
+            Clicca(Nodo(f.TVCompoI, "B_cont").Nodes(1))
+            Assert.Equal("Titolo", f.TBBot5Nome.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Controllo_IlPannelloMostraCadenzaScadenzaEPaginaDue()
+        Using amb As New Ambiente(False)
+            Dim f = Apre(amb)
+            f.WindowState = FormWindowState.Maximized
+            Clicca(Nodo(f.TVIndice, "1 IDSche"), True)
+            Clicca(Nodo(f.TVCompoI, "B_cont").Nodes(0))
+            Assert.True(f.ComboBox5Cad.Width > 0 AndAlso f.TBBot5Sca.Width > 0, "Cadenza e Scadenza senza larghezza")
+            Assert.True(f.NumericUpDown5Per.Bottom <= f.TLPBot5.Height AndAlso f.BTNRight5.Right <= f.TLPBot5.Width, "fuori dal pannello")
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Immagine_DellaSchedaNelProgetto()
         Using amb As New Ambiente(False)
             Dim f = Apre(amb)
@@ -364,7 +389,8 @@ Public Class IndiceTest
             c.TBCerca.Text = "pila"
             c.RBCompo.Checked = True
             c.TSBAvvia.PerformClick()
-            Assert.Equal(Color.Yellow, Nodo(f.TVIndice, "1 IDComp").BackColor)
+            ' What the tree paints, not only the colour the search gave the node.
+            Assert.Equal(Color.Yellow.ToArgb(), Dipinto(Nodo(f.TVIndice, "1 IDComp")).ToArgb())
             Assert.NotEqual(Color.Yellow, Nodo(f.TVIndice, "1 IDSche").BackColor)
             c.TSBEsci.PerformClick()
         End Using
