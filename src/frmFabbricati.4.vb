@@ -226,11 +226,12 @@ Partial Public Class frmFabbricati
     Private Sub frmFabbricati_Closed(sender As Object, e As EventArgs) Handles MyBase.Closed
         AggiornaDataBase()
     End Sub
-    Private Sub DateTimePickerFab_TextChanged(sender As Object, e As EventArgs) Handles DateTimePickerFab.TextChanged
-        ' The text box gets the picker's date in the current culture's short date format.
+    Private Sub DateTimePickerFab_TextChanged(sender As Object, e As EventArgs) Handles DateTimePickerFab.TextChanged, DateTimePickerFab.ValueChanged
+        ' The text box gets the picker's date in the current culture's short date format (under Mono a
+        ' picked date raises only ValueChanged).
         TBDataFab.Text = DateTimePickerFab.Value.ToShortDateString
     End Sub
-    Private Sub DateTimePickerTer_TextChanged(sender As Object, e As EventArgs) Handles DateTimePickerTer.TextChanged
+    Private Sub DateTimePickerTer_TextChanged(sender As Object, e As EventArgs) Handles DateTimePickerTer.TextChanged, DateTimePickerTer.ValueChanged
         TBDataTer.Text = DateTimePickerTer.Value.ToShortDateString
     End Sub
     Private Sub frmFabbricati_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize

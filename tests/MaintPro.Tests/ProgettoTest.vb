@@ -61,6 +61,8 @@ Public Class ProgettoTest
             f.NumTotale.Value = 2
             f.TabControlFab.SelectedIndex = 2
             f.TBIstatFab.Text = "022205"
+            ' The acquisition date picked with the calendar button beside its box.
+            f.DateTimePickerFab.Value = New Date(2025, 3, 15)
             Scrive(f.DGVFab, 1, "123")
             f.TabControlFab.SelectedIndex = 6
             Assert.Equal(3, f.DGVPertinenza.Rows.Count)
@@ -70,7 +72,7 @@ Public Class ProgettoTest
             Assert.Equal("Villa", Valore(p, "SELECT Risposta FROM Anagrafica WHERE IDFabbricato = 1 AND IDUnita = 1 AND IDPagina = 'P_dage' AND Domanda = 'Denominazione del fabbricato'"))
             Assert.Equal("5", Valore(p, "SELECT COUNT(*) FROM Anagrafica WHERE IDFabbricato = 1 AND IDUnita = 2 AND IDPagina = 'P_dage'"))
             Assert.Equal("123", Valore(p, "SELECT Risposta FROM Anagrafica WHERE IDFabbricato = 1 AND IDFabbr = 1 AND IDUnita = 1 AND IDPagina = 'P_immo' AND Domanda = 'Particella'"))
-            Assert.Equal("2|022205", String.Join("|", Ambiente.Righe(p, "SELECT numfabbr, f_istat FROM Fabbricati WHERE IDFabbricato = 1").Rows(0).ItemArray))
+            Assert.Equal("2|022205|15/03/2025", String.Join("|", Ambiente.Righe(p, "SELECT numfabbr, f_istat, f_acquisizione FROM Fabbricati WHERE IDFabbricato = 1").Rows(0).ItemArray))
 
             ' Opened again, the pages keep their rows: none is made twice.
             Dim righe = Valore(p, "SELECT COUNT(*) FROM Anagrafica")
