@@ -212,7 +212,9 @@ Partial Public Class Archivio
             TextRenderer.DrawText(e.Graphics, e.Node.Text, If(e.Node.NodeFont, TVArchivio.Font), e.Bounds, Color.Black, Color.Empty, TextFormatFlags.VerticalCenter)
         Else
             'Draw the background, in the node's own colour where it has one, and node text for an unselected node.
-            e.Graphics.FillRectangle(New SolidBrush(If(e.Node.BackColor.IsEmpty, System.Drawing.SystemColors.Window, e.Node.BackColor)), e.Bounds)
+            Using sfondo As New SolidBrush(If(e.Node.BackColor.IsEmpty, System.Drawing.SystemColors.Window, e.Node.BackColor))
+                e.Graphics.FillRectangle(sfondo, e.Bounds)
+            End Using
             'Use TextRenderer to draw text so that it is consistent with other controls.
             TextRenderer.DrawText(e.Graphics, e.Node.Text, If(e.Node.NodeFont, TVArchivio.Font), e.Bounds, System.Drawing.SystemColors.WindowText, Color.Empty, TextFormatFlags.VerticalCenter)
         End If

@@ -423,7 +423,9 @@ exitsub:
             e.Graphics.FillRectangle(Brushes.LightBlue, e.Bounds)
             TextRenderer.DrawText(e.Graphics, e.Node.Text, If(e.Node.NodeFont, TVIndice.Font), e.Bounds, Color.Black, Color.Empty, TextFormatFlags.VerticalCenter)
         Else
-            e.Graphics.FillRectangle(New SolidBrush(If(e.Node.BackColor.IsEmpty, SystemColors.Window, e.Node.BackColor)), e.Bounds)
+            Using sfondo As New SolidBrush(If(e.Node.BackColor.IsEmpty, SystemColors.Window, e.Node.BackColor))
+                e.Graphics.FillRectangle(sfondo, e.Bounds)
+            End Using
             TextRenderer.DrawText(e.Graphics, e.Node.Text, If(e.Node.NodeFont, TVIndice.Font), e.Bounds, SystemColors.WindowText, Color.Empty, TextFormatFlags.VerticalCenter)
         End If
 
