@@ -65,6 +65,19 @@ Public Class Ambiente
         End Using
     End Sub
 
+    ''' <summary>Adds the picture file foto to the card as a user does: the Immagine button, Aggiungi, the window closed.</summary>
+    Public Shared Sub AggiungeImmagine(bottone As ToolStripItem, foto As String)
+        Dim nessuna As Action(Of Form) = Sub(x) Return
+        Using m As New Modali(New Action(Of Form)(Sub(x)
+                                                      Using New Modali(nessuna, foto)
+                                                          CType(x, frmImmagine).TSPImmAdd.PerformClick()
+                                                      End Using
+                                                      x.Close()
+                                                  End Sub))
+            bottone.PerformClick()
+        End Using
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Using m As New Modali()
             Principale.Close()

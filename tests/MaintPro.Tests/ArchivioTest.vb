@@ -223,16 +223,9 @@ Public Class ArchivioTest
                 b.Save(foto, Imaging.ImageFormat.Bmp)
             End Using
             Clicca(Nodo(f.TVArchivio, "Pilastro angolare"), True)
+            Ambiente.AggiungeImmagine(f.TSPCompoImm, foto)
             Dim nessuna As Action(Of Form) = Sub(x) Return
             Dim mostrata As Image = Nothing
-            Using m As New Modali(New Action(Of Form)(Sub(x)
-                                                          Using New Modali(nessuna, foto)
-                                                              CType(x, frmImmagine).TSPImmAdd.PerformClick()
-                                                          End Using
-                                                          x.Close()
-                                                      End Sub))
-                f.TSPCompoImm.PerformClick()
-            End Using
             ' SQLite keeps a NUL of the picture as U+FFFF (see the stand-in); the bytes are the file's.
             Dim testo = Valore(amb, "SELECT Immagine FROM Schede WHERE IDSchede = 1").Replace(ChrW(&HFFFF), ChrW(0))
             Assert.Equal(File.ReadAllBytes(foto), System.Text.Encoding.GetEncoding(1252).GetBytes(testo))

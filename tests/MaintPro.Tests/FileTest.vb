@@ -1,22 +1,14 @@
 Imports System.Reflection
-Imports Mono.Data.Sqlite
 
 ''' <summary>
 ''' The project and archive jobs of the File and Utilità menus, on files made by the test, checked on disk.
 ''' </summary>
 Public Class FileTest
 
-    Private Shared Sub Scrive(file As String, sql As String)
-        Using conn As New SqliteConnection("Data Source=" & file), cmd As New SqliteCommand(sql, conn)
-            conn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
     ''' <summary>Leaves free pages in the file (a row written and deleted), so compaction makes it smaller.</summary>
     Private Shared Sub Gonfia(file As String)
-        Scrive(file, "INSERT INTO Tab_Ditte (Descrizione, Specifica) VALUES ('Gonfia', zeroblob(200000))")
-        Scrive(file, "DELETE FROM Tab_Ditte WHERE Descrizione = 'Gonfia'")
+        Ambiente.Esegue(file, "INSERT INTO Tab_Ditte (Descrizione, Specifica) VALUES ('Gonfia', zeroblob(200000))")
+        Ambiente.Esegue(file, "DELETE FROM Tab_Ditte WHERE Descrizione = 'Gonfia'")
     End Sub
 
     Private Shared Function Valore(file As String, sql As String) As Object
@@ -38,7 +30,7 @@ Public Class FileTest
     <Fact>
     Public Sub NuovoProgetto_Annullato_LasciaIlProgettoAperto()
         Using amb As New Ambiente(conArchivio:=False)
-            Scrive(amb.FileProgetto, "UPDATE Fabbricati SET descrizione = 'Villa Rossi'")
+            Ambiente.Esegue(amb.FileProgetto, "UPDATE Fabbricati SET descrizione = 'Villa Rossi'")
             Using m As New Modali(DialogResult.Cancel)
                 amb.Principale.TSMFileNew.PerformClick()
             End Using
@@ -52,8 +44,8 @@ Public Class FileTest
         Using amb As New Ambiente()
             amb.Principale.TSMFileChiudiProgetto.PerformClick()
             Dim domande = Valore(amb.FileProgetto, "SELECT COUNT(*) FROM Anagrafica")
-            Scrive(amb.FileArchivio, "INSERT INTO Subsistemi (NomeSubsistema, Vuoto) VALUES ('Strutture', 1)")
-            Scrive(amb.FileProgetto, "INSERT INTO Subsistemi (NomeSubsistema, Vuoto) VALUES ('Strutture', 0)")
+            Ambiente.Esegue(amb.FileArchivio, "INSERT INTO Subsistemi (NomeSubsistema, Vuoto) VALUES ('Strutture', 1)")
+            Ambiente.Esegue(amb.FileProgetto, "INSERT INTO Subsistemi (NomeSubsistema, Vuoto) VALUES ('Strutture', 0)")
             Using m As New Modali(amb.FileProgetto)
                 amb.Principale.TSMFileOpen.PerformClick()
             End Using
@@ -139,7 +131,7 @@ Public Class FileTest
             Assert.True(File.Exists(bk1))
             Assert.False(File.Exists(bk2))
             For Each nome In {"Secondo", "Terzo"}
-                Scrive(amb.FileProgetto, "INSERT INTO Persone (cognome) VALUES ('" & nome & "')")
+                Ambiente.Esegue(amb.FileProgetto, "INSERT INTO Persone (cognome) VALUES ('" & nome & "')")
                 amb.Principale.TSMFileMenu1.PerformClick()
                 amb.Principale.TSMFileSave.PerformClick()
             Next
@@ -276,8 +268,8 @@ Public Class FileTest
     Public Sub ProgettoVersione5_ConvertitoAllApertura()
         Using amb As New Ambiente()
             amb.Principale.TSMFileChiudiProgetto.PerformClick()
-            Scrive(amb.FileProgetto, "UPDATE Versione SET Versione = 5")
-            Scrive(amb.FileProgetto, "INSERT INTO Persone (cognome) VALUES ('Rossi')")
+            Ambiente.Esegue(amb.FileProgetto, "UPDATE Versione SET Versione = 5")
+            Ambiente.Esegue(amb.FileProgetto, "INSERT INTO Persone (cognome) VALUES ('Rossi')")
             Using m As New Modali(amb.FileProgetto)
                 amb.Principale.TSMFileOpen.PerformClick()
             End Using
@@ -292,7 +284,7 @@ Public Class FileTest
     Public Sub ProgettoVersioneSconosciuta_NonVieneAperto()
         Using amb As New Ambiente()
             amb.Principale.TSMFileChiudiProgetto.PerformClick()
-            Scrive(amb.FileProgetto, "UPDATE Versione SET Versione = 9")
+            Ambiente.Esegue(amb.FileProgetto, "UPDATE Versione SET Versione = 9")
             Using m As New Modali(amb.FileProgetto)
                 amb.Principale.TSMFileOpen.PerformClick()
                 Assert.Contains("versione riconosciuta", m.Tutto)

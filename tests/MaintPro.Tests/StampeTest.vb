@@ -115,15 +115,7 @@ Public Class StampeTest
             amb.Principale.TSMProIndice.PerformClick()
             Dim indice = amb.Principale.MdiChildren.OfType(Of Indice)().First()
             Clicca(indice.TVIndice.Nodes.Find("1 IDSche", True).First(), True)
-            Dim nessuna As Action(Of Form) = Sub(x) Return
-            Using m As New Modali(New Action(Of Form)(Sub(x)
-                                                          Using New Modali(nessuna, foto)
-                                                              CType(x, frmImmagine).TSPImmAdd.PerformClick()
-                                                          End Using
-                                                          x.Close()
-                                                      End Sub))
-                indice.TSPCompoImm.PerformClick()
-            End Using
+            Ambiente.AggiungeImmagine(indice.TSPCompoImm, foto)
             Using m As New Modali()
                 Stampa(amb, "mm mm_imm")
                 Dim testo = Rtf(Path.Combine(amb.Cartella, "Villa_mm.RTF"))
