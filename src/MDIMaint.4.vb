@@ -283,13 +283,16 @@ Partial Public Class MDIMaint
             Exit Sub
         End If
 
-        ' flgenera_CDS comes from the import dialog. A new project is created, listed and opened
-        ' only when it is set; after Annulla nothing is opened.
+        ' flgenera_CDS comes from the import dialog. A new project is created and listed only when
+        ' it is set; the project is opened when its file exists (made now, or kept after No), so
+        ' after Annulla with no project made nothing is opened.
         If flgenera_CDS = True Then
             Call ApriNuovoProgetto()
             moMRU.AddFile(NomeDataBase)
             InserisciProgettiRecenti()
 
+        End If
+        If Dir(NomeDataBase) <> vbNullString Then
             Call ApriDataBase()
 
             Call TSPIndice_Click(TSPIndice, New System.EventArgs)

@@ -383,8 +383,8 @@ Public Module ModuleMaint
 
     ''' <summary>
     ''' Riempie da capo la tabella Scadenze con i controlli (B_cont) e gli interventi (B_inma) delle schede
-    ''' del progetto: data di inizio (la scadenza, oggi se manca), data di fine (inizio più la durata in
-    ''' giorni), durata e periodo in giorni (periodicità per cadenza; 0 a guasto o quando occorre).
+    ''' del progetto: data di inizio (la scadenza, oggi se manca o non è una data), data di fine (inizio più
+    ''' la durata in giorni), durata e periodo in giorni (periodicità per cadenza; 0 a guasto o quando occorre).
     ''' </summary>
     Public Sub RiempiScadenze()
         Dim svuota As New OleDb.OleDbCommand("DELETE FROM Scadenze", pconn)
@@ -402,7 +402,7 @@ Public Module ModuleMaint
 
         For Each riga As DataRow In Bottoni.Rows
             Dim Inizio As Date = Today
-            If "" & riga("Scadenza") <> "" Then Inizio = CDate(riga("Scadenza"))
+            If IsDate(riga("Scadenza")) Then Inizio = CDate(riga("Scadenza"))
             Dim Durata As Integer = Val("" & riga("Durata"))
             Dim Giorni As Integer = 0
             Select Case "" & riga("Cadenza")

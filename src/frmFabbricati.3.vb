@@ -49,8 +49,8 @@ Partial Public Class frmFabbricati
                 Num_Fabbr = Nothing
                 NumTotale.DataBindings.Add("Text", FabbriBS, "numfabbr", True, DataSourceUpdateMode.OnPropertyChanged)
                 ' Under Mono setting Text leaves Value as it was (.NET parses the text into Value): the
-                ' bound count is given to Value.
-                NumTotale.Value = Val(NumTotale.Text)
+                ' bound count is given to Value, at least the minimum (an imported project leaves it empty).
+                NumTotale.Value = Math.Max(Val(NumTotale.Text), NumTotale.Minimum)
                 ' The handler is called by hand so ComboBoxFab and the grid are rebuilt from the
                 ' bound count as soon as the tab opens.
                 NumTotale_ValueChanged(NumTotale, New System.EventArgs())

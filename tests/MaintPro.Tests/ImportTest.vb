@@ -70,6 +70,36 @@ Public Class ImportTest
     End Sub
 
     <Fact>
+    Public Sub ImportaDaCDS_NoApreIlProgettoGiaGeneratoComEra()
+        Using amb As New Ambiente()
+            Ambiente.Esegue(amb.FileArchivio, Archivio)
+            Dim cds = Path.Combine(amb.Cartella, "Scuola.cds")
+            File.WriteAllLines(cds, {"[nomefile] Scuola", "[dir] " & amb.Cartella, "[flag] 1"})
+            Dim genera As Action(Of Form) = Sub(f) CType(f, frmCDSLegge).Cmd_CDS_OK.PerformClick()
+            Using m As New Modali(DialogResult.OK, cds, genera)
+                amb.Principale.TSMUtilityImportaDaCDS.PerformClick()
+            End Using
+            Dim progetto = Path.Combine(amb.Cartella, "Scuola.mnp")
+            Ambiente.Esegue(progetto, "UPDATE Schede SET NomeSchede = 'Plinti rinforzati'")
+            ' Genera again, and No to "Vuoi generarlo nuovamente?" (the inner answers pass over the CDS window first).
+            Dim domanda = ""
+            Using m As New Modali(DialogResult.OK, cds, New Action(Of Form)(Sub(f)
+                                                                              Using n As New Modali(New Action(Of Form)(Sub(x) Return), DialogResult.No)
+                                                                                  genera(f)
+                                                                                  domanda = n.Tutto
+                                                                              End Using
+                                                                          End Sub))
+                amb.Principale.TSMUtilityImportaDaCDS.PerformClick()
+            End Using
+            Assert.Contains("esiste già", domanda)
+            Assert.Equal(ConnectionState.Open, pconn.State)
+            Assert.Equal(progetto, NomeDataBase.Replace("\", "/"))
+            Assert.Single(amb.Principale.MdiChildren.OfType(Of Indice)())
+            Assert.Equal("Plinti rinforzati", Nomi(progetto, "SELECT NomeSchede FROM Schede"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ImportaDaRevit_RiempieIlProgettoConLeSchedeDeiKeynote()
         Using amb As New Ambiente()
             Ambiente.Esegue(amb.FileArchivio, Archivio)

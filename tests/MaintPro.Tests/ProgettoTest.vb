@@ -85,13 +85,16 @@ Public Class ProgettoTest
     End Sub
 
     <Fact>
-    Public Sub Fabbricati_UnProgettoConDueFabbricatiLiOffreEntrambi()
+    Public Sub Fabbricati_ElencaIFabbricatiDelProgettoEUnoSeIlNumeroManca()
         Using amb As New Ambiente()
-            Ambiente.Esegue(amb.FileProgetto, "UPDATE Fabbricati SET numfabbr = 2 WHERE IDFabbricato = 1")
-            amb.Principale.TSMAnagraficaFabbricati.PerformClick()
-            Dim f = Figlia(Of frmFabbricati)(amb)
-            Assert.Equal("1|2", String.Join("|", f.ComboBoxFab.Items.Cast(Of String)))
-            f.TSButtonEsci.PerformClick()
+            ' The imports (ACR, Revit, keynotes) write the Fabbricati row with no count.
+            For Each numero In {"NULL", "2"}
+                Ambiente.Esegue(amb.FileProgetto, "UPDATE Fabbricati SET numfabbr = " & numero & " WHERE IDFabbricato = 1")
+                amb.Principale.TSMAnagraficaFabbricati.PerformClick()
+                Dim f = Figlia(Of frmFabbricati)(amb)
+                Assert.Equal(If(numero = "2", "1|2", "1"), String.Join("|", f.ComboBoxFab.Items.Cast(Of String)))
+                f.TSButtonEsci.PerformClick()
+            Next
         End Using
     End Sub
 
@@ -215,6 +218,17 @@ Public Class ProgettoTest
                           "Caldaia|Intervento|Pulizia|" & oggi & "|" & Today.AddDays(1).ToShortDateString() & "|1|365",
                           "Pilastro|Controllo|Controllo fessure|15/03/2025|17/03/2025|2|180"},
                          Ambiente.Righe(amb.FileProgetto, "SELECT * FROM Scadenze").Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Scadenze_UnaScadenzaCheNonEUnaDataContaComeOggi()
+        Using amb As New Ambiente()
+            Ambiente.Esegue(amb.FileProgetto, Schede & ", (2, 'B_cont', 'Tenuta', 1, 1, 'Anni', '31/02/2025')")
+            amb.Principale.TSMProScadenze.PerformClick()
+            Assert.Equal(4, Figlia(Of frmScadenze)(amb).DGVScadenze.Rows.Count)
+            Figlia(Of frmScadenze)(amb).TSBEsci.PerformClick()
+            Assert.Equal(Today.ToShortDateString(), Valore(amb.FileProgetto, "SELECT DataInizio FROM Scadenze WHERE Titolo = 'Tenuta'"))
         End Using
     End Sub
 
