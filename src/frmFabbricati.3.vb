@@ -49,8 +49,10 @@ Partial Public Class frmFabbricati
                 Num_Fabbr = Nothing
                 NumTotale.DataBindings.Add("Text", FabbriBS, "numfabbr", True, DataSourceUpdateMode.OnPropertyChanged)
                 ' Under Mono setting Text leaves Value as it was (.NET parses the text into Value): the
-                ' bound count is given to Value, at least the minimum (an imported project leaves it empty).
+                ' bound count is given to Value, at least the minimum; an empty count (as the imports leave
+                ' it) is then shown as that minimum, as .NET shows it.
                 NumTotale.Value = Math.Max(Val(NumTotale.Text), NumTotale.Minimum)
+                NumTotale.Text = NumTotale.Value
                 ' The handler is called by hand so ComboBoxFab and the grid are rebuilt from the
                 ' bound count as soon as the tab opens.
                 NumTotale_ValueChanged(NumTotale, New System.EventArgs())

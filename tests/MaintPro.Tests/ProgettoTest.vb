@@ -92,7 +92,7 @@ Public Class ProgettoTest
                 Ambiente.Esegue(amb.FileProgetto, "UPDATE Fabbricati SET numfabbr = " & numero & " WHERE IDFabbricato = 1")
                 amb.Principale.TSMAnagraficaFabbricati.PerformClick()
                 Dim f = Figlia(Of frmFabbricati)(amb)
-                Assert.Equal(If(numero = "2", "1|2", "1"), String.Join("|", f.ComboBoxFab.Items.Cast(Of String)))
+                Assert.Equal(If(numero = "2", "2: 1|2", "1: 1"), f.NumTotale.Text & ": " & String.Join("|", f.ComboBoxFab.Items.Cast(Of String)))
                 f.TSButtonEsci.PerformClick()
             Next
         End Using
