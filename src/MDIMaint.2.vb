@@ -578,6 +578,7 @@ Partial Public Class MDIMaint
             ' backup
             My_File_BK = MyRight(NomeDataBase, Len(NomeDataBase) - InStrRev(Replace(NomeDataBase, "/", "\"), "\"))
             My_Path_BK = MyLeft(NomeDataBase, InStrRev(Replace(NomeDataBase, "/", "\"), "\"))
+            MyPath = My_Path_BK
             My_Nome_BK = MyLeft(My_File_BK, InStr(My_File_BK, ".") - 1)
             ' stampe
             name = MyRight(NomeDataBase, Len(NomeDataBase) - InStrRev(Replace(NomeDataBase, "/", "\"), "\"))

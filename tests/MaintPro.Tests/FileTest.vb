@@ -78,7 +78,7 @@ Public Class FileTest
     End Sub
 
     <Fact>
-    Public Sub CercaProgetto_TrovaIlProgettoNellaCartellaELoApre()
+    Public Sub CercaProgetto_TrovaIlProgettoELoApre_CancellaProgettoPoiLoCancellaConIBackup()
         Using amb As New Ambiente()
             amb.Principale.TSMFileChiudiProgetto.PerformClick()
             Dim t As New Timer With {.Interval = 50}
@@ -104,6 +104,10 @@ Public Class FileTest
             Assert.Equal(amb.FileProgetto, Replace(NomeDataBase, "\", "/"))
             Assert.True(amb.Principale.TSMenuProgetto.Available)
             Assert.Equal(ConnectionState.Open, pconn.State)
+            Using m As New Modali(DialogResult.Yes)
+                amb.Principale.TSMFileDel.PerformClick()
+            End Using
+            Assert.Empty(Directory.GetFiles(amb.Cartella, "Villa*"))
         End Using
     End Sub
 
