@@ -10,9 +10,12 @@ Public Class ClassCerca
     ''' <remarks></remarks>
     Sub Main()
 
-        ' Shown modally, so Main returns only after the search form closes.
+        ' Shown modally, so Main returns only after the search form closes. The form keeps the
+        ' folder clicked in its tree in MyPath; the open project's folder is given back after.
         Dim Cerca As New frmCerca
+        Dim CartellaProgetto As String = MyPath
         Cerca.ShowDialog()
+        MyPath = CartellaProgetto
 
     End Sub
 

@@ -112,12 +112,21 @@ Public Class FileTest
     End Sub
 
     <Fact>
-    Public Sub CercaProgetto_Annullato_LasciaIlProgettoAperto()
+    Public Sub CercaProgetto_Annullato_LasciaIlProgettoApertoNellaSuaCartella()
         Using amb As New Ambiente(conArchivio:=False)
-            Using m As New Modali(New Action(Of Form)(Sub(f) CType(f, frmCerca).TSAnnulla.PerformClick()))
+            Using m As New Modali(New Action(Of Form)(
+                Sub(f)
+                    Dim c = CType(f, frmCerca)
+                    Chiama(c, "TVExplorer_NodeMouseClick", Nothing, New TreeNodeMouseClickEventArgs(c.TVExplorer.Nodes(Path.GetPathRoot(amb.Cartella)), MouseButtons.Left, 1, 0, 0))
+                    c.TSAnnulla.PerformClick()
+                End Sub))
                 amb.Principale.TSMFileCerca.PerformClick()
             End Using
             Assert.Equal(amb.FileProgetto, NomeDataBase)
+            Using m As New Modali(DialogResult.Yes)
+                amb.Principale.TSMFileDel.PerformClick()
+            End Using
+            Assert.Empty(Directory.GetFiles(amb.Cartella, "Villa*"))
         End Using
     End Sub
 
