@@ -96,10 +96,10 @@ Partial Public Class Archivio
             Case "TVArchivio"
                 ' Returns before the shared cleanup, so CopyConn, GbCopyNode and flcopyMul keep
                 ' their values and no database refresh runs.
-                If mDragg.Tag = mDropp.Tag Then Exit Sub
+                If mDropp IsNot Nothing AndAlso mDragg.Tag = mDropp.Tag Then Exit Sub
                 If My.Computer.Keyboard.CtrlKeyDown Then
                     'Replica il Componente se compatibile
-                    If mDropp.TreeView.Name = mDragg.TreeView.Name Then Exit Sub
+                    If mDropp Is Nothing OrElse mDropp.TreeView.Name = mDragg.TreeView.Name Then Exit Sub
                     CopyConn = aconn
                     'L'ultimo Nodo Padre è stato selezionato quindi la copia deve andare ad aggiungersi
                     'al Treeview Target 
@@ -188,9 +188,9 @@ Partial Public Class Archivio
                 MsgBox("Non è stato selezionato alcun Componente!", MsgBoxStyle.Exclamation, "Attenzione")
                 Exit Sub
             End If
-            If mDropp.Tag = "Componenti" Then
-                ' The source is whatever the last Ctrl+C or drag left in mDragg; it is not checked
-                ' again here.
+            If mDropp.Tag = "Componenti" AndAlso mDragg IsNot Nothing AndAlso mDragg.Tag = "Schede" Then
+                ' The source is whatever the last Ctrl+C or drag left in mDragg, and it must be a
+                ' sheet.
                 GbNodeArc = mDragg
                 CopiaSchedaSingola(mDropp)
             End If
@@ -222,13 +222,13 @@ Partial Public Class Archivio
     End Sub
 
     ''' <summary>
-    ''' Every root node changes image, not only the expanded one, so any expand switches all roots
-    ''' to image 1 and any collapse to image 2.
+    ''' Only the root node that was expanded or collapsed changes image: image 1 when expanded,
+    ''' image 2 when collapsed.
     ''' </summary>
     Private Sub TVArchivio_AfterExpand(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles TVArchivio.AfterExpand
         Dim tv As TreeView = TVArchivio
         For i As Integer = 0 To tv.Nodes.Count() - 1
-            tv.Nodes(i).ImageIndex = 1
+            If tv.Nodes(i) Is e.Node Then tv.Nodes(i).ImageIndex = 1
         Next i
 
     End Sub
@@ -236,7 +236,7 @@ Partial Public Class Archivio
     Private Sub TVArchivio_AfterCollapse(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles TVArchivio.AfterCollapse
         Dim tv As TreeView = TVArchivio
         For i As Integer = 0 To tv.Nodes.Count() - 1
-            tv.Nodes(i).ImageIndex = 2
+            If tv.Nodes(i) Is e.Node Then tv.Nodes(i).ImageIndex = 2
         Next i
 
     End Sub
