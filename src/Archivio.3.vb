@@ -154,7 +154,7 @@ Partial Public Class Archivio
             .ImageList = CurrentImmageList
 
             .Nodes.Clear()
-            Dim GbNodeCompo As String = Replace(GbNodeArc.Text.ToString, "'", "''")
+            Dim GbNodeCompo As String = GbNodeArc.Text.ToString
             Dim new_node As TreeNode = .Nodes.Add(My_IdCompo.ToString, GbNodeCompo, 4, 4)
 
             new_node.Tag = "Componente"
@@ -248,6 +248,7 @@ Partial Public Class Archivio
         Dim acmdmode As OleDbCommand = New OleDbCommand(strsql, aconn)
         Dim adrmode As IDataReader = acmdmode.ExecuteReader
         Dim k As Integer = 0
+        Try
         While adrmode.Read
             Dim NomeModello As String = adrmode("NomeModello")
             i = 1
@@ -264,7 +265,9 @@ Partial Public Class Archivio
             Loop While i <= 12
         End While
 
-        adrmode.Close()
+        Finally
+            adrmode.Close()
+        End Try
 
         'Ricerca dei nome dei bottoni con do_bottoni
         Dim cmdBottoni As New OleDbCommand
