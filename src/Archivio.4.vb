@@ -322,6 +322,7 @@ Partial Public Class Archivio
                             ' AddItemsCMB both refills the list and returns the description for
                             ' MyDitta. An id of 0, or one not in Tab_Ditte, yields an empty Text.
                             ComboBox5Ditta.Text = AddItemsCMB("select * from Tab_Ditte order by Descrizione", ComboBox5Ditta, MyDitta)
+                            If CheckBBot5Utente.CheckState = CheckState.Checked Then ComboBox5Ditta.Text = ""
 
                             ComboBox5Pro.Text = AddItemsCMB("select * from Tab_Controllo order by Descrizione", ComboBox5Pro, MyProc)
 
@@ -412,6 +413,7 @@ Partial Public Class Archivio
                             End With
 
                             ComboBox5Ditta.Text = AddItemsCMB("select * from Tab_Ditte order by Descrizione", ComboBox5Ditta, MyDitta)
+                            If CheckBBot5Utente.CheckState = CheckState.Checked Then ComboBox5Ditta.Text = ""
 
                             LabelCompoNome.Text = e.Node.Parent.Text.ToString
                             LabelBot5Nome.Text = TBBot5Nome.Text
@@ -700,13 +702,13 @@ Partial Public Class Archivio
 
         Dim MyValue As Integer
         ' SelectedValue is a String key converted to Integer outside the Try. Only the row write
-        ' and the save are guarded, and their exceptions are dropped without notice.
+        ' and the save are guarded, and their exceptions are shown to the user.
         MyValue = ComboBox5Pro.SelectedValue
         Try
             TabRow("Procedura") = MyValue
             Call AggiornaDataBase()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -719,7 +721,7 @@ Partial Public Class Archivio
             TabRow("Ditta") = MyValue
             Call AggiornaDataBase()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
