@@ -67,6 +67,7 @@ Partial Public Class Archivio
                         ListView6Req.ResumeLayout()
                         dr1.Close()
                     Else
+                        dr1.Close()
                         dictionary.Add(dr("PrimaryKey").ToString, dr("Titolo").ToString)
                     End If
                 Loop
@@ -116,6 +117,7 @@ Partial Public Class Archivio
                         End While
                         dr1.Close()
                     Else
+                        dr1.Close()
                         dictionary.Add(dr("IDTabBot").ToString, dr("Titolo").ToString)
                     End If
                 Loop
@@ -140,7 +142,7 @@ Partial Public Class Archivio
     Private Sub ComboBox6Req_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles ComboBox6Req.SelectionChangeCommitted
         Dim nbot As Double = Val(NodeBotClick.Name)
         With ComboBox6Req
-            If .Items.Count <> 0 Then
+            If .Items.Count <> 0 AndAlso CStr(.SelectedValue) <> "" Then
                 ListView6Req.Items.Add(nbot.ToString, .SelectedItem.value, 11)
                 ' CopyConn points at aconn only for the length of the link call and is reset to
                 ' Nothing right after.
@@ -158,7 +160,7 @@ Partial Public Class Archivio
     Private Sub ComboBox6An_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles ComboBox6An.SelectionChangeCommitted
         Dim nbot As Double = Val(NodeBotClick.Name)
         With ComboBox6An
-            If .Items.Count <> 0 Then
+            If .Items.Count <> 0 AndAlso CStr(.SelectedValue) <> "" Then
                 ListView6An.Items.Add(nbot.ToString, .SelectedItem.value, 11)
                 CopyConn = aconn
                 AddInTargetTabANRP(nbot, "Tab_Con_AN", Val(.SelectedValue), False)
@@ -318,6 +320,7 @@ Partial Public Class Archivio
                 NodParent.Tag = "Subsistemi"
                 NodX_OP.Expand()
             ElseIf fl_addcompo = False Then
+                NodParent = getNodeByVal(NodX_OP, id_idsubsistema & " IDSub")
                 MsgBox("Subsistema già inserito", 64)
             Else
                 NodParent = getNodeByVal(NodX_OP, id_idsubsistema & " IDSub")
@@ -370,6 +373,7 @@ Partial Public Class Archivio
                 NodChield.Tag = "Componenti"
                 NodParent.Expand()
             ElseIf fl_addscheda = False Then
+                NodChield = getNodeByVal(NodParent, id_idcompo & " IDComp")
                 MsgBox("Componente già inserito", 64)
             Else
                 NodChield = getNodeByVal(NodParent, id_idcompo & " IDComp")
@@ -432,7 +436,7 @@ Partial Public Class Archivio
                 NodChield = NodParent.Nodes.Add(id_idcompo & " IDComp", NodChield.Text, 4, 4)
                 NodChield.Tag = "Componenti"
                 NodParent.Expand()
-            ElseIf fl_addscheda = False Then
+            Else
                 NodChield = getNodeByVal(NodParent, id_idcompo & " IDComp")
             End If
             If ControlloChiave(TVArchivio) = True Then
