@@ -10,7 +10,7 @@ Partial Public Class Archivio
         ' Returns True only when a row was added. Any error is discarded and leaves False.
         AddSubsistema = False
         Try
-            SubsisBS.Filter = "idfabbricato = '" & idfab & "' and nomesubsistema = '" & idsub & "'"
+            SubsisBS.Filter = "idfabbricato = '" & idfab & "' and nomesubsistema = '" & Replace("" & idsub, "'", "''") & "'"
             With SubsisTable
                 .DefaultView.RowFilter = SubsisBS.Filter
                 If .DefaultView.Count = 0 Then
@@ -47,7 +47,7 @@ Partial Public Class Archivio
     Private Function AddCompo(ByRef idsub, ByVal idcompo) As Boolean
         AddCompo = False
         Try
-            CompoBS.Filter = "IDSubsistema = '" & idsub & "' and nomecomponente = '" & idcompo & "'"
+            CompoBS.Filter = "IDSubsistema = '" & idsub & "' and nomecomponente = '" & Replace("" & idcompo, "'", "''") & "'"
             With CompoTable
                 .DefaultView.RowFilter = CompoBS.Filter
                 If .DefaultView.Count = 0 Then
@@ -88,7 +88,7 @@ Partial Public Class Archivio
         Dim reader As OleDbDataReader = comando.ExecuteReader()
         Dim nodo As TreeNode = Nothing
         With reader
-            If Not .HasRows Then Exit Sub
+            If Not .HasRows Then .Close() : Exit Sub
             Do While .Read
                 'scandisce i Compomentis
                 id_idcompo_arc = !IDComponente
@@ -201,21 +201,23 @@ Partial Public Class Archivio
                 row("Normativa") = reader.Item("Normativa")
                 ' The requirement class ID is remapped to its main-database ID before the row is
                 ' saved.
-                row("classe_req") = TrovaNomeCopia("Tab_CL_Requisiti", reader.Item("classe_req"))
+                If reader.Item("classe_req") IsNot DBNull.Value Then row("classe_req") = TrovaNomeCopia("Tab_CL_Requisiti", reader.Item("classe_req"))
             End While
         End With
         Try
             Me.Validate()
-            ' Save errors are discarded. The adapter, table and binding source are disposed only
-            ' if Update succeeds.
+            ' Save errors are shown to the user. The adapter, table and binding source are
+            ' disposed in either case.
             reader.Close()
             bs.EndEdit()
             myadoConn.Update(table)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
             myadoConn.Dispose()
             myadoCmd.Dispose()
             table.Dispose()
             bs.Dispose()
-        Catch ex As Exception
         End Try
 
     End Sub
@@ -263,12 +265,17 @@ Partial Public Class Archivio
                     TrovaNomeCopia = am_ID_A
                 Else
                     'inserisce la Classsereq nel file principale se non trovata
+                    reader.Close()
+                    reader = comando.ExecuteReader()
                     Do While reader.Read
                         row = tabella.Rows.Add()
                         row("Descrizione") = am_des_A
                         row("DescrizioneEstesa") = reader("DescrizioneEstesa")
                         row("ClEsigenza") = reader("ClEsigenza")
-                        TrovaNomeCopia = reader("ID_Req")
+                        ' Saved and reloaded, so that the new row's autonumber is the MAX.
+                        myadoConn.Update(tabella)
+                        myadoConn.Fill(tabella)
+                        TrovaNomeCopia = tabella.Compute("MAX(ID_Req)", "")
                     Loop
                 End If
                 reader.Close()
@@ -292,12 +299,16 @@ Partial Public Class Archivio
                     TrovaNomeCopia = am_ID_A
                 Else
                     'inserisce la sigla nel file principale se non trovata
+                    reader.Close()
+                    reader = comando.ExecuteReader()
                     Do While reader.Read
                         row = tabella.Rows.Add()
                         row("Descrizione") = am_des_A
                         row("Codice") = reader("Codice")
                         row("Specifica") = reader("Specifica")
-                        TrovaNomeCopia = reader("ID")
+                        myadoConn.Update(tabella)
+                        myadoConn.Fill(tabella)
+                        TrovaNomeCopia = tabella.Compute("MAX(ID)", "")
                     Loop
                 End If
                 reader.Close()
@@ -320,7 +331,7 @@ Partial Public Class Archivio
     Private Function AddScheda(ByRef idscheda) As Boolean
         AddScheda = False
         Try
-            SchedeBS.Filter = "nomeschede = '" & idscheda & "'"
+            SchedeBS.Filter = "nomeschede = '" & Replace("" & idscheda, "'", "''") & "'"
             With SchedeTable
                 .DefaultView.RowFilter = SchedeBS.Filter
                 ' Holding Ctrl when a sheet of this name exists leaves at once with False.
@@ -383,7 +394,7 @@ Partial Public Class Archivio
         Dim reader As OleDbDataReader = comando.ExecuteReader
 
         With reader
-            If Not .HasRows Then Exit Sub
+            If Not .HasRows Then .Close() : Exit Sub
             Do While .Read
                 'scandisce le schede
                 id_idscheda_arc = !IDSchede
@@ -413,6 +424,7 @@ Partial Public Class Archivio
                         NodeCompo.Expand()
                         SchedeBS.Filter = ""
                     End If
+                    SchedeBS.Filter = ""
                     ' Called after every archive sheet, including sheets that already existed.
                     AggiornaDataBase()
                 Catch ex As Exception
@@ -421,6 +433,7 @@ Partial Public Class Archivio
                     MsgBox(ex.Message)
                 End Try
             Loop
+            .Close()
         End With
     End Sub
 
