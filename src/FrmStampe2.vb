@@ -11,6 +11,7 @@ Partial Public Class frmStampe
 
 #Region "Dichiarazioni"
 #Region "Dichiarazioni 2017 "
+    Private ReadOnly Tip_etichette As New ToolTip()
 
 #End Region
 #End Region
@@ -78,7 +79,7 @@ Partial Public Class frmStampe
 
         ElseIf MyLeft(strTemp, 1) = "R" Then    'Variabile
             If InStr(strTemp, "{") > 0 Then
-                Debugger.Break()
+                If Debugger.IsAttached Then Debugger.Break()
             End If
             If InStr(strTemp, ">") > 0 Then strTemp = Replace(strTemp, ">", "") 'Elimina l'indicazione che è un campo PRIMARIO della tabella
             DVT = Val(Mid(strTemp, 2))
@@ -156,7 +157,7 @@ Partial Public Class frmStampe
             ' The replacement methods below take the picture from the clipboard, so the image must
             ' be placed there before they run. The clipboard is cleared again before leaving.
             Clipboard.Clear()
-            Clipboard.SetImage(Drawing.Bitmap.FromFile(CAMPO))
+            Clipboard.SetImage(myBitmap)
             ' WidthI and HeightI are still 0 here, so the picture keeps its pixel size converted
             ' to RTF units.
             FattoreScala(myBitmap, WidthI, HeightI)
@@ -171,6 +172,7 @@ Partial Public Class frmStampe
                 Case "CELLA"
                     OggettoRTFTag.SostituisciTag_Metafile_ClipB(CStr(Tag1), CInt(WidthI), CInt(HeightI))
             End Select
+            myBitmap.Dispose()
 
         Else
             OggettoRTFTag.SostituisciStrTagRigaCorrenteTabella(CStr(Tag1), "")
@@ -294,7 +296,7 @@ Errore_Immagine:
 
 #Region "Tooltip"
     Private Sub Lab_gen_MouseHover(sender As Object, e As EventArgs) Handles Lab_gen.MouseHover
-        Dim Tip_test As New ToolTip()
+        Dim Tip_test As ToolTip = Tip_etichette
         Tip_test.AutoPopDelay = 5000
         Tip_test.InitialDelay = 500
         Tip_test.ReshowDelay = 0
@@ -304,7 +306,7 @@ Errore_Immagine:
     End Sub
 
     Private Sub Lab_Costi_MouseHover(sender As Object, e As EventArgs) Handles Lab_Costi.MouseHover
-        Dim Tip_test As New ToolTip()
+        Dim Tip_test As ToolTip = Tip_etichette
         Tip_test.AutoPopDelay = 5000
         Tip_test.InitialDelay = 500
         Tip_test.ReshowDelay = 0
@@ -314,7 +316,7 @@ Errore_Immagine:
     End Sub
 
     Private Sub Lab_si_MouseHover(sender As Object, e As EventArgs) Handles Lab_si.MouseHover
-        Dim Tip_test As New ToolTip()
+        Dim Tip_test As ToolTip = Tip_etichette
         Tip_test.AutoPopDelay = 5000
         Tip_test.InitialDelay = 500
         Tip_test.ReshowDelay = 0
@@ -324,7 +326,7 @@ Errore_Immagine:
     End Sub
 
     Private Sub Lab_sc_MouseHover(sender As Object, e As EventArgs) Handles Lab_sc.MouseHover
-        Dim Tip_test As New ToolTip()
+        Dim Tip_test As ToolTip = Tip_etichette
         Tip_test.AutoPopDelay = 5000
         Tip_test.InitialDelay = 500
         Tip_test.ReshowDelay = 0
@@ -334,7 +336,7 @@ Errore_Immagine:
     End Sub
 
     Private Sub Lab_sp_MouseHover(sender As Object, e As EventArgs) Handles Lab_sp.MouseHover
-        Dim Tip_test As New ToolTip()
+        Dim Tip_test As ToolTip = Tip_etichette
         Tip_test.AutoPopDelay = 5000
         Tip_test.InitialDelay = 500
         Tip_test.ReshowDelay = 0
@@ -344,7 +346,7 @@ Errore_Immagine:
     End Sub
 
     Private Sub Lab_mm_MouseHover(sender As Object, e As EventArgs) Handles Lab_mm.MouseHover
-        Dim Tip_test As New ToolTip()
+        Dim Tip_test As ToolTip = Tip_etichette
         Tip_test.AutoPopDelay = 5000
         Tip_test.InitialDelay = 500
         Tip_test.ReshowDelay = 0
@@ -354,7 +356,7 @@ Errore_Immagine:
     End Sub
 
     Private Sub Lab_mu_MouseHover(sender As Object, e As EventArgs) Handles Lab_mu.MouseHover
-        Dim Tip_test As New ToolTip()
+        Dim Tip_test As ToolTip = Tip_etichette
         Tip_test.AutoPopDelay = 5000
         Tip_test.InitialDelay = 500
         Tip_test.ReshowDelay = 0
@@ -368,7 +370,7 @@ Errore_Immagine:
         ' PDF on, the combined RTF is not offered here.
         If Check_unico.Checked = True And Check_preview.Checked = False And Check_pdf.Checked = False Then
             Lab_InStampa.Cursor = Cursors.Hand
-            Dim Tip_test As New ToolTip()
+            Dim Tip_test As ToolTip = Tip_etichette
             Tip_test.AutoPopDelay = 5000
             Tip_test.InitialDelay = 500
             Tip_test.ReshowDelay = 0
