@@ -83,7 +83,7 @@ continua:
             AggiornaDataBase()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Errore", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
