@@ -274,6 +274,7 @@ Partial Public Class Indice
                             ' AddItemsCMB returns the description whose ID equals MyDitta; with no
                             ' match, the text is "".
                             ComboBox5Ditta.Text = AddItemsCMB("select * from Tab_Ditte order by Descrizione", ComboBox5Ditta, MyDitta)
+                            If CheckBBot5Utente.CheckState = CheckState.Checked Then ComboBox5Ditta.Text = ""
                             ComboBox5Pro.Text = AddItemsCMB("select * from Tab_Controllo order by Descrizione", ComboBox5Pro, MyProc)
                             LabelCompoNome.Text = e.Node.Parent.Text.ToString
                             LabelBot5Nome.Text = TBBot5Nome.Text
@@ -335,6 +336,7 @@ Partial Public Class Indice
                                 .Dock = DockStyle.Fill
                             End With
                             ComboBox5Ditta.Text = AddItemsCMB("select * from Tab_Ditte order by Descrizione", ComboBox5Ditta, MyDitta)
+                            If CheckBBot5Utente.CheckState = CheckState.Checked Then ComboBox5Ditta.Text = ""
                             LabelCompoNome.Text = e.Node.Parent.Text.ToString
                             LabelBot5Nome.Text = TBBot5Nome.Text
                             LabelBot6Nome.Text = TBBot5Nome.Text
