@@ -90,11 +90,11 @@ Partial Public Class Indice
                                 myNode.Checked = True
                             End If
                         End While
-                        reader3.Close()
                     Else
                         ' Keys must be unique, because Dictionary.Add throws on a repeated key.
                         dizionarioCMB.Add(reader.Item("PrimaryKey").ToString, reader.Item("Titolo").ToString)
                     End If
+                    reader3.Close()
                 End While
             End If
         End With
@@ -148,10 +148,10 @@ Partial Public Class Indice
                         While reader3.Read
                             ListView6An.Items.Add(reader.Item("IDTabBot"), reader.Item("Titolo").ToString, 11)
                         End While
-                        reader3.Close()
                     Else
                         dizionarioCMB.Add(reader.Item("IDTabBot").ToString, reader.Item("Titolo").ToString)
                     End If
+                    reader3.Close()
                 End While
             End If
         End With
@@ -177,7 +177,7 @@ Partial Public Class Indice
         With ComboBox6Req
             ' After any refill the placeholder keeps Items.Count at 1 or more. Val of its empty
             ' key gives 0.
-            If .Items.Count <> 0 Then
+            If .Items.Count <> 0 AndAlso CStr(.SelectedValue) <> "" Then
                 ListView6Req.Items.Add(IdS.ToString, .SelectedItem.value, 11)
                 CopyConn = MyConn
                 AddInTargetTabANRP(IdS, "Tab_Con_RP", Val(.SelectedValue), False)
@@ -194,7 +194,7 @@ Partial Public Class Indice
 
         IdS = Val(NodeBotClick.Name)
         With ComboBox6An
-            If .Items.Count <> 0 Then
+            If .Items.Count <> 0 AndAlso CStr(.SelectedValue) <> "" Then
                 ListView6An.Items.Add(IdS.ToString, .SelectedItem.value, 11)
                 CopyConn = MyConn
                 AddInTargetTabANRP(IdS, "Tab_Con_AN", Val(.SelectedValue), False)
@@ -277,7 +277,7 @@ Partial Public Class Indice
     ''' <summary>
     ''' Loads the link rows matched by checksql, sets fl_stampa on each and saves them.
     ''' OleDbCommandBuilder can only build the update if the selected columns include a primary key
-    ''' or unique column. Any error during the save is swallowed.
+    ''' or unique column. Any error during the save is reported to the user.
     ''' </summary>
     Private Sub ChangeChechReq(checksql As String, myFl As Boolean)
         Dim CMDB As OleDbDataAdapter = New OleDbDataAdapter(checksql, MyConn)
@@ -297,12 +297,13 @@ Partial Public Class Indice
             Me.Validate()
             Mh_Strut_BindingSource.EndEdit()
             CMDB.Update(Mh_Strut_DataTable)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        Finally
             CMDB.Dispose()
             cb.Dispose()
             Mh_Strut_DataTable.Dispose()
             Mh_Strut_BindingSource.Dispose()
-        Catch ex As Exception
-
         End Try
     End Sub
 
