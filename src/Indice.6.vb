@@ -73,7 +73,7 @@ Partial Public Class Indice
                 End If
                 If flcopyMul Then
                     'aggiunta pacchetto di subsistemi da Gestpro
-                    AddCompoMul(IdFabb, id_subsistema, NodoSub)
+                    AddCompoMul(IdFabb, id_idsubsistema, NodoSub)
                 End If
 
             Case "Subsistemi"
@@ -100,10 +100,9 @@ Partial Public Class Indice
                     NodoSub.Tag = "Subsistemi"
                     NodX_OP.Expand()
                 Else
+                    NodoSub = getNodeByVal(NodX_OP, id_idsubsistema & " IDSub")
                     If Not fl_addcompo Then
                         MsgBox("Subsistema già inserito", MsgBoxStyle.Information)
-                    Else
-                        NodoSub = getNodeByVal(NodX_OP, id_idsubsistema & " IDSub")
                     End If
                 End If
 
@@ -169,10 +168,9 @@ Partial Public Class Indice
                         NodoComp.Tag = "Componenti"
                         NodoSub.Expand()
                     Else
+                        NodoComp = getNodeByVal(NodoSub, id_idcompo & " IDComp")
                         If Not fl_addscheda Then
                             MsgBox("Componennte già inserito", MsgBoxStyle.Information)
-                        Else
-                            NodoComp = getNodeByVal(NodoSub, id_idcompo & " IDComp")
                         End If
                     End If
                 End If
@@ -307,6 +305,8 @@ Partial Public Class Indice
             ' The subsystem node goes under the first root node of the tree.
             NodoComp = TVIndice.Nodes(0).Nodes.Add(id_idsubsistema & " IDSub", id_subsistema, 3, 3)
             NodoComp.Tag = "Subsistemi"
+        Else
+            NodoComp = getNodeByVal(TVIndice.Nodes(0), id_idsubsistema & " IDSub")
         End If
 
         For i = 1 To MaxNumCompo
@@ -324,6 +324,8 @@ Partial Public Class Indice
                     NodoTemp = NodoComp.Nodes.Add(id_idcompo & " IDComp", id_compo, 4, 4)
                     NodoTemp.Tag = "Componenti"
                     NodoComp.Expand()
+                Else
+                    NodoTemp = getNodeByVal(NodoComp, id_idcompo & " IDComp")
                 End If
                 ' Every selected sheet is checked against each selected component. Only sheets
                 ' whose archive IDComponente matches the current component are added, at a cost of
@@ -355,10 +357,11 @@ Partial Public Class Indice
         MatCDS_S = New Object(0, 0) {}
         CopyConn = Nothing
 
-        ' Save errors are ignored here.
+        ' Save errors are reported to the user.
         Try
             AggiornaDataBase()
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -368,9 +371,10 @@ Partial Public Class Indice
     ''' unchanged.
     ''' </summary>
     Private Sub AddOpera()
+        Dim nuova As DataRow = Nothing
         Try
             With OperaTable
-                .Rows.Add()
+                nuova = .Rows.Add()
                 OperaDA.Update(OperaTable)
                 OperaDA.Fill(OperaTable)
                 Dim nnn As Integer = .Compute("MAX(IDFabbricato)", "")
@@ -382,6 +386,8 @@ Partial Public Class Indice
                 TVIndice.Nodes.Add(nnn & " IDOpera", "- Nuova Opera -", 1, 2).Tag = "Opera"
             End With
         Catch ex As Exception
+            If nuova IsNot Nothing AndAlso nuova.RowState = DataRowState.Added Then nuova.RejectChanges()
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
