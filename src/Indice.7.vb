@@ -5,7 +5,7 @@ Partial Public Class Indice
     Private Function AddCompo(ByRef idfab As Object, ByVal idsub As Object, ByVal idcompo As Object) As Boolean
 
         ' Returns True only when a new row is inserted. An existing match or any error returns
-        ' False, and errors are discarded.
+        ' False, and errors are shown.
         AddCompo = False
         Try
             ' Single quotes are doubled so that a name containing an apostrophe does not break the
@@ -47,6 +47,7 @@ Partial Public Class Indice
                 CompoBS.Filter = ""
             End With
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
 
     End Function
@@ -63,6 +64,7 @@ Partial Public Class Indice
         Dim Reader_arcsub As OleDbDataReader = cmdarcsub.ExecuteReader()
         With Reader_arcsub
             If .HasRows = False Then
+                Reader_arcsub.Close()
                 Exit Sub
             End If
             While .Read
@@ -174,6 +176,7 @@ Partial Public Class Indice
         ' without being checked against them, so each call adds a full set of copies.
         daDesC.Fill(TblDesC)
         bsDesC.DataSource = TblDesC
+        Try
         With ReaderDesC
             While .Read
                 Dim NewRow As DataRow = TblDesC.Rows.Add()
@@ -194,13 +197,16 @@ Partial Public Class Indice
                 NewRow.Item("Normativa") = .Item("Normativa")
                 ' Requirement classes have their own IDs in each database, so the archive ID is
                 ' mapped to a plan ID.
-                NewRow.Item("classe_req") = TrovaNomeCopia("Tab_CL_Requisiti", .Item("classe_req"))
+                If .Item("classe_req") IsNot DBNull.Value Then NewRow.Item("classe_req") = TrovaNomeCopia("Tab_CL_Requisiti", .Item("classe_req"))
             End While
         End With
+        Finally
+            ReaderDesC.Close()
+        End Try
 
         Try
             ' Validate commits pending control edits before the save. Errors in this block are
-            ' discarded.
+            ' shown.
             Me.Validate()
             ReaderDesC.Close()
             bsDesC.EndEdit()
@@ -211,6 +217,7 @@ Partial Public Class Indice
             bsDesC.Dispose()
 
         Catch ex As System.Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
 
 
@@ -401,6 +408,7 @@ Partial Public Class Indice
         Dim Reader_arcsche As OleDbDataReader = cmdarcsche.ExecuteReader()
         With Reader_arcsche
             If .HasRows = False Then
+                Reader_arcsche.Close()
                 Exit Sub
             End If
             While .Read
@@ -441,6 +449,7 @@ Partial Public Class Indice
                 End Try
             End While
         End With
+        Reader_arcsche.Close()
         Reader_arcsche = Nothing
     End Sub
 End Class
