@@ -43,7 +43,7 @@ Partial Public Class Indice
     ''' <summary>
     ''' Me.Validate runs first so an edit still pending in the focused control is pushed into its
     ''' bound row before EndEdit. Each table is then committed and saved in its own Try, so a
-    ''' failure on one table does not stop the others. Only the Compo and Schede failures are shown
+    ''' failure on one table does not stop the others. Every failure is shown
     ''' to the user. ApriDatabase runs after every save.
     ''' </summary>
     Private Sub AggiornaDataBase()
@@ -53,14 +53,14 @@ Partial Public Class Indice
             OperaBS.EndEdit()
             OperaDA.Update(OperaTable)
         Catch ex As Exception
-
+            MsgBox(ex.Message & " Opera")
         End Try
 
         Try
             SubsisBS.EndEdit()
             SubsisDA.Update(SubsisTable)
         Catch ex As Exception
-
+            MsgBox(ex.Message & " Subsis")
         End Try
 
 
@@ -78,19 +78,25 @@ Partial Public Class Indice
             MsgBox(ex.Message & " Schede")
         End Try
 
-        Try
-            CompoDesBS.EndEdit()
-            CompoDesDA.Update(CompoDesTable)
-        Catch ex As Exception
+        ' The detail tables exist only once a component (CompoDes) or a sheet (TabBottoni) has
+        ' been opened; until then there is nothing of theirs to save.
+        If CompoDesBS IsNot Nothing Then
+            Try
+                CompoDesBS.EndEdit()
+                CompoDesDA.Update(CompoDesTable)
+            Catch ex As Exception
+                MsgBox(ex.Message & " CompoDes")
+            End Try
+        End If
 
-        End Try
-
-        Try
-            TabBottoniBS.EndEdit()
-            TabBottoniDA.Update(TabBottoniTable)
-        Catch ex As Exception
-
-        End Try
+        If TabBottoniBS IsNot Nothing Then
+            Try
+                TabBottoniBS.EndEdit()
+                TabBottoniDA.Update(TabBottoniTable)
+            Catch ex As Exception
+                MsgBox(ex.Message & " TabBottoni")
+            End Try
+        End If
 
         ApriDatabase()
 
@@ -156,13 +162,13 @@ Partial Public Class Indice
     ''' <summary>
     ''' The order of siblings is kept in IDInserimento. Moving up swaps that value with the row of
     ''' the previous sibling, then moves the tree node to match. For example, if the selected row
-    ''' has 7 and the previous one has 4, they end with 4 and 7. GbNodePro must not be Nothing. Its
+    ''' has 7 and the previous one has 4, they end with 4 and 7. Nothing happens while GbNodePro is Nothing. Its
     ''' Name and its sibling's Name must each match a row, because MoveRow(0) on an empty result
     ''' throws.
     ''' </summary>
     Private Sub TSPSu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSPSu.Click
 
-        If GbNodePro.PrevNode Is Nothing Then
+        If GbNodePro Is Nothing OrElse GbNodePro.PrevNode Is Nothing Then
             Exit Sub
         Else
             Dim MoveRow() As DataRow
@@ -254,7 +260,7 @@ Partial Public Class Indice
     ''' swapped, then the node moves down.
     ''' </summary>
     Private Sub TSPGiu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSPGiu.Click
-        If GbNodePro.NextNode Is Nothing Then
+        If GbNodePro Is Nothing OrElse GbNodePro.NextNode Is Nothing Then
             Exit Sub
         Else
             Dim MoveRow() As DataRow
