@@ -548,7 +548,7 @@ Partial Public Class MDIMaint
         ' Verifiche preliminari
         If Not ControllaVersione() Then
             If MiaVersione = 5 Then
-                ConvertiProgettoDaVersione5()
+                If Not ConvertiProgettoDaVersione5() Then Exit Sub
             Else
                 Exit Sub
             End If

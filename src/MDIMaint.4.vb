@@ -164,12 +164,11 @@ Partial Public Class MDIMaint
                 ' path separator.
                 stsutility.CompattaSingoloFileNointerfaccia(Dest, Origine & "." & Este, Origine & ".ZIP")
                 NomeDataBase = Dest & Origine & ".mnp"
+                MessageBox.Show("Il Backup del Progetto è stato salvato nella cartella: " & vbCrLf & vbCrLf & Dest, "MaintPro - Backup", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             Catch ex As Exception
                 MsgBox(ex.Message)
 
-            Finally
-                MessageBox.Show("Il Backup del Progetto è stato salvato nella cartella: " & vbCrLf & vbCrLf & Dest, "MaintPro - Backup", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         Else
             stsutility.DeCompattaSingoloFileNointerfaccia(Dest, Dest & Origine & ".ZIP")
@@ -301,7 +300,7 @@ Partial Public Class MDIMaint
         flInputdaCDS = False
     End Sub
 
-    Private Sub ConvertiProgettoDaVersione5()
+    Private Function ConvertiProgettoDaVersione5() As Boolean
         ' Slots 1 to 17 hold the table names; slots 0 and 18 are never used.
         Dim TAB_V5(18) As String
         Dim stringacommand As String
@@ -352,6 +351,10 @@ Partial Public Class MDIMaint
             Kill(TmpFile)
         Catch Ex As Exception
             MsgBox(Ex.Message, vbInformation, " info :[Attenzione] errore")
+            pconn.Close()
+            FileCopy(Tmpfilemnp, NomeDataBase)
+            pconn.Open()
+            Return False
         End Try
         Try
             pconn.Open()
@@ -375,7 +378,8 @@ Partial Public Class MDIMaint
             MsgBox(Ex.Message, vbInformation, " info :[Attenzione] errore")
         End Try
         Call ApriDataBase()
-    End Sub
+        Return True
+    End Function
     Private Sub AggiornaVuotoDaArchivio()
         Dim Cmd_text As String
         Dim command As System.Data.OleDb.OleDbCommand
@@ -419,12 +423,16 @@ Partial Public Class MDIMaint
                                 AggCMD.ExecuteNonQuery()
                             Loop
                         End If
+                        Ole_db_reader_record.Close()
                     Loop
                 End If
                 .Close()
             End With
         Catch Ex As Exception
             MsgBox(Ex.Message)
+        Finally
+            If Ole_db_reader_record IsNot Nothing Then Ole_db_reader_record.Close()
+            Reader.Close()
         End Try
     End Sub
 
@@ -476,6 +484,8 @@ Module ModCerca
         ByVal cbFileInfo As Integer, _
         ByVal uFlags As Integer) As IntPtr
 
+    Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
+
     Public Function GetShellIconAsImage(ByVal argPath As String) As System.Drawing.Image
         Dim argInfo As New SHFILEINFO()
         argInfo = New SHFILEINFO()
@@ -485,12 +495,16 @@ Module ModCerca
         argInfo.szTypeName = New String(Chr(0), 80)
         Try
             SHGetFileInfo(argPath, 0, argInfo, System.Runtime.InteropServices.Marshal.SizeOf(argInfo), SHGFI_ICON Or SHGFI_SMALLICON)
-            Return System.Drawing.Icon.FromHandle(argInfo.hIcon).ToBitmap
+            Using ico As System.Drawing.Icon = System.Drawing.Icon.FromHandle(argInfo.hIcon)
+                Return ico.ToBitmap
+            End Using
 
         Catch ex As Exception
             ' If shell32 cannot be called or no icon can be made from the returned handle, a blank
             ' 16 by 16 bitmap is returned instead.
             Return New Bitmap(16, 16)
+        Finally
+            If argInfo.hIcon <> IntPtr.Zero Then DestroyIcon(argInfo.hIcon)
         End Try
     End Function
 
