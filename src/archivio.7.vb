@@ -63,6 +63,8 @@ Partial Public Class Archivio
                             ' database generated becomes visible; taking MAX(IDComponente) as that
                             ' key assumes keys only grow and nothing else inserts in between.
                             id_idcompo = .Compute("MAX(IDComponente)", "")
+                            ' The copy exists from here on: the caller adds its node and sheets.
+                            DuplicaComponente = True
                             pRow = .Select("IDComponente = '" & id_idcompo & "'")
                             For Each pRigaC In pRow
                                 pRigaC("IDInserimento") = id_idcompo
@@ -73,10 +75,7 @@ Partial Public Class Archivio
                     CompoBS.Filter = ""
                 End With
             Catch ex As Exception
-            Finally
-                ' This is set in Finally, so the caller sees True also when the user answers No,
-                ' no row exists, or an exception is swallowed.
-                DuplicaComponente = True
+                MsgBox(ex.Message)
             End Try
         End Function
 
@@ -87,7 +86,10 @@ Partial Public Class Archivio
             Dim SchAReader As OleDbDataReader = commSchA.ExecuteReader()
 
             ' A component without sheets gets no sheet nodes.
-            If Not SchAReader.HasRows Then Exit Sub
+            If Not SchAReader.HasRows Then
+                SchAReader.Close()
+                Exit Sub
+            End If
 
             Do While SchAReader.Read()
                 id_idscheda_arc = SchAReader("IDSchede")
@@ -110,17 +112,15 @@ Partial Public Class Archivio
                     ' The second Update saves IDInserimento, which was set after the row already
                     ' had its key.
                     SchedeDA.Update(SchedeTable)
+                    NodeCompo.Nodes.Add(id_idscheda & " IDSche", SchAReader("nomeschede"), 5, 5).Tag = "Schede"
+                    NodeCompo.Expand()
                     ' Button records go from the archive sheet id to the new sheet id.
                     AddTabBottoni(id_idscheda_arc, id_idscheda)
                 Catch ex As Exception
                     MsgBox(ex.Message)
-                Finally
-                    ' This is in Finally, so a tree node is added for every source sheet, even
-                    ' when the insert above threw.
-                    NodeCompo.Nodes.Add(id_idscheda & " IDSche", SchAReader("nomeschede"), 5, 5).Tag = "Schede"
-                    NodeCompo.Expand()
                 End Try
             Loop
+            SchAReader.Close()
             SchAReader = Nothing
         End Sub
 
@@ -250,6 +250,7 @@ Partial Public Class Archivio
                     Loop
                 End With
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
             Try
                 Validate()
@@ -317,14 +318,14 @@ Partial Public Class Archivio
                                 AddInTargetTabANRP(id_rp_an_b, table, NewKeyId, flStampa)
                             End If
                         Loop
-                        Reader.Close()
-                        Reader = Nothing
 
                     End With
                 Catch ex As Exception
                     MsgBox(ex.Message)
                 End Try
             End If
+            Reader.Close()
+            Reader = Nothing
         End Sub
 
         Private Sub AddInTargetTabANRP(ByRef IdRpAnPro As Object, ByVal Table As Object, ByVal KeyID As Object, ByVal MyFlSt As Object)
@@ -356,6 +357,7 @@ Partial Public Class Archivio
                 RpAnTable.Dispose()
                 RpAnBS.Dispose()
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
         End Sub
 
