@@ -257,7 +257,7 @@ Partial Public Class Archivio
                     DB_Copy.Update(DT_Copy)
                     DB_Copy.Fill(DT_Copy)
                     Mynewcollegamento = DT_Copy.Compute("MAX(IDTabbot)", "")
-                    Dim myModRowKey As DataRow() = DT_Copy.Select("IDBottoni = '" & Mynewcollegamento & "'")
+                    Dim myModRowKey As DataRow() = DT_Copy.Select("IDTabbot = " & Mynewcollegamento)
                     For Each ElementoCompo As DataRow In myModRowKey
                         ElementoCompo("KeyCtrl") = Mynewcollegamento
                     Next
@@ -333,8 +333,7 @@ Partial Public Class Archivio
                     myAddRow("prestazioni") = .Item("prestazioni")
                     myAddRow("livelli_minimi") = .Item("livelli_minimi")
                     myAddRow("Normativa") = .Item("Normativa")
-                    myAddRow("classe_req") = TrovaNomeCopia("Tab_CL_Requisiti", .Item("classe_req"))
-                    If Not (.Item("classe_req") = Nothing) Then
+                    If .Item("classe_req") IsNot DBNull.Value Then
                         myAddRow("classe_req") = TrovaNomeCopia("Tab_CL_Requisiti", .Item("classe_req"))
                     End If
 
@@ -441,6 +440,24 @@ Partial Public Class Archivio
         newCurs = New Cursor(newCursImgBmp.GetHicon())
         newCursImgBmp.Dispose()
         Cursor.Current = newCurs
+        RilasciaCursore(newCurs)
+        textFont.Dispose()
+    End Sub
+
+    Private mFeedbackCurs As System.Windows.Forms.Cursor
+
+    <System.Runtime.InteropServices.DllImport("user32.dll")> _
+    Private Shared Function DestroyIcon(ByVal hIcon As IntPtr) As Boolean
+    End Function
+
+    Private Sub RilasciaCursore(ByVal nuovo As System.Windows.Forms.Cursor)
+        If mFeedbackCurs IsNot Nothing Then
+            Dim vecchioHandle As IntPtr = mFeedbackCurs.Handle
+            mFeedbackCurs.Dispose()
+            ' DestroyIcon is in user32, which exists only on Windows: under Mono the call throws.
+            If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(vecchioHandle)
+        End If
+        mFeedbackCurs = nuovo
     End Sub
     Private Sub CreaFeedback1()
         Dim newCurs As System.Windows.Forms.Cursor
@@ -454,6 +471,7 @@ Partial Public Class Archivio
 
         newCursImgBmp.Dispose()
         Cursor.Current = newCurs
+        RilasciaCursore(newCurs)
     End Sub
 
     Private Sub TVArchivio_DragOver(sender As System.Object, e As System.Windows.Forms.DragEventArgs) Handles TVArchivio.DragOver
