@@ -16,6 +16,7 @@ Public Class frmACRLancia
                 If Not EsisteFile(c_com) Then
                     MessageBox.Show(" Programma non installato o versione non compatibile.", "MaintPro - Versione Progetto non compatibile", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     fl_lancia = True
+                    Me.Close()
                     Exit Sub
                 End If
             Else
@@ -30,6 +31,7 @@ Public Class frmACRLancia
                 If Not EsisteFile(c_com) Then
                     MessageBox.Show(" Programma non installato o versione non compatibile.", "MaintPro - Versione Progetto non compatibile", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     fl_lancia = True
+                    Me.Close()
                     Exit Sub
                 End If
             Else
