@@ -1,6 +1,7 @@
 Public Class frmACRLegge
     Private CercaMioFile As ClassCerca 'finestra ricerca
     Dim MioOldPath, MioOldProgetto As String
+    Private infoTip As ToolTip
 
 
     Private Sub frmACRLegge_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -88,7 +89,8 @@ Public Class frmACRLegge
     End Sub
 
     Private Sub TextPro_MouseHover(sender As Object, e As EventArgs) Handles TextPro.MouseHover
-        Dim info As New ToolTip()
+        If infoTip Is Nothing Then infoTip = New ToolTip()
+        Dim info As ToolTip = infoTip
         info.AutoPopDelay = 5000
         info.InitialDelay = 100
         info.ReshowDelay = 0
@@ -100,6 +102,12 @@ Public Class frmACRLegge
 
     Private Sub TSBEsci_Click(sender As Object, e As EventArgs) Handles TSBEsci.Click
         Me.Close()
+    End Sub
+    Private Sub frmACRLegge_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        If infoTip IsNot Nothing Then
+            infoTip.Dispose()
+            infoTip = Nothing
+        End If
     End Sub
     Private Sub ChiudiTutto()
         If PathAcr <> vbNullString Then
