@@ -61,8 +61,8 @@ Public Class frmACRLegge_ELE
         End If
 
         MDIMaint.TSSLabel.Text = "Importazione Schede in corso ..."
-        ' If a Fabbricati row with IDFabbricato 1 already exists, nothing is added and 0 is
-        ' returned, so every row inserted later gets IDFabbricato 0.
+        ' If a Fabbricati row with IDFabbricato 1 already exists, nothing is added and 1 is
+        ' returned, so every row inserted later gets IDFabbricato 1.
         ID_IdFabb = AddOpera()
         If fl_Keynote = False Then
             Dim arrayProgetto(10)
@@ -109,6 +109,8 @@ Public Class frmACRLegge_ELE
                     Adapter.Fill(dt)
                     Id_Opera = .Compute("MAX(IDFabbricato)", "")
                 End With
+            Else
+                Id_Opera = 1
             End If
         Catch ex As Exception
             MsgBox("AddSubsistema " & ex.Message)
@@ -307,9 +309,10 @@ fine:
     Private Function AddCompo(ByVal id_idsub As Integer, ByVal idcompo As String, ByVal id_idcompo_arc As Integer) As Integer
         Dim Id_Compo As Integer
         Dim SCompo As String
-        SCompo = "select * from Componenti where nomecomponente = ?"
+        SCompo = "select * from Componenti where nomecomponente = ? and IDSubsistema = ?"
         Dim AdapterCompo As New OleDbDataAdapter(SCompo, pconn)
         AdapterCompo.SelectCommand.Parameters.AddWithValue("@nomecomponente", If(idcompo, ""))
+        AdapterCompo.SelectCommand.Parameters.AddWithValue("@IDSubsistema", id_idsub)
         Dim bind As New OleDbCommandBuilder(AdapterCompo)
         Dim dt As New DataTable
         Dim bs As New BindingSource
@@ -318,9 +321,8 @@ fine:
         bs.DataSource = dt
         Try
             With dt
-                ' The match is on the name only, and id_idsub is not part of the lookup. An
-                ' existing component with this name is reused even if it sits under another
-                ' subsystem.
+                ' The match is on the name within subsystem id_idsub. An existing component
+                ' with this name is reused only when it sits under the same subsystem.
                 If .Rows.Count = 0 Then 'se non esiste lo stesso Componente nello stesso Impianto
                     Dim row As DataRow = .Rows.Add()
                     ' Composql is reused from ImportadaElencoAcr, so it must still select the
@@ -424,6 +426,7 @@ fine:
                             row.Item("Immagine") = "" & .Item("Immagine")
                             row.Item("usocorretto") = "" & .Item("usocorretto")
                         Loop
+                        .Close()
                     End With
                     ' The bar steps once per added sheet and wraps to 1 at Maximum, because the
                     ' total is not known in advance.
@@ -462,6 +465,7 @@ fine:
             GoTo fine
 
         Finally
+            If Schedereader IsNot Nothing Then Schedereader.Close()
             AdapterScheda.Update(dt)
             AdapterScheda.Dispose()
             dt.Dispose()
@@ -498,7 +502,7 @@ fine:
         Schedecmd = New OleDb.OleDbCommand(SQL, paconn)
         Schedereader = Schedecmd.ExecuteReader
         With Schedereader
-            If .HasRows = False Then Exit Sub
+            If .HasRows = False Then .Close() : paconn.Close() : Exit Sub
             Do While ( .Read() = True)
                 CAMPO_appo = .Item("maintpro")
                 ' One maintpro field can hold several entries, one per line, and each is imported
@@ -523,7 +527,7 @@ fine:
         Exit Sub
 
 Err_Form_Legge_ACR:
-        MsgBox(Err.Description, Err.Number)
+        MsgBox(Err.Description, vbCritical)
         If MaxCompoSche = 0 Then
             Resume Next
         End If
@@ -586,6 +590,7 @@ Err_Form_Legge_ACR:
                     Do Until RevQuadro = Nothing
 
                         Max_IDArchiv_Rev = MyLeft(RevQuadro, InStr(RevQuadro, ".") - 1)
+                        ImportadaElencoAcr(Max_IDArchiv_Rev, "sche")
 
                         If InStr(RevQuadro, "|") > 0 Then
                             RevQuadro = Trim(MyRight(RevQuadro, Len(RevQuadro) - InStr(RevQuadro, "|")))
@@ -598,15 +603,14 @@ Err_Form_Legge_ACR:
                     ' The ID is the text before the first ".", converted implicitly, so "125.1"
                     ' gives 125.
                     Max_IDArchiv_Rev = MyLeft(RevQuadro, InStr(RevQuadro, ".") - 1)
-
+                    ImportadaElencoAcr(Max_IDArchiv_Rev, "sche")
                 End If
-                ImportadaElencoAcr(Max_IDArchiv_Rev, "sche")
             End If
         Next Idx
     End Sub
 
     Private Function LeggiKeynoteProgetto() As Integer
-        ' At most MaxRow + 1 = 1000 data rows fit. A longer file overruns the array.
+        ' The array starts with MaxRow + 1 = 1000 slots and grows when more data rows are read.
         ReDim MatKeyProgetto(1, MaxRow)
         Dim FileNo As Integer = FreeFile()
         FileOpen(FileNo, DatiRevitTxt, OpenMode.Input)
@@ -619,6 +623,7 @@ Err_Form_Legge_ACR:
             AppoRigaLetta = Replace(AppoRigaLetta, """", "")
             ' The first three lines of the keynote file are headers and are skipped.
             If ContaPerRigheIntestazione > 3 Then
+                If AppoIdx > UBound(MatKeyProgetto, 2) Then ReDim Preserve MatKeyProgetto(1, AppoIdx + MaxRow)
                 ' Only the first tab-separated column, the keynote code, is kept. Column 1 is
                 ' filled later from the complete file.
                 MatKeyProgetto(0, AppoIdx) = Trim(MyLeft(AppoRigaLetta, InStr(AppoRigaLetta, Chr(9)) - 1))
