@@ -70,7 +70,7 @@ Public Class frmCDSLegge
         Dim CDSFileName, CDSDir As String
         CDSFileName = LeggeFile("nomefile")
 
-        If MyRight(CDSFileName, 3) <> "mnp" Then CDSFileName = CDSFileName + ".mnp"
+        If UCase(MyRight(CDSFileName, 3)) <> "MNP" Then CDSFileName = CDSFileName + ".mnp"
 
         CDSDir = LeggeFile("dir")
         If MyRight(CDSDir, 1) <> "\" Then CDSDir = CDSDir + "\"
