@@ -116,6 +116,7 @@ Public Class frmCLRequisiti
     Private Sub TSButtonEsci_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TSButtonEsci.Click
 
         AggiornaDataBase()
+        If CLRequisitiTable.GetChanges() IsNot Nothing Then Exit Sub
         ' Close raises Closed, which saves again; after a successful Update no changes are
         ' pending, so that pass writes nothing.
         Close()
