@@ -4,6 +4,8 @@ Public Class frmCerca
 
     Private WithEvents img1 As New ImageList
     Dim flstop As Boolean = False
+    Dim flcerca As Boolean = False
+    Dim flchiudi As Boolean = False
 
     Private Sub frmCerca_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If ScaleForm(Me) > 2 Then ToolStrip.ImageScalingSize = New System.Drawing.Size(40, 40)
@@ -199,7 +201,9 @@ Public Class frmCerca
 
     '*** inizio ricerca dell'eseguibile dietro click cartella
     Private Sub TSCerca_Click(sender As Object, e As EventArgs) Handles TSCerca.Click
-        ' Cleared before each search; only TSStop sets it.
+        If flcerca Then Exit Sub
+        flcerca = True
+        ' Cleared before each search; set by TSStop or by closing the form.
         flstop = False
         Me.Cursor = Cursors.WaitCursor
 
@@ -217,6 +221,8 @@ Public Class frmCerca
         LabelInfo.Text = Nothing
         ProgressBar.Visible = False
         Me.Cursor = Cursors.Default
+        flcerca = False
+        If flchiudi Then Me.Close()
     End Sub
 
     Private Sub TSAnnulla_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSAnnulla.Click
@@ -295,5 +301,14 @@ Public Class frmCerca
 
     Private Sub TSStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSStop.Click
         flstop = True
+    End Sub
+
+    Private Sub frmCerca_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        ' While a search runs, it is stopped and the form closes once it has returned.
+        If flcerca Then
+            flstop = True
+            flchiudi = True
+            e.Cancel = True
+        End If
     End Sub
 End Class
