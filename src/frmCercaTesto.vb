@@ -58,7 +58,7 @@ Public Class frmCercaTesto
                         ' the grandparent must exist.
                         tnode.Parent.Parent.Expand()
                     End If
-                    tnode.Parent.Expand()
+                    If tnode.Parent IsNot Nothing Then tnode.Parent.Expand()
                     tnode.BackColor = Color.Yellow
                 End If
             End If
