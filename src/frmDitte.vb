@@ -97,7 +97,7 @@ Public Class frmDitte
 
     Private Sub TSButtonEsci_Click(sender As Object, e As EventArgs) Handles TSButtonEsci.Click
         AggiornaDataBase()
-        Me.Close()
+        If DitteTable.GetChanges() Is Nothing Then Me.Close()
     End Sub
 
     Private Sub RTBDes_MouseDown(sender As Object, e As MouseEventArgs) Handles RTBDes.MouseDown
