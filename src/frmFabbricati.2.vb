@@ -75,6 +75,7 @@ Partial Public Class frmFabbricati
         e.Graphics.ResetTransform()
         backBrush.Dispose()
         foreBrush.Dispose()
+        sf.Dispose()
     End Sub
 
     Private Sub ApriBindingSource()
