@@ -329,8 +329,16 @@ Partial Public Class frmFabbricati
     End Sub
     Private Sub Apri_UnitaMax(ByVal mysqlunita As String)
         ' Each call replaces the adapter, the command builder, the table and the binding source.
-        ' AggiornaDataBase therefore saves only the table from the latest call. The command
+        ' AggiornaDataBase saves the table from the latest call; earlier tables are saved here
+        ' before being replaced. The command
         ' builder derives its INSERT, UPDATE and DELETE statements from this SELECT.
+        If UnitaMaxDA IsNot Nothing AndAlso UnitaMaxTable IsNot Nothing Then
+            Try
+                UnitaMaxDA.Update(UnitaMaxTable)
+            Catch ex As Exception
+                MsgBox(ex.Message + "UnitàMax")
+            End Try
+        End If
         UnitaMaxDA = New OleDbDataAdapter(mysqlunita, MyConn)     ' imposto par.sel della tabella uimmobiliari
         UnitaMaxCB = New OleDbCommandBuilder(UnitaMaxDA)
         UnitaMaxTable = New DataTable                             ' crea tabella temporanea in memoria
@@ -384,6 +392,10 @@ Partial Public Class frmFabbricati
         ' apro UnitaMax
         Apri_UnitaMax(sqlUnitaFab)
         ' aggiornao il max numero di unità
+        If UnitaMaxTable.Rows.Count = 0 Then
+            Dim myNewRow As DataRow = UnitaMaxTable.Rows.Add()
+            myNewRow("IDNumfabbr") = Val(CBFab.Text)
+        End If
         UnitaMaxTable.Rows(0).Item("Numunita") = Mynumunita
         ' popolo cmb fabbricati quindi disegna datagrid relativo e con nuovo BindingSource
         RiempiComboUnita(Mynumunita)
