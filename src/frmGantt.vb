@@ -75,6 +75,7 @@ Public Class frmGantt
                 Loop
 
             End If
+            sqlreader.Close()
             sqlreader = Nothing
         Else  'AnnoFinale = 0
             fl_Gantt = False
@@ -103,7 +104,15 @@ Public Class frmGantt
         ' Kill raises an error when no file matches. Errors are ignored so the form still closes.
         Try
             Kill(MyPath & "*.gant")
+        Catch ex As Exception
+
+        End Try
+        Try
             Kill(MyPath & "0.*")
+        Catch ex As Exception
+
+        End Try
+        Try
             Kill(AppPath & "0.*")
         Catch ex As Exception
 
