@@ -66,7 +66,7 @@ Public Class frmGenerale
             FabbriBS.EndEdit()
             FabbriDA.Update(FabbriTable)
         Catch ex As Exception
-            ' On error the message is shown and the form still closes.
+            ' On error the message is shown and the changes stay pending.
             MsgBox(ex.Message)
             Exit Sub
         End Try
@@ -83,7 +83,7 @@ Public Class frmGenerale
     Private Sub TSButtonEsci_Click(sender As System.Object, e As System.EventArgs) Handles TSButtonEsci.Click
         'Esce
         AggiornaDataBase()
-        Me.Close()
+        If FabbriTable.GetChanges() Is Nothing Then Me.Close()
     End Sub
 
 
@@ -101,7 +101,7 @@ Public Class frmGenerale
 
     Private Sub TBCos_MouseClick(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles TBCos.MouseClick
         'TOOLTIP
-        Dim TippoTx As New ToolTip()
+        Static TippoTx As New ToolTip()
         ' The tip appears after 100 ms and hides after 5 seconds.
         TippoTx.AutoPopDelay = 5000
         TippoTx.InitialDelay = 100
@@ -112,7 +112,7 @@ Public Class frmGenerale
     End Sub
     Private Sub TBRis_MouseClick(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles TBRis.MouseClick
         'TOOLTIP
-        Dim TippoTx As New ToolTip()
+        Static TippoTx As New ToolTip()
         TippoTx.AutoPopDelay = 5000
         TippoTx.InitialDelay = 100
         TippoTx.ReshowDelay = 0
