@@ -77,6 +77,7 @@ Public Class frmGesSoggetti
         With GSoggettiTable
             If .Rows.Count = 0 Then
                 Dim newRow As DataRow = .Rows.Add()
+                newRow("IDFabbricato") = Opera
                 newRow("committente") = "comm"
                 newRow("respup") = "resu"
                 newRow("coosp") = "cosp"
@@ -135,6 +136,8 @@ Public Class frmGesSoggetti
                     .Close()
                 End With
             End With
+        Else
+            Soggettireader.Close()
         End If
     End Sub
 
@@ -255,6 +258,7 @@ Public Class frmGesSoggetti
                             End While
                             AddFlag = True
                         End If
+                        Soggettireader.Close()
                     Next
 
                 End If
@@ -317,6 +321,8 @@ Public Class frmGesSoggetti
                 Case 9
                     mysogge = "impe"
             End Select
+        Else
+            Exit Sub
         End If
         If Duplicati(mysogge, Val(dragNode.SubItems(3).Text)) = False Then
             idpersona = Val(dragNode.SubItems(3).Text)
@@ -343,6 +349,7 @@ Public Class frmGesSoggetti
             GSoggettiBS.EndEdit()
             GSoggettiDA.Update(GSoggettiTable)
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -411,6 +418,7 @@ Public Class frmGesSoggetti
         mynewsogg.ShowDialog()
         mynewsogg.WindowState = FormWindowState.Normal
         mynewsogg.Location = New Point(0, 0)
+        mynewsogg.Dispose()
         AddNodeSoggetti()
         DisegnaLista()
     End Sub
