@@ -67,7 +67,7 @@ Public Class frmImmagine
         Dim MyDialog As New OpenFileDialog()
 
         MyDialog.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
-        MyDialog.CheckFileExists = False
+        MyDialog.CheckFileExists = True
         MyDialog.Title = "Inserisce Immagine"
         MyDialog.Filter = "Immagini (*.bmp;*.gif;*.jpg;*.ico)|*.bmp;*.gif;*.jpg;*.ico"
         If MyDialog.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
@@ -119,12 +119,16 @@ Public Class frmImmagine
             Validate()
             TempBS.EndEdit()
             TempDA.Update(TempTable)
-            TempDA.Dispose()
-            TempCB.Dispose()
-            TempTable.Dispose()
-            TempBS.Dispose()
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
+    End Sub
+
+    Private Sub frmImmagine_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        TempDA.Dispose()
+        TempCB.Dispose()
+        TempTable.Dispose()
+        TempBS.Dispose()
     End Sub
 End Class
