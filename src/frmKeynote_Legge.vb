@@ -5,8 +5,8 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Class frmKeynote_Legge
     ''' <summary>
-    ''' The matrix is sized to record indexes 0..999 before reading, so a file with more accepted
-    ''' lines than that raises an index error.
+    ''' The matrix is sized to record indexes 0..999 before reading, and it grows by this amount
+    ''' whenever more accepted lines are read.
     ''' </summary>
     Dim MaxRow As Integer = 999
     Dim DatiRevitTxt As String = Nothing
@@ -95,6 +95,7 @@ Public Class frmKeynote_Legge
         Dim stringa As String
         Dim intRec As Integer = 0
         Dim Indice As Integer
+        Try
 
         'Leggo file riga per riga fino a fine file testo
         Do While Not EOF(inputFile)
@@ -102,6 +103,7 @@ Public Class frmKeynote_Legge
             stringa = LineInput(inputFile)
             'Cerchiamo il delimitatore
             If InStr(stringa, "|") > 0 Then
+                If intRec > UBound(MatKeynote, 2) Then ReDim Preserve MatKeynote(3, intRec + MaxRow)
                 ' Each field is cut at the next tab, and the remainder after the third tab becomes
                 ' field 3. The "|" test is repeated on the remaining text, so once that text no
                 ' longer contains it the later fields stay Nothing.
@@ -122,8 +124,10 @@ Public Class frmKeynote_Legge
             End If
             stringa = Nothing
         Loop
+        Finally
         'Chiudo file import
         FileClose(inputFile)
+        End Try
         ' Keeps indexes 0..intRec, leaving one empty record after the data. For example, 5
         ' accepted lines give records 0..4 plus an empty record 5, which ends the loop in
         ' RiempiDG.
@@ -133,7 +137,7 @@ Public Class frmKeynote_Legge
     End Function
     Private Sub Legge_Keynote()
         Dim riga As Integer = 0
-        Dim TestoCella As String = Nothing, NomeTxt As Integer
+        Dim TestoCella As String = Nothing, NomeTxt As String
         Dim iRow As Integer = LeggiKeynoteTxt()
         '
         For riga = 0 To iRow
