@@ -58,6 +58,7 @@ Public Class frmPDFLancia
             If Risultato < 32 Then  'ritorna un codice d'errore hInstance minore di 32 esprimenti il codice 
                 MsgBox("Errore non definito nel Lanciare il Reader PDF", vbCritical)
                 LanciaEseguibileAssociato = False
+                Exit Function
             End If
             ' The path ends at the first null character written by FindExecutable.
             Lunghezza = InStr(1, sDummy, vbNullChar) - 1
