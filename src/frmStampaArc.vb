@@ -43,7 +43,7 @@ Public Class frmStampaArc
         MIANORtfTag(Me.Nomefile)
         Exit Sub
 ET_Errore:
-        MsgBox(Err.ToString & " Chiudere il file RTF prima di rigenerarlo!", MsgBoxStyle.Critical)
+        MsgBox(Err.Description & " Chiudere il file RTF prima di rigenerarlo!", MsgBoxStyle.Critical)
         Exit Sub
     End Sub
 
@@ -341,7 +341,7 @@ Errore:
         End If
         If MyLeft(Tipo, 1) = "R" Then    ' E' una coordinata R24C4 = Valore è una costante
             Dim Pr24C4 As String
-            If InStr(Tipo, "{") > 0 Then Stop
+            If InStr(Tipo, "{") > 0 And Debugger.IsAttached Then Stop
             If InStr(Tipo, ">") > 0 Then Tipo = Replace(Tipo, ">", "")
             Dim R As Integer
             Pr24C4 = Mid(Tipo, 2) '24C4
@@ -538,6 +538,7 @@ ET_Fine:
                 End With
                 ' Tags that name no table fall back to the table being filled.
                 If Tabella = "" Then Tabella = CurrTableName
+                ColRig = Nothing
                 'Scandische le colonne cercando il nome del campo nella colonna tabella
                 Try
                     For Each campolista As DataColumn In CurrentColumn.Table.Columns
@@ -580,8 +581,10 @@ ET_Fine:
 
     Private Sub frmStampaArc_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         OggettoRTFTag = Nothing
-        Dim cmd1 As New OleDbCommand("Delete * from Stampa_Archivio", aconn)
-        cmd1.ExecuteNonQuery()
+        If tableExists(aconn, "Stampa_Archivio") Then
+            Dim cmd1 As New OleDbCommand("Delete * from Stampa_Archivio", aconn)
+            cmd1.ExecuteNonQuery()
+        End If
         Dispose()
     End Sub
 
@@ -598,7 +601,7 @@ ET_Fine:
 
         'If a file type is found with an associated program then shell that program ...
         If CommandLine = "" Then
-            CommandLine = MyLeft(ModuleMaint.WindowsPath, 2) & "\STS\wineditor.exe  " & Nome
+            CommandLine = MyLeft(ModuleMaint.WindowsPath, 2) & "\STS\wineditor.exe  """ & Nome & """"
         End If
         If CommandLine <> "" Then
             If InStr(UCase(CommandLine), UCase(Nome)) = 0 Then
@@ -641,8 +644,10 @@ ET_Fine:
     Private Sub TSBGo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSBGo.Click
         ' Empties the work table so the report holds only this run; the Closed handler empties it
         ' again.
-        Dim cmd1 As New OleDbCommand("Delete * from Stampa_Archivio", aconn)
-        cmd1.ExecuteNonQuery()
+        If tableExists(aconn, "Stampa_Archivio") Then
+            Dim cmd1 As New OleDbCommand("Delete * from Stampa_Archivio", aconn)
+            cmd1.ExecuteNonQuery()
+        End If
         Me.Lab_FileStampaArc.Text = Nothing
         With Me.ProgressBarStampeArc
             .Visible = True
