@@ -77,8 +77,8 @@ Partial Public Class frmStampe
                                     ' Descrizione never overwrites an earlier non-empty one.
                                     If DATI_G("Descrizione").ToString <> Nothing Then tit_diag_D = DATI_G("Descrizione")
                                 End While
-                                DATI_G.Close()
                             End If
+                            DATI_G.Close()
                             ' Titolo as second key gives each card's checks a stable alphabetical
                             ' order in the print.
                             comando_check = "select * from Tab_Bottoni where IDBottoni='B_cont' and IDSchede = ? order by IDSchede, Titolo"
@@ -124,6 +124,8 @@ Partial Public Class frmStampe
                                         cadenza = "A guasto"
                                     ElseIf comando_h = "Quando occorre" Then
                                         cadenza = "Quando occorre"
+                                    ElseIf IsDBNull(DATI_check.Item("Periodicita")) Then
+                                        cadenza = ""
                                     Else
                                         ' Late-bound product of Periodicita and the string
                                         ' multiplier, e.g. Periodicita 2 with a multiplier of "30"
@@ -203,7 +205,14 @@ Partial Public Class frmStampe
                                     Catch ee As Exception
                                         MsgBox(ee.Message)
                                     End Try
-                                    If Com_Esci_C = True Then Exit Sub
+                                    If Com_Esci_C = True Then
+                                        DATI_check.Close()
+                                        Schede.Close()
+                                        Compon.Close()
+                                        Subs.Close()
+                                        RigaRISA.Close()
+                                        Exit Sub
+                                    End If
                                 Catch ex As Exception
                                     MsgBox(ex.Message)
                                 End Try
@@ -212,8 +221,8 @@ Partial Public Class frmStampe
                         End While
                         Schede.Close()
                     End While
-                    Compon.Close()
                 End If
+                Compon.Close()
             End While
             Subs.Close()
         End While
@@ -326,7 +335,13 @@ Partial Public Class frmStampe
 
                                 ' Checked before the linked checks are added, so stopping here
                                 ' never leaves a requirement's checks half written.
-                                If Com_Esci_C = True Then Exit Sub
+                                If Com_Esci_C = True Then
+                                    Subsist.Close()
+                                    Compon.Close()
+                                    DatiD.Close()
+                                    tabClasse_Req.Close()
+                                    Exit Sub
+                                End If
 
                                 If Ck_sp_co.Checked Then
                                     ' Tab_Con_RP links a requirement (KeyID = PrimaryKey) to the
@@ -381,6 +396,8 @@ Partial Public Class frmStampe
                                                         cadenza = "A guasto"
                                                     ElseIf comando_C_S = "Quando occorre" Then
                                                         cadenza = "Quando occorre"
+                                                    ElseIf IsDBNull(Bottoni.Item("Periodicita")) Then
+                                                        cadenza = ""
                                                     Else
                                                         ' Same rule as in Crea_Tabella_PC, e.g. Periodicita
                                                         ' 4 with a multiplier of "7" gives "28 giorni".
@@ -442,20 +459,29 @@ Partial Public Class frmStampe
                                                     Catch ee As Exception
                                                         MsgBox(ee.Message)
                                                     End Try
-                                                    If Com_Esci_C = True Then Exit Sub
+                                                    If Com_Esci_C = True Then
+                                                        Desc_Contr.Close()
+                                                        Bottoni.Close()
+                                                        Tab_Bottoni.Close()
+                                                        Subsist.Close()
+                                                        Compon.Close()
+                                                        DatiD.Close()
+                                                        tabClasse_Req.Close()
+                                                        Exit Sub
+                                                    End If
                                                 End While
                                                 Desc_Contr.Close()
                                             End While
                                             Bottoni.Close()
                                         End While
-                                        Tab_Bottoni.Close()
                                     End If
+                                    Tab_Bottoni.Close()
                                 End If
                             End While
                             Subsist.Close()
                         End While
-                        Compon.Close()
                     End If
+                    Compon.Close()
                 End While
                 DatiD.Close()
             End While
