@@ -32,6 +32,7 @@ Partial Public Class frmStampe
         sqlString = "select * from Fabbricati order by IDFabbricato"
         Dim pcmd As New OleDbCommand(sqlString, pconn)
         Dim preader As OleDbDataReader = pcmd.ExecuteReader()
+        Try
         While preader.Read()
 
             ' Only subsystems with fl_st set are printed, kept in insertion order. Components and
@@ -41,6 +42,7 @@ Partial Public Class frmStampe
 
             Dim sscmd As New OleDbCommand(sqlst, pconn)
             Dim ssreader As OleDbDataReader = sscmd.ExecuteReader()
+            Try
             ' Reset per building, so a value of 1 marks the first printed subsystem of each
             ' building.
             num_sottosistemi = 0
@@ -52,6 +54,7 @@ Partial Public Class frmStampe
                 Dim csqlcmd As New OleDbCommand(ssql, pconn)
                 Dim creader As OleDbDataReader = csqlcmd.ExecuteReader()
                 num_componenti = 0
+                Try
                 If creader.HasRows Then
                     While creader.Read()
                         n1 = CStr(creader.Item("Codice"))
@@ -61,6 +64,7 @@ Partial Public Class frmStampe
             " and fl_st=true order by idinserimento"
                         Dim cmd2 As New OleDbCommand(stringa_comando2, pconn)
                         Dim Sreader As OleDbDataReader = cmd2.ExecuteReader()
+                        Try
 
                         num_schede = 0
 
@@ -74,6 +78,7 @@ Partial Public Class frmStampe
                             stringa_comando1 = "select * from Tab_Bottoni where IDBottoni='B_inma' and IDSchede = " & CStr(Sreader.Item("idschede")) & " order by IDSchede, Titolo"
                             Dim cmd1 As New OleDbCommand(stringa_comando1, pconn)
                             Dim Breader As OleDbDataReader = cmd1.ExecuteReader()
+                            Try
                             While Breader.Read()
                                 n4 = CStr(Breader.Item("Codice"))
                                 Dim Periodicita As String
@@ -109,8 +114,12 @@ Partial Public Class frmStampe
                                         ' The interval in days is the Periodicita count times the
                                         ' factor from ControllaCadenza. For example, 2 with a
                                         ' factor of 30 gives "60 giorni".
-                                        per = Breader.Item("Periodicita") * scadenza2
-                                        per += " giorni"
+                                        If IsDBNull(Breader.Item("Periodicita")) OrElse Breader.Item("Periodicita").ToString = "" OrElse scadenza2 = "" Then
+                                            per = ""
+                                        Else
+                                            per = Breader.Item("Periodicita") * scadenza2
+                                            per += " giorni"
+                                        End If
                                     End If
                                 End If
 
@@ -190,19 +199,29 @@ Partial Public Class frmStampe
                                 ' effect only once the current row is done.
                                 If Me.Com_Esci_C Then Exit Sub
                             End While
+                            Finally
                             Breader.Close()
+                            End Try
                         End While
 
+                        Finally
                         Sreader.Close()
+                        End Try
                     End While
 
-                    creader.Close()
                 End If
+                Finally
+                creader.Close()
+                End Try
             End While
+            Finally
             ssreader.Close()
+            End Try
         End While
 
+        Finally
         preader.Close()
+        End Try
 
     End Sub
 
@@ -337,6 +356,7 @@ Partial Public Class frmStampe
         ' Dispose of your objects.
         background.Dispose()
         foreground.Dispose()
+        stringF.Dispose()
     End Sub
 #End Region
 #Region "Pulsanti azioni"
@@ -391,6 +411,7 @@ Partial Public Class frmStampe
             cmdottimo.Connection = pconn
             cmdottimo.CommandText = "Select * from Subsistemi"
             Dim validation1 As OleDbDataReader = cmdottimo.ExecuteReader()
+            Try
             If validation1.HasRows Then
                 While validation1.Read()
                     ' In a VB string, """" yields "" in the SQL text, an empty text literal. The
@@ -400,11 +421,14 @@ Partial Public Class frmStampe
                     STcmd.ExecuteNonQuery()
                 End While
             End If
+            Finally
             validation1.Close()
+            End Try
             validation1 = Nothing
 
             cmdottimo.CommandText = "Select * from Componenti"
             Dim validation2 As OleDbDataReader = cmdottimo.ExecuteReader()
+            Try
             If validation2.HasRows Then
                 While validation2.Read()
                     STcmd.CommandText = "UPDATE Componenti SET Codice = """" , fl_st = " & False _
@@ -412,12 +436,15 @@ Partial Public Class frmStampe
                     STcmd.ExecuteNonQuery()
                 End While
             End If
+            Finally
             validation2.Close()
+            End Try
             validation2 = Nothing
 
             ' Des_Componenti and Tab_Bottoni have only Codice reset; no fl_st is touched there.
             cmdottimo.CommandText = "Select * from Des_Componenti"
             Dim validation9 As OleDbDataReader = cmdottimo.ExecuteReader()
+            Try
             If validation9.HasRows Then
                 While validation9.Read()
                     STcmd.CommandText = "UPDATE Des_Componenti SET Codice = """" " _
@@ -425,11 +452,14 @@ Partial Public Class frmStampe
                     STcmd.ExecuteNonQuery()
                 End While
             End If
+            Finally
             validation9.Close()
+            End Try
             validation9 = Nothing
 
             cmdottimo.CommandText = "Select * from Schede"
             Dim validation3 As OleDbDataReader = cmdottimo.ExecuteReader()
+            Try
             If validation3.HasRows Then
                 While validation3.Read()
                     STcmd.CommandText = "UPDATE Schede SET Codice = """" , fl_st = " & False _
@@ -437,11 +467,14 @@ Partial Public Class frmStampe
                     STcmd.ExecuteNonQuery()
                 End While
             End If
+            Finally
             validation3.Close()
+            End Try
             validation3 = Nothing
 
             cmdottimo.CommandText = "Select * from Tab_Bottoni"
             Dim Controllo4 As OleDbDataReader = cmdottimo.ExecuteReader()
+            Try
             If Controllo4.HasRows() Then
                 While Controllo4.Read()
                     STcmd.CommandText = "UPDATE Tab_Bottoni SET Codice = """" " _
@@ -449,7 +482,9 @@ Partial Public Class frmStampe
                     STcmd.ExecuteNonQuery()
                 End While
             End If
+            Finally
             Controllo4.Close()
+            End Try
             Controllo4 = Nothing
 
 
