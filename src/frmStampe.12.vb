@@ -68,11 +68,11 @@ Partial Public Class frmStampe
                                 Loop
                                 MyRead4.Close()
                             Loop
-                            MyRead3.Close()
                         End If
+                        MyRead3.Close()
                     Loop
-                    MyRead2.Close()
                 End If
+                MyRead2.Close()
                 MyRead2 = Nothing
 
                 ' ripasso il recordset per controllare eventuali doppioni
@@ -174,8 +174,8 @@ Partial Public Class frmStampe
                 Loop
                 myread2.Close()
             Loop
-            MyRead.Close()
         End If
+        MyRead.Close()
         MyRead = Nothing
 
         ' ripasso il recordset per controllare eventuali doppioni
@@ -391,9 +391,9 @@ Partial Public Class frmStampe
         FindExecutable(Nometo, vbNullString, buffer)
         buffer = Trim(Replace(buffer, vbNullChar, " "))
         If buffer = "" Then
-            ' This fallback command line already contains the file name, so it is passed on
-            ' unquoted.
-            buffer = MyLeft(WindowsPath, 2) & "\RALRANOR\" & "wineditor.exe  " & Nome
+            ' This fallback command line already contains the file name, quoted, so it is
+            ' passed on as it is.
+            buffer = MyLeft(WindowsPath, 2) & "\RALRANOR\" & "wineditor.exe  """ & Nome & """"
         End If
         If buffer <> "" Then
             If InStr(UCase(buffer), UCase(Nome)) = 0 Then
