@@ -170,7 +170,7 @@ Partial Public Class frmStampe
     End Sub
 
     Private Sub TSBStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSBStop.Click
-        Com_Esci_C = False
+        Com_Esci_C = True
     End Sub
 
     Private Sub Stampa_relazioni()
