@@ -182,15 +182,17 @@ Partial Public Class frmStampe
                                             If Nom <> "bot4" Then
                                                 If ind < 10 Then
                                                     Nom1 = Nom4 & "-00" & ind
-                                                ElseIf ind >= 10 < 100 Then
+                                                ElseIf ind < 100 Then
                                                     Nom1 = Nom4 & "-0" & ind
+                                                Else
+                                                    Nom1 = Nom4 & "-" & ind
                                                 End If
                                                 STcmd.CommandText = "UPDATE Des_componenti SET Codice = '" & Nom1 & "' WHERE PrimaryKey=" & Iddescomp & ";"
                                                 STcmd.ExecuteNonQuery()
                                             End If
                                         End While
-                                        dbDCfabb1.Close()
                                     End If
+                                    dbDCfabb1.Close()
                                 Next bot_
 
                                 ' Ordering by IDSchede makes sheet codes follow insertion order.
@@ -255,14 +257,17 @@ Partial Public Class frmStampe
                                                     id_tb = id_tb + 1
                                                     If id_tb < 10 Then
                                                         Nom_tb = Re & "-00" & id_tb
-                                                    ElseIf id_tb >= 10 < 100 Then
+                                                    ElseIf id_tb < 100 Then
                                                         Nom_tb = Re & "-0" & id_tb
+                                                    Else
+                                                        Nom_tb = Re & "-" & id_tb
                                                     End If
                                                     ' The cancel flag is checked inside the innermost
                                                     ' loop, so a run can stop part way. Rows already
                                                     ' updated keep their new codes and the rest keep
                                                     ' their old ones.
                                                     If Com_Esci_C = True Then
+                                                        ChiudiLettori(dbTBfabb1, dbSCfabb2, dbSCfabb1, dbSBfabb1, dbFBfabb1)
                                                         Exit Sub
                                                     End If
 
@@ -274,11 +279,11 @@ Partial Public Class frmStampe
                                         Next ind_tab
 
                                     End While
-                                    dbSCfabb2.Close()
                                 End If
+                                dbSCfabb2.Close()
                             End While
-                            dbSCfabb1.Close()
                         End If
+                        dbSCfabb1.Close()
 
                         ' This runs after every component of the subsystem, because only then does
                         ' Stampa_RP_Schede hold all of the subsystem's bot4 rows.
@@ -286,8 +291,8 @@ Partial Public Class frmStampe
 
 
                     End While
-                    dbSBfabb1.Close()
                 End If
+                dbSBfabb1.Close()
             End While
         End If
         dbFBfabb1.Close()
@@ -337,8 +342,10 @@ Errore: MsgBox(Err.Description) : Resume Next
                     End If
                     If c < 10 Then
                         Num = "Re-00" & c
-                    ElseIf c >= 10 < 100 Then
+                    ElseIf c < 100 Then
                         Num = "Re-0" & c
+                    Else
+                        Num = "Re-" & c
                     End If
 
                     STcmd.CommandText = "UPDATE Des_componenti SET Codice = '" & Num & "' WHERE PrimaryKey=" & schirow.Item("KeyID") & ";"
@@ -395,7 +402,7 @@ Errore: MsgBox(Err.Description) : Resume Next
 
         Exit Sub
 Errore:
-        MsgBox(Err.ToString & " Chiudere il file RTF prima di rigenerarlo!", MsgBoxStyle.Critical)
+        MsgBox(Err.Description & " Chiudere il file RTF prima di rigenerarlo!", MsgBoxStyle.Critical)
     End Sub
     Private Sub cmd_mm_Click()
         On Error GoTo Errore
