@@ -3,7 +3,7 @@ Partial Public Class frmStampe
 
     Private Sub cmd_Costi()
         ' Any error in this routine or in the routines it calls lands on Canc, so every failure
-        ' shows the same close-the-file message.
+        ' shows the same close-the-file message, followed by the error description.
         On Error GoTo Canc
 
         OggettoRTFTag = CreateObject("DLLRTF1.RtfTagProducer")
@@ -31,7 +31,7 @@ Partial Public Class frmStampe
         'Crea Documento rtf con tags canc-canc e modifichiamolo
         Call MIANORtfTag(Nomefile)
 
-        Lab_Costi.Text = MyLeft(Nomefile, 3) + " ... \" + Opera_Stampa + "costi.RTF"
+        Lab_Costi.Text = MyLeft(Nomefile, 3) + " ... \" + Opera_Stampa + "_costi.RTF"
 
         Lab_Costi.Visible = True
         OggettoRTFTag = Nothing
@@ -40,7 +40,7 @@ Partial Public Class frmStampe
 
         Exit Sub
 Canc:
-        MsgBox("Chiudere il file RTF prima di rigenerarlo!", MsgBoxStyle.Critical)
+        MsgBox("Chiudere il file RTF prima di rigenerarlo!" & vbCrLf & Err.Description, MsgBoxStyle.Critical)
 
     End Sub
 
@@ -50,20 +50,23 @@ Canc:
         OggettoRTFTag = CreateObject("DLLRTF1.RtfTagProducer")
 
         ' Source and target are the same file, so the tags are replaced in the copy made by
-        ' FileCopy and the template stays untouched. On failure the report is left unfilled and
-        ' only a beep signals it.
+        ' FileCopy and the template stays untouched. On failure the report is left unfilled, a
+        ' beep sounds and an exception is passed back to the caller.
         If OggettoRTFTag.NuovoFileXML(Nome, Nome) = False Then
             OggettoRTFTag = Nothing
             Beep()
             Nome = ""
-            Exit Sub
+            Throw New System.IO.IOException("NuovoFileXML")
         End If
 
         Dim Nometaglio As String = UCase(Nome)
 
-        Call Ciclo_Sui_Tag()
-        sLeftRTF = OggettoRTFTag.ChiudiFile(True)
-        OggettoRTFTag = Nothing
+        Try
+            Call Ciclo_Sui_Tag()
+        Finally
+            sLeftRTF = OggettoRTFTag.ChiudiFile(True)
+            OggettoRTFTag = Nothing
+        End Try
 
     End Sub 'MIANORtfTag
 
