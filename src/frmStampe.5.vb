@@ -722,7 +722,7 @@ Partial Public Class frmStampe
 
                                         Case "STAMPA_GEN"
 
-                                            IDUnita_pre = .Item("idunita")
+                                            IDUnita_pre = .Item("idunita").ToString
 
                                         Case "STAMPA_ELENCO"
                                             'nell'elenco associato gli ordinamenti e non gli id all'interno della stp_elenco
