@@ -86,8 +86,8 @@ Partial Public Class frmStampe
                                         ' For both roles the surname goes into m_committente and
                                         ' the first name into m_redattore, so each person becomes
                                         ' "surname name".
-                                        If Not IsDBNull(myreader2("cognome")) Then m_committente = myreader2("cognome")
-                                        If Not IsDBNull(myreader2("nome")) Then m_redattore = myreader2("nome")
+                                        If Not IsDBNull(myreader2("cognome")) Then m_committente = myreader2("cognome") Else m_committente = ""
+                                        If Not IsDBNull(myreader2("nome")) Then m_redattore = myreader2("nome") Else m_redattore = ""
                                         Select Case Pagine(i1)
                                             Case "comm"
                                                 ' With = on strings, Nothing also matches "", so the
@@ -110,9 +110,14 @@ Partial Public Class frmStampe
                                 End While
                                 ' Checked once per Tab_Soggetti row, after all of its people are
                                 ' written.
-                                If Com_Esci_C = True Then GoTo ChiudiDB
-                                myreader2.Close()
+                                If Com_Esci_C = True Then
+                                    myreader2.Close()
+                                    myreader1.Close()
+                                    MyReader4.Close()
+                                    GoTo ChiudiDB
+                                End If
                             End If
+                            myreader2.Close()
                         End While
                         myreader1.Close()
                     End If
@@ -134,6 +139,7 @@ Partial Public Class frmStampe
                     Else
                         StrModCom = "INSERT INTO Stampa_Testata ([des_committente],[des_redattore]) VALUES (?,?)"
                     End If
+                    .Close()
                     Try
                         STcmd = New OleDbCommand(StrModCom, pconn)
                         With STcmd
@@ -240,10 +246,15 @@ Partial Public Class frmStampe
                                 End If
                                 ' Checked after each answered question, so a stop leaves
                                 ' Stampa_Gen holding the rows written so far.
-                                If Com_Esci_C = True Then GoTo ChiudiDB
+                                If Com_Esci_C = True Then
+                                    myreader3.Close()
+                                    MyReader4.Close()
+                                    GoTo ChiudiDB
+                                End If
                             End If
                         End While
                     End If
+                    myreader3.Close()
                     myreader3 = Nothing
                 Next
                 ' The loop body runs only once, so only the first building by IDFabbricato is
