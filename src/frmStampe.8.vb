@@ -73,7 +73,7 @@ Partial Public Class frmStampe
 
                 ' Cancellation is checked after each row, here and after every insert below.
                 ' Leaving returns at once, and the rows written so far stay in the tables.
-                If Com_Esci_C Then Exit Sub
+                If Com_Esci_C Then ChiudiLettori(rdSub, rdFABB) : Exit Sub
 
                 ' IDSubsistema is concatenated into the text. This one string feeds both
                 ' Crea_Elenco_Requisiti and the component reader further down, so both see the
@@ -154,15 +154,15 @@ Partial Public Class frmStampe
                                     MsgBox(myerror.Message)
                                 End Try
 
-                                If Com_Esci_C Then Exit Sub
+                                If Com_Esci_C Then ChiudiLettori(rdcl, rdDesc, rdRP, rdSub, rdFABB) : Exit Sub
 
                             End While
                             rdcl.Close()
                         End While
                         rdDesc.Close()
                     End While
-                    rdRP.Close()
                 End If
+                rdRP.Close()
 
                 ' The same component query is executed twice. This first pass writes one numbered
                 ' row per component ("com" & n). The second pass writes the un-numbered "comp" row
@@ -203,7 +203,7 @@ Partial Public Class frmStampe
                             MsgBox(myerror.Message)
                         End Try
 
-                        If Com_Esci_C Then Exit Sub
+                        If Com_Esci_C Then ChiudiLettori(rdCOMPO, rdSub, rdFABB) : Exit Sub
 
 
                     End While
@@ -240,7 +240,7 @@ Partial Public Class frmStampe
                             MsgBox(myerror.Message)
                         End Try
 
-                        If Com_Esci_C Then Exit Sub
+                        If Com_Esci_C Then ChiudiLettori(rdCOMPO, rdSub, rdFABB) : Exit Sub
 
                         '15 bottone con ITEMC
                         sql_Str1 = "select * from Des_componenti where IDComponente='" & rdCOMPO!IDComponente & "' " _
@@ -287,7 +287,7 @@ Partial Public Class frmStampe
                                         MsgBox(myerror.Message)
                                     End Try
 
-                                    If Com_Esci_C Then Exit Sub
+                                    If Com_Esci_C Then ChiudiLettori(rdDESC, rdCOMPO, rdSub, rdFABB) : Exit Sub
 
                                 End If
                             End While
@@ -340,7 +340,7 @@ Partial Public Class frmStampe
                                     MsgBox(myerror.Message)
                                 End Try
 
-                                If Com_Esci_C Then Exit Sub
+                                If Com_Esci_C Then ChiudiLettori(rdDESC, rdCOMPO, rdSub, rdFABB) : Exit Sub
 
                             End If
                         End While
@@ -385,7 +385,7 @@ Partial Public Class frmStampe
                                 MsgBox(myerror.Message)
                             End Try
 
-                            If Com_Esci_C Then Exit Sub
+                            If Com_Esci_C Then ChiudiLettori(rdSche, rdCOMPO, rdSub, rdFABB) : Exit Sub
 
                         End While
                         rdSche.Close()
@@ -395,6 +395,7 @@ Partial Public Class frmStampe
                         ' name lookup, a cadence product that cannot be computed, or a missing
                         ' column in a reader. The remaining sheets of this component are then
                         ' dropped, and the loop moves on to the next component of the subsystem.
+                        Dim rdBot As OleDb.OleDbDataReader = Nothing
                         Try 'qua
                             ' This is the second pass over the same sheets. Each sheet gets its
                             ' "sche" row, followed by the rows of all its buttons. None of these
@@ -434,7 +435,7 @@ Partial Public Class frmStampe
                                     MsgBox(myerror.Message)
                                 End Try
 
-                                If Com_Esci_C Then Exit Sub
+                                If Com_Esci_C Then ChiudiLettori(rdSche, rdCOMPO, rdSub, rdFABB) : Exit Sub
 
                                 '18 bnottone schede
                                 sql_Str1 = "select * from Tab_Bottoni where IDBottoni='B_diag' and IDSchede = ?"
@@ -442,7 +443,7 @@ Partial Public Class frmStampe
                                 ' every sheet; no checkbox controls them.
                                 Dim cmdBot As New OleDb.OleDbCommand(sql_Str1, pconn)
                                 cmdBot.Parameters.AddWithValue("@IDSchede", rdSche!idschede)
-                                Dim rdBot As OleDb.OleDbDataReader = cmdBot.ExecuteReader
+                                rdBot = cmdBot.ExecuteReader
                                 While rdBot.Read
                                     sql_Str = "INSERT INTO Stampa_Temp ([nscheda],[NomeScheda],[Descrizione_Sche],[IDBottoni],[titolo],[descrizione]) VALUES (?,?,?,?,?,?)"
                                     Try
@@ -468,7 +469,7 @@ Partial Public Class frmStampe
                                         MsgBox(myerror.Message)
                                     End Try
 
-                                    If Com_Esci_C Then Exit Sub
+                                    If Com_Esci_C Then ChiudiLettori(rdBot, rdSche, rdCOMPO, rdSub, rdFABB) : Exit Sub
 
                                 End While
                                 rdBot.Close()
@@ -544,14 +545,14 @@ Partial Public Class frmStampe
                                                 Catch myerror As Exception
                                                     MsgBox(myerror.Message)
                                                 End Try
-                                                If Com_Esci_C Then Exit Sub
+                                                If Com_Esci_C Then ChiudiLettori(rdcl, rdDesc2, rdRP, rdSche, rdCOMPO, rdSub, rdFABB) : Exit Sub
                                             End While
                                             rdcl.Close()
                                         End While
                                         rdDesc2.Close()
                                     End While
-                                    rdRP.Close()
                                 End If
+                                rdRP.Close()
 
                                 '17 bottoni anomalie
                                 sql_Str1 = "select * from Tab_Bottoni where IDBottoni = 'B_anom' and IDSchede = ? order by Titolo"
@@ -590,7 +591,7 @@ Partial Public Class frmStampe
                                         MsgBox(myerror.Message)
                                     End Try
 
-                                    If Com_Esci_C Then Exit Sub
+                                    If Com_Esci_C Then ChiudiLettori(rdBot, rdSche, rdCOMPO, rdSub, rdFABB) : Exit Sub
 
                                 End While
                                 rdBot.Close()
@@ -706,7 +707,7 @@ Partial Public Class frmStampe
                                                 MsgBox(myerror.Message)
                                             End Try
 
-                                            If Com_Esci_C Then Exit Sub
+                                            If Com_Esci_C Then ChiudiLettori(rdBot, rdSche, rdCOMPO, rdSub, rdFABB) : Exit Sub
 
                                         End While
                                         rdBot.Close()
@@ -808,7 +809,7 @@ Partial Public Class frmStampe
                                             MsgBox(myerror.Message)
                                         End Try
 
-                                        If Com_Esci_C Then Exit Sub
+                                        If Com_Esci_C Then ChiudiLettori(rdBot, rdSche, rdCOMPO, rdSub, rdFABB) : Exit Sub
 
                                     End While
                                     rdBot.Close()
@@ -899,7 +900,7 @@ Partial Public Class frmStampe
                                             MsgBox(myerror.Message)
                                         End Try
 
-                                        If Com_Esci_C Then Exit Sub
+                                        If Com_Esci_C Then ChiudiLettori(rdBot, rdSche, rdCOMPO, rdSub, rdFABB) : Exit Sub
 
                                     End While
                                     rdBot.Close()
@@ -988,7 +989,7 @@ Partial Public Class frmStampe
                                                 .Value = 1
                                             End If
                                         End With
-                                        If Com_Esci_C Then Exit Sub
+                                        If Com_Esci_C Then ChiudiLettori(rdBot, rdSche, rdCOMPO, rdSub, rdFABB) : Exit Sub
 
                                     End While
                                     rdBot.Close()
@@ -1022,7 +1023,7 @@ Partial Public Class frmStampe
                                         MsgBox(myerror.Message)
                                     End Try
 
-                                    If Com_Esci_C Then Exit Sub
+                                    If Com_Esci_C Then ChiudiLettori(rdBot, rdSche, rdCOMPO, rdSub, rdFABB) : Exit Sub
 
                                 End While
                                 rdBot.Close()
@@ -1030,6 +1031,7 @@ Partial Public Class frmStampe
                             rdSche.Close()
                         Catch myerror As Exception
                             MsgBox(myerror.Message)
+                            ChiudiLettori(rdBot, rdRP, rdSche)
                         End Try 'qua
 
                     End While
@@ -1040,6 +1042,12 @@ Partial Public Class frmStampe
         End While
         rdFABB.Close()
 
+    End Sub
+
+    Private Sub ChiudiLettori(ByVal ParamArray lettori() As OleDb.OleDbDataReader)
+        For Each lettore As OleDb.OleDbDataReader In lettori
+            If lettore IsNot Nothing AndAlso Not lettore.IsClosed Then lettore.Close()
+        Next
     End Sub
 
 End Class
