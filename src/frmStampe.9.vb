@@ -96,7 +96,7 @@ Partial Public Class frmStampe
 
                 ' Cancellation is checked after each written row. Leaving here stops the whole
                 ' build, and rows already inserted stay in the tables.
-                If Com_Esci_C Then Exit Sub
+                If Com_Esci_C Then ChiudiLettori(myreader1, myreader) : Exit Sub
 
                 SSQL3 = "select * from Componenti where IDSubsistema = ? and fl_st=true order by idinserimento"
 
@@ -145,11 +145,11 @@ Partial Public Class frmStampe
                             MsgBox(ex.Message)
                         End Try
 
-                        If Com_Esci_C Then Exit Sub
+                        If Com_Esci_C Then ChiudiLettori(myreader2, myreader1, myreader) : Exit Sub
 
                     Loop
-                    myreader2.Close()
                 End If
+                myreader2.Close()
 
                 ' This is a second pass over the same components. The first loop writes one row
                 ' per component for the whole subsystem, and only then does this loop write the
@@ -211,7 +211,7 @@ Partial Public Class frmStampe
                                 MsgBox(ex.Message)
                             End Try
 
-                            If Com_Esci_C Then Exit Sub
+                            If Com_Esci_C Then ChiudiLettori(myreader3, myreader2, myreader1, myreader) : Exit Sub
 
                         Loop
                         myreader3.Close()
@@ -303,7 +303,7 @@ Partial Public Class frmStampe
                                     MsgBox(ex.Message)
                                 End Try
 
-                                If Com_Esci_C Then Exit Sub
+                                If Com_Esci_C Then ChiudiLettori(myreaderD, myreader4, myreader2, myreader1, myreader) : Exit Sub
 
                             Loop
                             myreaderD.Close()
@@ -353,7 +353,7 @@ Partial Public Class frmStampe
                                     MsgBox(ex.Message)
                                 End Try
 
-                                If Com_Esci_C Then Exit Sub
+                                If Com_Esci_C Then ChiudiLettori(myreader8, myreader4, myreader2, myreader1, myreader) : Exit Sub
 
                             Loop
                             myreader8.Close()
@@ -410,6 +410,8 @@ Partial Public Class frmStampe
                                     cadenza_testo = "A guasto"
                                 ElseIf cadenza = "Quando occorre" Then
                                     cadenza_testo = "Quando occorre"
+                                ElseIf IsDBNull(myreader9.Item("Periodicita")) Then
+                                    cadenza_testo = ""
                                 Else
                                     ' For any other cadence the text is Periodicita times durata
                                     ' in days, e.g. Periodicita 2 and durata 30 give "60 giorni".
@@ -467,7 +469,7 @@ Partial Public Class frmStampe
                                 Catch ex As Exception
                                     MsgBox(ex.Message)
                                 End Try
-                                If Com_Esci_C Then Exit Sub
+                                If Com_Esci_C Then ChiudiLettori(myreader9, myreader4, myreader2, myreader1, myreader) : Exit Sub
 
                             Loop
                             myreader9.Close()
@@ -508,6 +510,8 @@ Partial Public Class frmStampe
                                     cadenza_testo = "A guasto"
                                 ElseIf cadenza = "Quando occorre" Then
                                     cadenza_testo = "Quando occorre"
+                                ElseIf IsDBNull(myreader13.Item("Periodicita")) Then
+                                    cadenza_testo = ""
                                 Else
                                     cadenza_testo = myreader13.Item("Periodicita") * durata
                                     cadenza_testo = cadenza_testo & " giorni"
@@ -555,7 +559,7 @@ Partial Public Class frmStampe
                                     MsgBox(ex.Message)
                                 End Try
 
-                                If Com_Esci_C Then Exit Sub
+                                If Com_Esci_C Then ChiudiLettori(myreader13, myreader4, myreader2, myreader1, myreader) : Exit Sub
 
                             Loop
                             myreader13.Close()
@@ -594,7 +598,7 @@ Partial Public Class frmStampe
                                     MsgBox(ex.Message)
                                 End Try
 
-                                If Com_Esci_C Then Exit Sub
+                                If Com_Esci_C Then ChiudiLettori(myreader12, myreader4, myreader2, myreader1, myreader) : Exit Sub
 
                             Loop
                             myreader12.Close()
@@ -603,8 +607,8 @@ Partial Public Class frmStampe
                         myreader4.Close()
 
                     Loop
-                    myreader2.Close()
                 End If
+                myreader2.Close()
 
             Loop
             myreader1.Close()
