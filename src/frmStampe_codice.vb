@@ -32,6 +32,8 @@ Partial Public Class frmStampe
                 ' A tag that names no table falls back to the table name passed in by the caller.
                 If Tabella = "" Then Tabella = prefesso
 
+                ValueCampo = Nothing
+
                 ' A failed column lookup only shows a message; the tag is still processed below.
                 Try
 
