@@ -31,6 +31,7 @@ Partial Public Class Indice
             Dim myCommand = New OleDbCommand(Sql, CopyConn)
 
             Dim myReader = myCommand.ExecuteReader
+            Try
             With myReader
                 Do While .Read
                     KeyBot1 = !IDTabbot
@@ -93,6 +94,9 @@ Partial Public Class Indice
                     End If
                 Loop
             End With
+            Finally
+                myReader.Close()
+            End Try
 
             ' Final save and cleanup. Any exception here is swallowed, so a failed save shows no
             ' message.
@@ -125,6 +129,7 @@ Partial Public Class Indice
         If Not GbNodePro Is Nothing Then
             idreq = Val(GbNodeBottone.Name)
             idpro = Val(GbNodePro.Name)
+            If GbNodePro.Parent Is Nothing OrElse GbNodePro.Parent.Parent Is Nothing Then Exit Sub
             ' The target node must sit at least two levels below a root node. Its grandparent's
             ' Name gives the IDFabbricato written into the copy.
             idfab = Val(GbNodePro.Parent.Parent.Name)
@@ -138,6 +143,7 @@ Partial Public Class Indice
             Dim myCommand = New OleDbCommand(Sql, CopyConn)
 
             Dim myReader = myCommand.ExecuteReader
+            Try
             With myReader
                 Do While .Read
                     Titolo = !Titolo
@@ -166,8 +172,7 @@ Partial Public Class Indice
                         myRow("prestazioni") = ![prestazioni]
                         myRow("livelli_minimi") = ![livelli_minimi]
                         myRow("Normativa") = ![Normativa]
-                        myRow("classe_req") = TrovaNomeCopia("Tab_CL_Requisiti", ![classe_req])
-                        If Not ![classe_req] = Nothing Then
+                        If ![classe_req] IsNot DBNull.Value Then
                             myRow("classe_req") = TrovaNomeCopia("Tab_CL_Requisiti", ![classe_req])
                         End If
                         myAdapter.Update(myTable)
@@ -186,6 +191,9 @@ Partial Public Class Indice
                     End If
                 Loop
             End With
+            Finally
+                myReader.Close()
+            End Try
 
             Try
                 Me.Validate()
@@ -211,6 +219,7 @@ Partial Public Class Indice
             TVCompoI.AllowDrop = True
             TVCompoI.DoDragDrop("", DragDropEffects.All)
         End If
+        mDragg = Nothing
     End Sub
 
     Private Sub TVCompo_GiveFeedback(ByVal sender As Object, ByVal e As System.Windows.Forms.GiveFeedbackEventArgs) Handles TVCompoI.GiveFeedback
@@ -230,6 +239,7 @@ Partial Public Class Indice
             TVIndice.AllowDrop = True
             TVIndice.DoDragDrop("", DragDropEffects.All)
         End If
+        mDragg = Nothing
 
     End Sub
 
@@ -246,6 +256,10 @@ Partial Public Class Indice
             e.UseDefaultCursors = False
         End If
     End Sub
+
+    Private mFeedbackCursor As Cursor
+    Private mFeedbackIcon As IntPtr = IntPtr.Zero
+    Private Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Boolean
 
     Private Sub CreaFeedback()
         'Crea un cursore personalizzato col nome dell'elemento trascinato
@@ -264,10 +278,18 @@ Partial Public Class Indice
         myNewGraphics.Clear(Color.White)
         myNewGraphics.DrawString(MyText, myFont, Brushes.DarkCyan, 0, 0)
         myNewGraphics.Dispose()
+        myFont.Dispose()
         ' The background is drawn white and then made transparent, so only the text shows in the
         ' cursor.
         myBitmap.MakeTransparent(Color.White)
-        Cursor.Current = New Cursor(myBitmap.GetHicon)
+        Dim hIcon As IntPtr = myBitmap.GetHicon
+        Dim newCursor As New Cursor(hIcon)
+        Cursor.Current = newCursor
+        If Not mFeedbackCursor Is Nothing Then mFeedbackCursor.Dispose()
+        ' DestroyIcon is in user32, which exists only on Windows: under Mono the call throws.
+        If mFeedbackIcon <> IntPtr.Zero AndAlso Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(mFeedbackIcon)
+        mFeedbackCursor = newCursor
+        mFeedbackIcon = hIcon
         myBitmap.Dispose()
 
     End Sub
@@ -525,7 +547,7 @@ Public Class IniMRUFileList
     End Property
     Default Public Property file(ByVal iIndex As Long) As String
         Get
-            file = iIndex
+            file = m_sFiles(iIndex)
         End Get
         Set(ByVal sFileName As String)
             m_sFiles(iIndex) = sFileName
@@ -533,7 +555,7 @@ Public Class IniMRUFileList
     End Property
     Public Property FileExists(ByVal iIndex As Long) As Boolean
         Get
-            FileExists = (iIndex <> 0)
+            FileExists = (m_sFiles(iIndex) <> "")
         End Get
 
         Set(ByVal bExists As Boolean)
