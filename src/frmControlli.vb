@@ -95,7 +95,7 @@ Public Class frmControlli
     End Sub
     Private Sub TSButtonEsci_Click(sender As Object, e As EventArgs) Handles TSButtonEsci.Click
         AggiornaDataBase()
-        Me.Close()
+        If ControlliTable.GetChanges() Is Nothing Then Me.Close()
     End Sub
 #End Region
 #Region "   RICH TEXTBOX"
