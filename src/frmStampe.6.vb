@@ -183,7 +183,7 @@ Partial Public Class frmStampe
                                 End Try
                                 ' Checked after every row so the user can stop the run. Jumping to
                                 ' chiudi also skips writing the total row.
-                                If Com_Esci_C = True Then GoTo chiudi
+                                If Com_Esci_C = True Then ChiudiLettori(rLoc4, rLoc3, rLoc2, rLoc1, rLoc) : GoTo chiudi
                             End While
                             rLoc4.Close()
 
@@ -288,14 +288,14 @@ Partial Public Class frmStampe
                                 Catch ex As Exception
                                     MsgBox(ex.Message)
                                 End Try
-                                If Com_Esci_C = True Then GoTo chiudi
+                                If Com_Esci_C = True Then ChiudiLettori(rLoc5, rLoc3, rLoc2, rLoc1, rLoc) : GoTo chiudi
                             End While
                             rLoc5.Close()
                         End While
                         rLoc3.Close()
                     End While
-                    rLoc2.Close()
                 End If
+                rLoc2.Close()
             End While
             rLoc1.Close()
         End While
