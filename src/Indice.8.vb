@@ -162,9 +162,9 @@ Partial Public Class Indice
                         AddInTargetTabANRP(id_rp_an_p, table, NewKeyID, flStampaRp)
                     End If
                 Loop
-                .Close()
             End With
         End If
+        Reader.Close()
     End Sub
 
     ''' <summary>
