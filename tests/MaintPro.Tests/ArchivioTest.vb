@@ -67,6 +67,10 @@ Public Class ArchivioTest
         If maiuscolo Then Process.Start("xdotool", "mousemove " & p.X & " " & p.Y & " keydown shift").WaitForExit()
         Modali.Attende(Function() My.Computer.Keyboard.ShiftKeyDown = maiuscolo)
         Try
+            ' The source tree draws its drag cursor again at every move.
+            For i = 1 To 2
+                Evento(n.TreeView, "OnGiveFeedback", New GiveFeedbackEventArgs(DragDropEffects.Move, True))
+            Next
             Evento(su.TreeView, "OnDragOver", e)
             Evento(su.TreeView, "OnDragDrop", e)
         Finally
@@ -165,6 +169,16 @@ Public Class ArchivioTest
     End Sub
 
     <Fact>
+    Public Sub ShiftTrascinaComponente_AllaDomandaNo_NonCopiaNulla()
+        Using amb As New Ambiente(conProgetto:=False), m As New Modali(DialogResult.No)
+            Dim f = Apre(amb, Esempio)
+            Dim prima = Valore(amb, "SELECT COUNT(*) || ' ' || (SELECT COUNT(*) FROM Schede) FROM Componenti")
+            Trascina(Nodo(f.TVArchivio, "Pilastri"), Nodo(f.TVArchivio, "Coperture"), True)
+            Assert.Equal(prima, Valore(amb, "SELECT COUNT(*) || ' ' || (SELECT COUNT(*) FROM Schede) FROM Componenti"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SchedaECaratteristica_CopiateSuAltriComponenti()
         Using amb As New Ambiente(conProgetto:=False), m As New Modali()
             Dim f = Apre(amb, Esempio)
@@ -258,6 +272,10 @@ Public Class ArchivioTest
             c.RBTutti.Checked = True
             c.TSBAvvia.PerformClick()
             Assert.Equal(Color.Yellow.ToArgb(), Dipinto(Nodo(f.TVArchivio, "Pilastri")).ToArgb())
+            ' A root node found in "Tutti" has no parent to expand.
+            c.TBCerca.Text = f.TVArchivio.Nodes(0).Text
+            c.TSBAvvia.PerformClick()
+            Assert.Equal(Color.Yellow, f.TVArchivio.Nodes(0).BackColor)
             c.TSBEsci.PerformClick()
             Assert.NotEqual(Color.Yellow, Nodo(f.TVArchivio, "Pilastro angolare").BackColor)
         End Using

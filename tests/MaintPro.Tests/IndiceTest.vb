@@ -60,6 +60,10 @@ Public Class IndiceTest
     Private Shared Sub Trascina(n As TreeNode, su As TreeNode, Optional tv As TreeView = Nothing)
         mDragg = n
         mDropp = su
+        ' The source tree draws its drag cursor again at every move.
+        For i = 1 To 2
+            Evento(n.TreeView, "OnGiveFeedback", New GiveFeedbackEventArgs(DragDropEffects.Move, True))
+        Next
         Evento(If(tv, su.TreeView), "OnDragDrop", New DragEventArgs(Nothing, 0, 0, 0, DragDropEffects.All, DragDropEffects.Move))
     End Sub
 
@@ -201,6 +205,16 @@ Public Class IndiceTest
     End Sub
 
     <Fact>
+    Public Sub DallArchivio_UnComponenteGiaNellOpera_RiceveLaSchedaNelSuoNodo()
+        Using amb As New Ambiente(), m As New Modali()
+            Dim f = Apre(amb)
+            Dim a = ApreArchivio(amb, Archivio)
+            Trascina(Nodo(a.TVArchivio, "1 IDComp"), Nodo(f.TVIndice, "1 IDOpera"))
+            Assert.Contains("Pilastro centrale", Nodo(f.TVIndice, "1 IDComp").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CopiaInProgetto_CopiaINodiSpuntati()
         Using amb As New Ambiente()
             Dim f = Apre(amb, "")
@@ -314,6 +328,10 @@ Public Class IndiceTest
             Evento(f.ComboBox6An, "OnSelectionChangeCommitted", EventArgs.Empty)
             Assert.Equal("2 1", Valore(amb.FileProgetto, "SELECT IDTabBot || ' ' || KeyID FROM Tab_Con_AN"))
             Assert.Equal("Fessure", f.ListView6An.Items(0).Text)
+            ' Every anomaly is linked: only the empty entry is left, and choosing it links nothing.
+            f.ComboBox6An.SelectedIndex = 0
+            Evento(f.ComboBox6An, "OnSelectionChangeCommitted", EventArgs.Empty)
+            Assert.Equal("1", Valore(amb.FileProgetto, "SELECT COUNT(*) FROM Tab_Con_AN"))
         End Using
     End Sub
 

@@ -85,6 +85,21 @@ Public Class ProgettoTest
     End Sub
 
     <Fact>
+    Public Sub Fabbricati_IlNumeroDiUnitaDelFabbricatoESalvato()
+        Using amb As New Ambiente()
+            amb.Principale.TSMAnagraficaFabbricati.PerformClick()
+            Dim f = Figlia(Of frmFabbricati)(amb)
+            f.NumTotale.Value = 2
+            f.TabControlFab.SelectedIndex = 2
+            f.NumericUpDownUni.Value = 3
+            f.CBFab.SelectedIndex = 1
+            f.NumericUpDownUni.Value = 2
+            f.TSButtonEsci.PerformClick()
+            Assert.Equal("1:3 2:2", Valore(amb.FileProgetto, "SELECT group_concat(IDNumfabbr || ':' || Numunita, ' ') FROM (SELECT * FROM Tab_Unita WHERE IDNumfabbr IN ('1', '2') ORDER BY IDNumfabbr)"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Fabbricati_ElencaIFabbricatiDelProgettoEUnoSeIlNumeroManca()
         Using amb As New Ambiente()
             ' The imports (ACR, Revit, keynotes) write the Fabbricati row with no count.

@@ -80,6 +80,17 @@ Public Class StampeTest
     End Sub
 
     <Fact>
+    Public Sub AvviaLeStampe_Generale_UnaPersonaSenzaNomeNonPrendeQuelloDellaPrecedente()
+        Using amb As New Ambiente(conArchivio:=False), m As New Modali()
+            Ambiente.Esegue(amb.FileProgetto, Progetto & "UPDATE Persone SET nome = NULL WHERE IDPersona = 2;")
+            Stampa(amb, "gen")
+            Dim testo = Rtf(Path.Combine(amb.Cartella, "Villa_gen.RTF"))
+            Assert.Contains("Bianchi", testo)
+            Assert.DoesNotContain("Bianchi Mario", testo)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AvviaLeStampe_UnicoFile_UnisceLeSezioniERigenerandoleNonRaddoppiaIDati()
         Using amb As New Ambiente(conArchivio:=False)
             Ambiente.Esegue(amb.FileProgetto, Progetto)
