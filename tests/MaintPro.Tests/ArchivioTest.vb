@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports Mono.Data.Sqlite
 
 ''' <summary>
-''' The archive window (issue 5): Archivi > Archivio on a copy of the empty archive, and the lookup lists.
+''' The archive window: Archivi > Archivio on a copy of the empty archive, and the lookup lists.
 ''' Clicks raise the trees' own events; a drag puts the dragged node in mDragg as ItemDrag does, and passes
 ''' over the target (DragOver finds it under the mouse) before the drop. Shift is held with xdotool.
 ''' </summary>

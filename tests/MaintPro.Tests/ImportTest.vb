@@ -1,7 +1,7 @@
 Imports Mono.Data.Sqlite
 
 ''' <summary>
-''' The imports (issue 9): a project rebuilt from the archive cards that an ACR project, a CDS exchange file or
+''' The imports: a project rebuilt from the archive cards that an ACR project, a CDS exchange file or
 ''' a Revit keynote file names, and the keynote viewer. The other programs' files are made here.
 ''' </summary>
 Public Class ImportTest

@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports Mono.Data.Sqlite
 
 ''' <summary>
-''' The project index (issue 6): the Indice window on the project, and filling it from the Archivio window.
+''' The project index: the Indice window on the project, and filling it from the Archivio window.
 ''' Clicks and drops raise the trees' own events; a drag puts the dragged node in mDragg and the node under
 ''' the mouse in mDropp, as ItemDrag and DragOver do. Shift and Ctrl are held with xdotool.
 ''' </summary>

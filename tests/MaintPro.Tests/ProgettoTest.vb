@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Mono.Data.Sqlite
 
 ''' <summary>
-''' Project data, people, deadlines and the Gantt chart (issue 7): the Anagrafica and Progetto windows and
+''' Project data, people, deadlines and the Gantt chart: the Anagrafica and Progetto windows and
 ''' Archivi > Soggetti on a new project, each opened through its menu item. A drop and a node click raise
 ''' the controls' own events.
 ''' </summary>

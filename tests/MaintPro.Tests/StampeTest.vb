@@ -1,7 +1,7 @@
 Imports Mono.Data.Sqlite
 
 ''' <summary>
-''' The prints (issue 8): frmStampe writes each section of the maintenance plan as an RTF filled from the
+''' The prints: frmStampe writes each section of the maintenance plan as an RTF filled from the
 ''' project, and the merged file; frmStampaArc writes the archive listing. Without a key the Stampa menu
 ''' stays disabled, so the window is opened as File > Stampa opens it and Avvia le stampe is clicked.
 ''' </summary>
