@@ -291,7 +291,7 @@ Partial Public Class Archivio
                 ' by AddCompoMul instead.
                 If flcopyMul = False Then 'se la copia è multipla non messaggio
                     NodParent = getNodeByVal(NodX_OP, id_idsubsistema & " IDSub")
-                    MsgBox("Subsistema già inserito", 64)
+                    MsgBox("Subsistema già inserito", MsgBoxStyle.Information)
                 End If
             End If
             If flcopyMul = True Then 'se la copia è multipla 
@@ -321,7 +321,7 @@ Partial Public Class Archivio
                 NodX_OP.Expand()
             ElseIf fl_addcompo = False Then
                 NodParent = getNodeByVal(NodX_OP, id_idsubsistema & " IDSub")
-                MsgBox("Subsistema già inserito", 64)
+                MsgBox("Subsistema già inserito", MsgBoxStyle.Information)
             Else
                 NodParent = getNodeByVal(NodX_OP, id_idsubsistema & " IDSub")
             End If
@@ -331,7 +331,7 @@ Partial Public Class Archivio
                     NodChield.Tag = "Componenti"
                     NodeFather.Expand()
                 Else
-                    MsgBox("Componente già inserito", 64)
+                    MsgBox("Componente già inserito", MsgBoxStyle.Information)
                 End If
             Else 'se la copia è multipla 
                 AddCompoMul(NodParent, id_idsubsistema)
@@ -374,7 +374,7 @@ Partial Public Class Archivio
                 NodParent.Expand()
             ElseIf fl_addscheda = False Then
                 NodChield = getNodeByVal(NodParent, id_idcompo & " IDComp")
-                MsgBox("Componente già inserito", 64)
+                MsgBox("Componente già inserito", MsgBoxStyle.Information)
             Else
                 NodChield = getNodeByVal(NodParent, id_idcompo & " IDComp")
             End If
@@ -389,7 +389,7 @@ Partial Public Class Archivio
                     NodSon.Tag = "Schede"
                     NodChield.Expand()
                 Else
-                    MsgBox("Scheda già inserita", 64)
+                    MsgBox("Scheda già inserita", MsgBoxStyle.Information)
                 End If
             Else
                 AddSchedaMul(NodChield)
@@ -448,7 +448,7 @@ Partial Public Class Archivio
                 NodSon.Tag = "Schede"
                 NodChield.Expand()
             Else
-                MsgBox("Scheda già inserita", 64)
+                MsgBox("Scheda già inserita", MsgBoxStyle.Information)
             End If
         End If
         ' Reached only if no limit check returned early. Those exits skip both the save and the

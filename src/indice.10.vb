@@ -90,7 +90,7 @@ Partial Public Class Indice
                             End If
                         End If
                     Else
-                        MsgBox("Carattarestica già presente!", 48)
+                        MsgBox("Carattarestica già presente!", MsgBoxStyle.Exclamation)
                     End If
                 Loop
             End With
@@ -187,7 +187,7 @@ Partial Public Class Indice
                             rows(i)("KeyCtrl") = RiCont
                         Next
                     Else
-                        MsgBox("Carattarestica già presente!", 48)
+                        MsgBox("Carattarestica già presente!", MsgBoxStyle.Exclamation)
                     End If
                 Loop
             End With
@@ -334,7 +334,7 @@ Partial Public Class Indice
             If OperaBS.Count = 1 Then
                 NodX_OP = TVIndice.Nodes(0)
             Else
-                MsgBox("Nessun Corpo d'Opera scelto!", 48)
+                MsgBox("Nessun Corpo d'Opera scelto!", MsgBoxStyle.Exclamation)
                 Exit Sub
             End If
         End If
