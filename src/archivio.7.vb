@@ -50,7 +50,7 @@ Partial Public Class Archivio
                     ' A copy is offered only when the archive component is already in CompoTable;
                     ' otherwise nothing is inserted.
                     If .DefaultView.Count <> 0 Then
-                        If CStr(MsgBox("ATTENZIONE! il componente è già esistente vuoi creare una copia?" & vbCrLf & vbCrLf, MsgBoxStyle.YesNo Or MsgBoxStyle.Critical)) = vbYes Then
+                        If MsgBox("ATTENZIONE! il componente è già esistente vuoi creare una copia?" & vbCrLf & vbCrLf, MsgBoxStyle.YesNo Or MsgBoxStyle.Critical) = vbYes Then
                             Dim pRigaC As DataRow = .Rows.Add()
                             pRigaC("IDSubsistema") = idsub
                             pRigaC("nomecomponente") = idcompo & " - copia"
