@@ -208,7 +208,6 @@ Partial Public Class Indice
             ' Validate commits pending control edits before the save. Errors in this block are
             ' shown.
             Me.Validate()
-            ReaderDesC.Close()
             bsDesC.EndEdit()
             daDesC.Update(TblDesC)
             daDesC.Dispose()

@@ -102,8 +102,6 @@ Partial Public Class Indice
             ' message.
             Try
                 Me.Validate()
-                ' The reader is closed only after the loop, because its rows are read inside it.
-                myReader.Close()
                 myBindingSource.EndEdit()
                 myAdapter.Update(myTable)
                 myAdapter.Dispose()
@@ -197,7 +195,6 @@ Partial Public Class Indice
 
             Try
                 Me.Validate()
-                myReader.Close()
                 myBindingSource.EndEdit()
                 myAdapter.Update(myTable)
                 myAdapter.Dispose()
