@@ -65,11 +65,14 @@ Partial Public Class Archivio
                           MyRow("nomesubsistema").ToString & "?" & vbCrLf & vbCrLf, _
                           MsgBoxStyle.YesNo + MsgBoxStyle.Critical) = MsgBoxResult.Yes Then
                     ' Components go first, and each one cascades to its descriptions, cards,
-                    ' buttons and their links before the subsystem row is marked deleted.
+                    ' buttons and their links. The subsystem row is marked deleted only when none
+                    ' of its components was kept.
                     RemoveCompo("IDSubsistema", MyRow("IDSubsistema"))
 
-                    MyRow.Delete()
-                    fl_delpro = True
+                    If CompoTable.Select("IDSubsistema = '" & MyRow("IDSubsistema") & "'").Count = 0 Then
+                        MyRow.Delete()
+                        fl_delpro = True
+                    End If
                 End If
             Next
         End If
@@ -276,8 +279,8 @@ Partial Public Class Archivio
         maxbs.DataSource = maxdt
 
         ' The maximum is taken over every row the full table returns. Example: ids 3, 7 and 12
-        ' give 12.
-        outmax = maxdt.Compute("MAX(" & col & ")", "")
+        ' give 12. An empty table gives DBNull, and 0 is kept.
+        If maxdt.Rows.Count <> 0 Then outmax = maxdt.Compute("MAX(" & col & ")", "")
         maxda.Dispose()
         maxcb.Dispose()
         maxdt.Dispose()
@@ -326,7 +329,7 @@ Partial Public Class Archivio
             SubsisBS.EndEdit()
             SubsisDA.Update(SubsisTable)
         Catch ex As Exception
-
+            MsgBox(ex.Message + " Subsis")
         End Try
         Try
             CompoBS.EndEdit()
@@ -340,18 +343,24 @@ Partial Public Class Archivio
         Catch ex As Exception
             MsgBox(ex.Message + " Schede")
         End Try
-        Try
-            CompoDesBS.EndEdit()
-            CompoDesDA.Update(CompoDesTable)
-        Catch ex As Exception
-
-        End Try
-        Try
-            TabBottoniBS.EndEdit()
-            TabBottoniDA.Update(TabBottoniTable)
-        Catch ex As Exception
-
-        End Try
+        ' The detail tables exist only once a component (CompoDes) or a card (TabBottoni) has been
+        ' opened; until then there is nothing of theirs to save.
+        If CompoDesBS IsNot Nothing Then
+            Try
+                CompoDesBS.EndEdit()
+                CompoDesDA.Update(CompoDesTable)
+            Catch ex As Exception
+                MsgBox(ex.Message + " CompoDes")
+            End Try
+        End If
+        If TabBottoniBS IsNot Nothing Then
+            Try
+                TabBottoniBS.EndEdit()
+                TabBottoniDA.Update(TabBottoniTable)
+            Catch ex As Exception
+                MsgBox(ex.Message + " TabBottoni")
+            End Try
+        End If
     End Sub
 
     Private Sub Archivio_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
@@ -417,7 +426,7 @@ Partial Public Class Archivio
         ' In checkbox mode every checked node is deleted; otherwise only the current node is.
         If TVArchivio.CheckBoxes = True Then
             EliminaMultiplo()
-        Else
+        ElseIf GbNodeArc Is Nothing = False Then
             EliminaClick()
         End If
         ' After the delete, the same handler as the exit button runs.
@@ -426,7 +435,7 @@ Partial Public Class Archivio
     End Sub
 
     Private Sub TSPSu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TSPSu.Click
-        If GbNodeArc.PrevNode Is Nothing = False Then
+        If GbNodeArc Is Nothing = False AndAlso GbNodeArc.PrevNode Is Nothing = False Then
             Dim myidnext As Integer
             Dim myselected As DataRow()
             Dim mynext As DataRow()
@@ -494,7 +503,7 @@ Partial Public Class Archivio
     End Sub
 
     Private Sub TSPGiu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TSPGiu.Click
-        If GbNodeArc.NextNode Is Nothing = False Then
+        If GbNodeArc Is Nothing = False AndAlso GbNodeArc.NextNode Is Nothing = False Then
             Dim myidnext As Integer
             Dim myselected As DataRow()
             Dim mynext As DataRow()

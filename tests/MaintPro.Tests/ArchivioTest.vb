@@ -138,9 +138,25 @@ Public Class ArchivioTest
     End Sub
 
     <Fact>
+    Public Sub CancellaIlSubsistema_UnComponenteTenuto_TieneIlSubsistema()
+        Using amb As New Ambiente(conProgetto:=False)
+            Dim f = Apre(amb, Esempio)
+            Using m As New Modali(DialogResult.Yes, DialogResult.No, DialogResult.Yes, DialogResult.Yes)
+                Clicca(Nodo(f.TVArchivio, "Strutture"))
+                f.TSPDel.PerformClick()
+            End Using
+            Assert.Equal("Strutture Pilastri", Valore(amb, "SELECT s.NomeSubsistema || ' ' || group_concat(c.NomeComponente) FROM Subsistemi s JOIN Componenti c USING (IDSubsistema)"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SpostaSuEGiu_ScambianoLOrdine()
         Using amb As New Ambiente(conProgetto:=False), m As New Modali()
             Dim f = Apre(amb, Esempio)
+            ' With no node chosen yet, the three buttons do nothing.
+            f.TSPSu.PerformClick()
+            f.TSPGiu.PerformClick()
+            f.TSPDel.PerformClick()
             Clicca(Nodo(f.TVArchivio, "Solai"))
             f.TSPSu.PerformClick()
             Assert.Equal("Pilastri Solai Travi", Valore(amb, "SELECT group_concat(NomeComponente, ' ') FROM (SELECT NomeComponente FROM Componenti ORDER BY IDInserimento)"))
