@@ -153,7 +153,7 @@ Partial Public Class Indice
                     ' For Tab_Con_AN the new key is the copied button whose KeyCtrl holds the old
                     ' KeyID. Only buttons already copied in IDBottoni order can match, so a link
                     ' to a button copied later returns 0 and is skipped.
-                    NewKeyID = AssegnaID(!KeyID, table)
+                    NewKeyID = AssegnaID(!KeyID, table, id_rp_an_p)
                     If table = "Tab_Con_RP" Then
                         ' flStampaRp stays False for Tab_Con_AN rows.
                         flStampaRp = !fl_stampa
@@ -199,23 +199,25 @@ Partial Public Class Indice
     End Sub
 
     ''' <summary>
-    ''' Maps a source key to its copy through KeyCtrl: Des_Componenti.PrimaryKey for Tab_Con_RP,
-    ''' Tab_Bottoni.IDTabBot for Tab_Con_AN. Returns 0 when nothing matches, and when several rows
-    ''' match the last one read wins. Any other table name leaves the command text empty.
+    ''' Maps a source key to its copy through KeyCtrl: Des_Componenti.PrimaryKey of the component
+    ''' for Tab_Con_RP, Tab_Bottoni.IDTabBot of the sheet for Tab_Con_AN, where the copied button
+    ''' IdTabBot belongs. Returns 0 when nothing matches, and when several rows match the last one
+    ''' read wins. Any other table name leaves the command text empty.
     ''' </summary>
-    Private Function AssegnaID(ByRef Keyid, ByVal Table) As Integer
+    Private Function AssegnaID(ByRef Keyid, ByVal Table, ByVal IdTabBot) As Integer
         Dim Comando2 As String = Nothing
         Dim ReadConn2 As IDataReader
         Dim CmdCnt2 As OleDbCommand
         AssegnaID = 0
         Select Case Table
             Case "Tab_Con_RP"
-                Comando2 = "select * from Des_Componenti where KeyCtrl = ?"
+                Comando2 = "select * from Des_Componenti where KeyCtrl = ? and IDComponente = (select IDComponente from Schede where IDSchede = (select IDSchede from Tab_Bottoni where IDTabBot = ?))"
             Case "Tab_Con_AN"
-                Comando2 = "select * from Tab_Bottoni where KeyCtrl = ?"
+                Comando2 = "select * from Tab_Bottoni where KeyCtrl = ? and IDSchede = (select IDSchede from Tab_Bottoni where IDTabBot = ?)"
         End Select
         CmdCnt2 = New OleDbCommand(Comando2, MyConn)
         CmdCnt2.Parameters.AddWithValue("?", Keyid)
+        CmdCnt2.Parameters.AddWithValue("?", IdTabBot)
         ReadConn2 = CmdCnt2.ExecuteReader
         Do While ReadConn2.Read
             Select Case Table
@@ -279,12 +281,13 @@ Partial Public Class Indice
         vrow = OperaTable.Select("IDFabbricato = '" & myidfab & "'")
         If vrow.Count Then
             For Each rw As DataRow In vrow
-                ' The building with the lowest IDFabbricato gets a stronger warning. On Yes only
-                ' its row is deleted, its subsystems are not removed, and fl_delpro stays False,
-                ' so the tree node remains. No ends the loop.
+                ' The building with the lowest IDFabbricato gets a stronger warning; Yes then
+                ' deletes it with its subsystems, as for any other building. No ends the loop.
                 If myidfab = OperaTable.Compute("MIN(IDFabbricato)", "") Then
                     If MsgBox("ATTENZIONE!                      " & vbCrLf & "eliminando questo Corpo d'Opera  " & vbCrLf & "verranno eliminati tutti i dati  " & vbCrLf & "nell'Anagrafica!                 " & vbCrLf & vbCrLf & "Vuoi procedere comunque?         ", MsgBoxStyle.YesNo + MsgBoxStyle.Critical) = vbYes Then
+                        RemoveSubsistema("IDFabbricato", rw("IDFabbricato"))
                         rw.Delete()
+                        fl_delpro = True
                     Else
                         Exit For
                     End If
@@ -304,8 +307,11 @@ Partial Public Class Indice
             For Each rw As DataRow In vrow
                 If MsgBox("ATTENZIONE!                    " & vbCrLf & "Vuoi eliminare il Sub Sistema:      " & vbCrLf & vbCrLf & rw("nomesubsistema").ToString & "?" & vbCrLf & vbCrLf, MsgBoxStyle.YesNo + MsgBoxStyle.Critical) = vbYes Then
                     RemoveCompo("IDSubsistema", rw("IDSubsistema"))
-                    rw.Delete()
-                    fl_delpro = True
+                    ' The subsystem goes only when none of its components was kept.
+                    If CompoTable.Select("IDSubsistema = '" & rw("IDSubsistema") & "'").Count = 0 Then
+                        rw.Delete()
+                        fl_delpro = True
+                    End If
                 End If
             Next
         End If
@@ -441,8 +447,8 @@ Partial Public Class Indice
         Dim bs As New BindingSource
         da.Fill(tb)
         bs.DataSource = tb
-        ' On an empty table MAX returns DBNull, and the conversion to Integer throws.
-        NewNum = tb.Compute("MAX(" & col & ")", "")
+        ' On an empty table MAX returns DBNull, and NewNum stays 0.
+        If tb.Rows.Count Then NewNum = tb.Compute("MAX(" & col & ")", "")
         da.Dispose()
         cb.Dispose()
         tb.Dispose()

@@ -161,6 +161,15 @@ Public Class IndiceTest
             f.TSPEsci.PerformClick()
             Assert.Equal("Villa", Valore(amb.FileProgetto, "SELECT group_concat(IDOpera) FROM Fabbricati"))
             Assert.Equal("2", Valore(amb.FileProgetto, "SELECT COUNT(*) FROM Subsistemi"))
+            ' Yes to the warning and to every question: the work goes with all it holds.
+            f = Apre(amb, "")
+            Using m As New Modali(Enumerable.Repeat(CObj(DialogResult.Yes), 8).ToArray())
+                Clicca(Nodo(f.TVIndice, "1 IDOpera"))
+                f.TSPDel.PerformClick()
+            End Using
+            Assert.Empty(f.TVIndice.Nodes.Find("1 IDOpera", True))
+            f.TSPEsci.PerformClick()
+            Assert.Equal("0", Valore(amb.FileProgetto, "SELECT (SELECT COUNT(*) FROM Fabbricati) + (SELECT COUNT(*) FROM Subsistemi) + (SELECT COUNT(*) FROM Componenti) + (SELECT COUNT(*) FROM Schede)"))
         End Using
     End Sub
 
@@ -252,10 +261,13 @@ Public Class IndiceTest
     <Fact>
     Public Sub NelProgetto_ConShiftCopiaLaSchedaSulComponente()
         Using amb As New Ambiente(False)
-            Dim f = Apre(amb)
+            ' The requirement was dragged in within the project, so its KeyCtrl is its own key.
+            Dim f = Apre(amb, Progetto & "UPDATE Des_componenti SET KeyCtrl = PrimaryKey;")
             Tenendo("shift", f.TVIndice, Sub() Trascina(Nodo(f.TVIndice, "1 IDSche"), Nodo(f.TVIndice, "3 IDComp")))
             Dim id = Valore(amb.FileProgetto, "SELECT IDSchede FROM Schede WHERE IDComponente = 3 AND NomeSchede = 'Pilastro angolare'")
             Assert.Equal("Fessure", Valore(amb.FileProgetto, "SELECT b.titolo FROM Tab_Con_AN r JOIN Tab_Bottoni b ON b.IDTabBot = r.KeyID WHERE b.IDSchede = " & id))
+            ' Caldaia has no requirement, so the copy is tied to none of Pilastri's.
+            Assert.Equal("0", Valore(amb.FileProgetto, "SELECT COUNT(*) FROM Tab_Con_RP r JOIN Tab_Bottoni b ON b.IDTabBot = r.IDTabBot WHERE b.IDSchede = " & id))
             Assert.Equal("2", Valore(amb.FileProgetto, "SELECT COUNT(*) FROM Tab_Bottoni WHERE IDSchede = " & id))
         End Using
     End Sub
