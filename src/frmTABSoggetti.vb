@@ -58,7 +58,7 @@ Public Class frmTABSoggetti
         TBTel.DataBindings.Add("Text", SoggettiBS, "tel", True, DataSourceUpdateMode.OnPropertyChanged)
         RTBRagione.DataBindings.Add("Text", SoggettiBS, "ragionesoc", True, DataSourceUpdateMode.OnPropertyChanged)
         CBSesso.DataBindings.Add("Text", SoggettiBS, "sesso", True, DataSourceUpdateMode.OnPropertyChanged)
-        CheckBoxEnte.DataBindings.Add("Text", SoggettiBS, "giuridica", True, DataSourceUpdateMode.OnPropertyChanged)
+        CheckBoxEnte.DataBindings.Add("Checked", SoggettiBS, "giuridica", True, DataSourceUpdateMode.OnPropertyChanged)
 
 
         With CBSesso
@@ -331,15 +331,16 @@ Public Class frmTABSoggetti
 
         risultato = MsgBox("Vuoi eliminare definitivamente l'elemento selezionato?" & vbCrLf & "L'elemento verrà eliminato anche dalla gestione Soggetti.", MsgBoxStyle.YesNo + MsgBoxStyle.Critical)
         If risultato = vbYes Then
-            ' Any exception here skips the remaining steps silently, but the labels below are
+            ' An exception here skips the remaining steps and is shown; the labels below are
             ' still refreshed.
             Try
                 'Elimino la persona da tutta la gestione
 
                 Dim myid As Integer
                 ' The id must be read before RemoveCurrent, because afterwards Current points to a
-                ' different row.
-                myid = SoggettiBS.Current.Item(0)
+                ' different row. A row added in this window is not in Persone yet and has no id,
+                ' so it only leaves the table.
+                If Not SoggettiBS.Current.IsNew AndAlso SoggettiBS.Current.Row.RowState <> DataRowState.Added Then myid = SoggettiBS.Current.Item(0)
 
                 ' This only marks the row deleted in SoggettiTable; Persone is updated when
                 ' AggiornaDataSet runs on close. The Tab_Soggetti rows below are deleted in the
@@ -349,7 +350,8 @@ Public Class frmTABSoggetti
 
                 RemovePersoneDaTabSoggetti(myid)
 
-            Catch
+            Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
             LabelSoggetto.Text = "Soggetto n° " & SoggettiBS.Position.ToString + 1
             LabelSoggettiTot.Text = SoggettiBS.Count.ToString

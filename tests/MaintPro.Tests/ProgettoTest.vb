@@ -203,6 +203,13 @@ Public Class ProgettoTest
             f.TSBAdd.PerformClick()
             f.TBCognome.Text = "Rossi"
             f.TBCitta.Text = "Trento"
+            f.CheckBoxEnte.Checked = True
+            ' A person added and deleted before the window closes is not kept.
+            f.TSBAdd.PerformClick()
+            f.TBCognome.Text = "Gialli"
+            Using m As New Modali(DialogResult.Yes)
+                f.TSBDel.PerformClick()
+            End Using
             Using m As New Modali(altro)
                 f.TSBImporta.PerformClick()
             End Using
@@ -215,6 +222,7 @@ Public Class ProgettoTest
 
             Assert.Equal("Neri Rovereto|Rossi Trento", String.Join("|", Ambiente.Righe(amb.FileProgetto, "SELECT cognome || ' ' || citta FROM Persone ORDER BY cognome").Rows.Cast(Of DataRow)().Select(Function(r) r(0))))
             Assert.Equal("prog", Valore(amb.FileProgetto, "SELECT group_concat(IDSoggetti) FROM Tab_Soggetti"))
+            Assert.Equal("Rossi", Valore(amb.FileProgetto, "SELECT group_concat(cognome) FROM Persone WHERE giuridica"))
         End Using
     End Sub
 
