@@ -149,7 +149,7 @@ Public Class frmACRLegge_ELE
                     Compocmd = New OleDb.OleDbCommand(Composql, aconn)
                     Comporeader = Compocmd.ExecuteReader
                     With Comporeader
-                        If .HasRows = False Then Exit Sub
+                        If .HasRows = False Then .Close() : Exit Sub
                         ' Each query is by ID, so at most one row is expected; the loop keeps the
                         ' values of the last row read.
                         Do While ( .Read() = True)
@@ -163,7 +163,7 @@ Public Class frmACRLegge_ELE
                         Subcmd = New OleDb.OleDbCommand(Subsql, aconn)
                         Subreader = Subcmd.ExecuteReader
                         With Subreader
-                            If .HasRows = False Then Exit Sub
+                            If .HasRows = False Then .Close() : Exit Sub
                             Do While ( .Read() = True)
                                 subsistema_arc = .Item("NomeSubsistema")
                             Loop
@@ -184,7 +184,7 @@ Public Class frmACRLegge_ELE
                     Schedecmd = New OleDb.OleDbCommand(Schedesql, aconn)
                     Schedereader = Schedecmd.ExecuteReader
                     With Schedereader
-                        If .HasRows = False Then Exit Sub
+                        If .HasRows = False Then .Close() : Exit Sub
                         Do While ( .Read() = True)
                             scheda_arc = .Item("NomeSchede")
                             ' Apostrophe spellings become accented vowels, e.g. "Attivita'"
@@ -204,7 +204,7 @@ Public Class frmACRLegge_ELE
                         Compocmd = New OleDb.OleDbCommand(Composql, aconn)
                         Comporeader = Compocmd.ExecuteReader
                         With Comporeader
-                            If .HasRows = False Then Exit Sub
+                            If .HasRows = False Then .Close() : Exit Sub
                             Do While ( .Read() = True)
                                 compo = .Item("NomeComponente")
                                 Id_Subsiste_arc = .Item("IDSubsistema")
@@ -215,7 +215,7 @@ Public Class frmACRLegge_ELE
                             Subcmd = New OleDb.OleDbCommand(Subsql, aconn)
                             Subreader = Subcmd.ExecuteReader
                             With Subreader
-                                If .HasRows = False Then Exit Sub
+                                If .HasRows = False Then .Close() : Exit Sub
                                 Do While ( .Read() = True)
                                     subsistema_arc = .Item("NomeSubsistema")
                                 Loop
