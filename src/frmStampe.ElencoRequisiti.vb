@@ -369,8 +369,9 @@ Partial Public Class frmStampe
         Else
             IntervalloOre = DateDiff("d", CostiDataIn, CostiDataFin)
         End If
-        ' A product of exactly 1, one day, is also charged once, like the on-failure cadences.
-        If Moltiplicatore = 1 Then
+        ' A product of exactly 1, one day, is also charged once, like the on-failure cadences, and so
+        ' is a product of 0, a unit that ControllaCadenza gives no days for.
+        If Moltiplicatore <= 1 Then
             S_Costo = Convert.ToDecimal(costo)
         Else
             ' The cost repeats once every Moltiplicatore days. Example: costo 100 with periodicity

@@ -80,6 +80,16 @@ Public Class StampeTest
     End Sub
 
     <Fact>
+    Public Sub AvviaLeStampe_Costi_UnaCadenzaSenzaGiorniContaUnaVolta()
+        Using amb As New Ambiente(conArchivio:=False), m As New Modali()
+            Ambiente.Esegue(amb.FileProgetto, Progetto & "UPDATE Tab_Bottoni SET Cadenza = 'Ore' WHERE IDTabBot = 1;")
+            Stampa(amb, "Costi")
+            Assert.Equal("", m.Tutto)
+            Assert.Contains("(euro): 200", Rtf(Path.Combine(amb.Cartella, "Villa_costi.RTF")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AvviaLeStampe_Generale_UnaPersonaSenzaNomeNonPrendeQuelloDellaPrecedente()
         Using amb As New Ambiente(conArchivio:=False), m As New Modali()
             Ambiente.Esegue(amb.FileProgetto, Progetto & "UPDATE Persone SET nome = NULL WHERE IDPersona = 2;")
